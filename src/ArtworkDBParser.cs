@@ -1,0 +1,488 @@
+using System;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using System.IO;
+
+namespace metaIPod
+{
+	
+	/// <summary>
+	/// Reads the ArtworkDB strictly in sequence through one BinaryReader. Each parse method must
+	/// consume exactly the bytes of its own record, because the next method starts reading at
+	/// wherever the previous one stopped.
+	/// </summary>
+	public class ArtworkDBParser
+	{
+		private System.IO.BinaryReader artReader;
+		private PodArtwork[] artworkList;
+		private PodArtwork currentArtwork;
+		private PodSubImageData currentSubImage;
+		private PodImageAlbum currentAlbum;
+		
+		public ArtworkDBParser()
+		{
+		}
+		
+		/// <summary>
+		/// A record cannot take up less than one byte, so a count below zero or above the bytes
+		/// left can't be real. It is rejected before it sizes an array. Example: with 100 bytes
+		/// left, a count of 200 throws InvalidDataException.
+		/// </summary>
+		private System.Int32 checkCount(System.Int32 count)
+		{
+			System.IO.Stream artStream = this.artReader.BaseStream;
+			if (count < 0 || count > artStream.Length - artStream.Position)
+			{
+				throw new System.IO.InvalidDataException("Record count exceeds remaining ArtworkDB data.");
+			}
+			return count;
+		}
+		
+		/// <summary>
+		/// File header: a 4-char tag plus seven uint32 fields make 32 bytes, so the header length
+		/// minus 32 skips whatever follows. The returned child count drives the top-level loop.
+		/// </summary>
+		private System.Int32 parseMHFDAndGIAL()
+		{
+			System.String mhfdString = new System.String(this.artReader.ReadChars(4));
+			// The checked cast throws OverflowException for values above int.MaxValue instead of
+			// wrapping to a negative number.
+			System.Int32 mhfdHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 numOfChilds;
+			
+			System.Int32 mhfdTotalFileSize = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 displayFakeOffset = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 displayOffset = checked((System.Int32) this.artReader.ReadUInt32());
+			numOfChilds = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 thirdOffset = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 fileHash = checked((System.Int32) this.artReader.ReadUInt32());
+			this.artReader.ReadBytes(checked(mhfdHeaderLength - 32));
+			return numOfChilds;
+		}
+		
+		/// <summary>
+		/// List-holder header: tag, length and two uint32 fields make 16 bytes. The caller treats
+		/// the last field read as the list type (1, 2 or 3).
+		/// </summary>
+		private System.Int32 parseListTypes()
+		{
+			System.String mhlsString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhlsHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 mhlsCount = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 numOfMiniTypes = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			this.artReader.ReadBytes(checked(mhlsHeaderLength - 16));
+			return numOfMiniTypes;
+		}
+		
+		/// <summary>
+		/// Image-list header takes 12 bytes. The array has count + 1 slots, and entries fill from
+		/// index 0, so the last slot stays null.
+		/// </summary>
+		private void parseMHLI()
+		{
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 numOfMiniTypes = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
+			
+			metaIPod.PodArtwork[] temparr = new metaIPod.PodArtwork[checked(this.checkCount(numOfMiniTypes) + 1)];
+			this.artworkList = temparr;
+			
+			System.Int32 ii = 1;
+			System.Int32 loopTo = numOfMiniTypes;
+			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			{
+				this.currentArtwork = new PodArtwork();
+				this.parseListObjects();
+				this.artworkList[checked(ii - 1)] = this.currentArtwork;
+			}
+		}
+		
+		/// <summary>
+		/// One image item. Tag, lengths, count, id, 8-byte songID, five uint32 fields and the size
+		/// add up to 52 bytes, so header length minus 52 skips the rest. Its sub-records follow
+		/// straight after the header.
+		/// </summary>
+		private void parseListObjects()
+		{
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.UInt32 mhliHeaderLength = this.artReader.ReadUInt32();
+			System.UInt32 mhliTotalLength = this.artReader.ReadUInt32();
+			System.Int32 numOfImageData;
+			System.UInt32 artistDBID;
+			System.UInt32 totalSizeOfOriginalRounded;
+			System.UInt64 songID;
+			System.DateTime originalRecordDate;
+			numOfImageData = checked((System.Int32) this.artReader.ReadUInt32());
+			// Sized to exactly the sub-record count, with no spare slot, unlike the parent list.
+			PodSubImageData[] tempRefVarLength = new metaIPod.PodSubImageData[checked(this.checkCount(numOfImageData) - 1 + 1)];
+			this.currentArtwork.subDatas = tempRefVarLength;
+			
+			System.UInt32 miid = this.artReader.ReadUInt32();
+			//' Really Need this one
+			this.currentArtwork.idNum = checked((System.Int32) miid);
+			songID = this.artReader.ReadUInt64();
+			this.currentArtwork.songID = songID;
+			System.UInt32 unknownID = this.artReader.ReadUInt32();
+			artistDBID = this.artReader.ReadUInt32();
+			//' uint32_t
+			
+			this.currentArtwork.rating = checked((System.Int32) artistDBID);
+			System.UInt32 setToZero = this.artReader.ReadUInt32();
+			// Dates are stored as seconds from 1904-01-01, so a stored 0 gives that date itself.
+			originalRecordDate = new System.DateTime(1904, 1, 1, 0, 0, 0, 0);
+			this.currentArtwork.originalDate = originalRecordDate.AddSeconds(this.artReader.ReadUInt32());
+			originalRecordDate = new System.DateTime(1904, 1, 1, 0, 0, 0, 0);
+			this.currentArtwork.digitaizedDate = originalRecordDate.AddSeconds(this.artReader.ReadUInt32());
+			totalSizeOfOriginalRounded = this.artReader.ReadUInt32();
+			this.currentArtwork.sizeOfOriginal = totalSizeOfOriginalRounded;
+			//' (actual size of original image file)
+			
+			this.artReader.ReadBytes(checked((System.Int32) (mhliHeaderLength - 52L)));
+			
+			System.Int32 ii = 1;
+			System.Int32 loopTo = numOfImageData;
+			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			{
+				this.currentSubImage = new PodSubImageData();
+				this.parseSubMiniData();
+				this.currentArtwork.subDatas[checked(ii - 1)] = this.currentSubImage;
+			}
+		}
+		
+		/// <summary>
+		/// Common record header: tag 4, length 4, total 4, type 2 and two single bytes make 16
+		/// bytes. Types 2 and 5 hold an image-name record, type 1 a filename, and any other type a
+		/// string.
+		/// </summary>
+		private void parseSubMiniData()
+		{
+			System.String mhniString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhniHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 mhniChunkLength;
+			System.Int32 containedDataLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.UInt16 dataObjectType = System.Convert.ToUInt16((int) this.artReader.ReadUInt16());
+			System.Int32 paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			
+			mhniChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			this.artReader.ReadBytes(checked(mhniHeaderLength - 16));
+			
+			if (dataObjectType == 2 | dataObjectType == 5)
+			{
+				//' MHNI - sub item
+				this.parseMHNI();
+				// The padding length comes from a single byte, so at most 255 bytes are skipped
+				// here.
+				this.artReader.ReadBytes(mhniChunkLength);
+			}
+			else if (dataObjectType == 1)
+			{
+				//' MHOD - For filename
+				System.String filenameData = this.artReader.ReadBytes(checked(containedDataLength - mhniHeaderLength)).ToString();
+			}
+			else
+			{
+				//' MHOD - For Char*,Long,Long,Long
+				System.String tempData2;
+				// String record: three uint32 fields (12 bytes), then the UTF-16 characters.
+				System.Int32 lengthOfStr = checked((System.Int32) this.artReader.ReadUInt32());
+				System.Int32 positionOfStr = checked((System.Int32) this.artReader.ReadUInt32());
+				System.Int32 encodingLeEndian = checked((System.Int32) this.artReader.ReadUInt32());
+				tempData2 = this.getCharStr(lengthOfStr);
+				this.currentSubImage.dataString = tempData2;
+				this.artReader.ReadBytes(mhniChunkLength);
+				//' padding bytes at end of record
+			}
+		}
+		
+		/// <summary>
+		/// Image-name record. Seven uint32 fields, four uint16 fields and two more uint32 fields
+		/// make 44 bytes. It ends by reading one nested child through parseSubMiniData, so these
+		/// two methods recurse as deep as the file nests.
+		/// </summary>
+		private void parseMHNI()
+		{
+			System.Int32 imageThird;
+			
+			System.String mhniString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhniHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 encodingStr = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 positionOffset = checked((System.Int32) this.artReader.ReadUInt32());
+			System.UInt32 correlationID = this.artReader.ReadUInt32();
+			this.currentSubImage.correlationID = checked((System.Int32) correlationID);
+			System.UInt32 imageOff = this.artReader.ReadUInt32();
+			this.currentSubImage.iThumbOffset = checked((System.Int32) imageOff);
+			System.Int32 dataSize = checked((System.Int32) this.artReader.ReadUInt32());
+			this.currentSubImage.imageSize = dataSize;
+			
+			System.Int32 paddingVert = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			this.currentSubImage.verticalPadding = paddingVert;
+			System.Int32 paddingHori = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			this.currentSubImage.horizontalPadding = paddingHori;
+			System.Int32 heightLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			this.currentSubImage.imageHeight = heightLength;
+			System.Int32 widthLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			this.currentSubImage.imageWidth = widthLength;
+			
+			imageThird = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 dataSize2 = checked((System.Int32) this.artReader.ReadUInt32());
+			this.currentSubImage.imageSize2 = dataSize2;
+			this.artReader.ReadBytes(checked(mhniHeaderLength - 44));
+			//' padding bytes at end of record
+			
+			//' MHNI - sub item
+			this.parseSubMiniData();
+		}
+		
+		/// <summary>
+		/// Reads lengthStr / 2 UTF-16 code units. An odd length such as 5 reads 2 units and leaves
+		/// one byte unread. A length of 0 returns an empty string.
+		/// </summary>
+		private System.String getCharStr(System.Int32 lengthStr)
+		{
+			System.String tempStuffStr = "";
+			System.Double ss = 1.0;
+			System.Double loopTo = lengthStr / 2.0;
+			for (ss = ss; ss <= loopTo; ss++)
+			{
+				tempStuffStr += Microsoft.VisualBasic.CompilerServices.Conversions.ToString(Strings.ChrW(System.Convert.ToInt32(this.artReader.ReadUInt16())));
+			}
+			return tempStuffStr;
+			
+		}
+		
+		/// <summary>
+		/// Album list: 12-byte header, then one album record per count. The array has count + 1
+		/// slots, so the last slot stays null.
+		/// </summary>
+		private void parseMHBD1(ref PodObject o)
+		{
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhyiHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 numofAlbums = checked((System.Int32) this.artReader.ReadUInt32());
+			PodImageAlbum[] tempRefVar8 = new metaIPod.PodImageAlbum[checked(this.checkCount(numofAlbums) + 1)];
+			o.podArtworkAlbums = tempRefVar8;
+			this.artReader.ReadBytes(checked(mhyiHeaderLength - 12));
+			
+			System.Int32 right = checked(numofAlbums - 1);
+			System.Int32 yy = 0;
+			for (yy = yy; yy <= right; yy = checked(yy + 1))
+			{
+				this.currentAlbum = new PodImageAlbum();
+				this.parseMHYIs_listed();
+				o.podArtworkAlbums[yy] = this.currentAlbum;
+			}
+		}
+		
+		/// <summary>
+		/// Album header is 32 bytes: seven uint32 fields, one uint16 and two single bytes. The name
+		/// is built from the track count, e.g. 3 gives "(3 Images)". The string records come first,
+		/// then the track items, in that order.
+		/// </summary>
+		private void parseMHYIs_listed()
+		{
+			System.Int32 mhliChunkLength;
+			System.Int32 numOfTracks;
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 imhiHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 numOfMHYIs;
+			System.Int32 albumID;
+			System.Int32 encodingGarb;
+			mhliChunkLength = checked((System.Int32) this.artReader.ReadUInt32());
+			numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
+			numOfTracks = checked((System.Int32) this.artReader.ReadUInt32());
+			int[] tempRefVar9 = new int[checked(this.checkCount(numOfTracks) + 1)];
+			this.currentAlbum.trackIDs = tempRefVar9;
+			this.currentAlbum.albumName = "(" +
+				Microsoft.VisualBasic.CompilerServices.Conversions.ToString(numOfTracks) +
+				" Images)";
+			
+			albumID = checked((System.Int32) this.artReader.ReadUInt32());
+			encodingGarb = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 text1a = this.artReader.ReadUInt16();
+			
+			System.Int32 paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			mhliChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			
+			this.artReader.ReadBytes(checked(imhiHeaderLength - 32));
+			System.Int32 ii = 1;
+			System.Int32 loopTo = numOfMHYIs;
+			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			{
+				this.parseSubMiniData();
+			}
+			
+			System.Int32 iMHITS = 0;
+			System.Int32 loopTo1 = checked(numOfTracks - 1);
+			for (iMHITS = iMHITS; iMHITS <= loopTo1; iMHITS = checked(iMHITS + 1))
+			{
+				this.currentAlbum.trackIDs[iMHITS] = this.parseMHITS();
+			}
+		}
+		
+		/// <summary>
+		/// Album item header is 20 bytes; only the track id is kept.
+		/// </summary>
+		private System.Int32 parseMHITS()
+		{
+			System.Int32 trackID;
+			System.String mhliString = "";
+			System.Int32 mhliHeaderLength = default;
+			System.Int32 mhliChunkLength = default;
+			mhliString = new System.String(this.artReader.ReadChars(4));
+			mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			mhliChunkLength = checked((System.Int32) this.artReader.ReadUInt32());
+			System.UInt32 timeOffset = this.artReader.ReadUInt32();
+			trackID = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			this.artReader.ReadBytes(checked(mhliHeaderLength - 20));
+			return trackID;
+		}
+		
+		/// <summary>
+		/// List type 3: the records are consumed only to move past them, and nothing is stored.
+		/// </summary>
+		private void parseMhlFACES()
+		{
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
+			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
+			System.Int32 right = numOfMHYIs;
+			System.Int32 zx = 1;
+			for (zx = zx; zx <= right; zx = checked(zx + 1))
+			{
+				this.parseSubFACETypes();
+			}
+		}
+		
+		/// <summary>
+		/// Fixed fields take 24 bytes; the rest of the header is skipped.
+		/// </summary>
+		private void parseSubFACETypes()
+		{
+			
+			System.String mhliString = new System.String(this.artReader.ReadChars(4));
+			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			
+			System.Int32 faceCount = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 numOfSubMHIIs = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 faceID = checked((System.Int32) this.artReader.ReadUInt32());
+			System.Int32 containedDataLen = checked((System.Int32) this.artReader.ReadUInt32());
+			this.artReader.ReadBytes(checked(mhliHeaderLength - 24));
+		}
+		
+		/// <summary>
+		/// Entry point. On an iPhone the file is first copied to the temp folder, and if the copy
+		/// fails the method returns without parsing. Exceptions are caught and dropped, so a caller
+		/// sees failure only as podArtwork being left as it was.
+		/// </summary>
+		public void getPodArtworkData(ref PodObject thisPod)
+		{
+			
+			
+			System.Exception parserException;
+			
+			System.String artworkdbLocation = "";
+			try
+			{
+				if (thisPod.isIPhone)
+				{
+					if (metaIPod.IPhoneInterface.copyFromPhone("/iTunes_Control/Artwork/ArtworkDB", metaIPod.GlobalVars.tempFileFolderLocation + "ArtworkDB"))
+					{
+						artworkdbLocation = metaIPod.GlobalVars.tempFileFolderLocation + "ArtworkDB";
+					}
+					else
+					{
+						return;
+					}
+					
+				}
+				else
+				{
+					artworkdbLocation = thisPod.driveInfo.RootDirectory.ToString() + "iPod_Control\\Artwork\\ArtworkDB";
+				}
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				parserException = ex;
+				ProjectData.ClearProjectError();
+				return;
+			}
+			
+			
+			
+			//'Initialize variables
+			System.Int32 numOfChilds;
+			
+			System.Int32 albumResult = default;
+			
+			System.IO.FileStream ArtworkDBFStream = default;
+			System.Int32 loopTo = default;
+			try
+			{
+				
+				//'' Obtain File stream from ArtworkDB
+				ArtworkDBFStream = new System.IO.FileStream(artworkdbLocation, System.IO.FileMode.Open);
+				this.artReader = new System.IO.BinaryReader(ArtworkDBFStream, System.Text.Encoding.UTF8);
+				
+				//''Begin parsing
+				
+				numOfChilds = this.parseMHFDAndGIAL();
+				//' Header is mhfd
+				
+				System.Int32 ii = 1;
+				loopTo = numOfChilds;
+				for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+				{
+					//' for each read in number of childs
+					albumResult = this.parseListTypes();
+					//' Header is mhsd
+					//' Albumresult contain the type of list read in 1,2,3
+					
+					if (albumResult == 1)
+					{
+						//' mhsd - converted coverrayData/watchFaces
+						this.parseMHLI();
+					}
+					else if (albumResult == 2)
+					{
+						//' mhsd - albumlist
+						this.parseMHBD1(ref thisPod);
+					}
+					else if (albumResult == 3)
+					{
+						//' mhsd - FileList
+						this.parseMhlFACES();
+					}
+				}
+				// Assigned only after every child list has parsed. Album data, however, is already
+				// stored on thisPod while the lists are still being read.
+				thisPod.podArtwork = this.artworkList;
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				parserException = ex;
+				ProjectData.ClearProjectError();
+			}
+			finally
+			{
+				// Closed in finally, so the file is released on both success and failure.
+				if (ArtworkDBFStream != null)
+				{
+					ArtworkDBFStream.Close();
+				}
+			}
+		}
+		
+	}
+}

@@ -1,0 +1,212 @@
+using System.Drawing;
+using System.Windows.Forms;
+using iTunesLib;
+using Microsoft.VisualBasic.CompilerServices;
+using metaIPod.My;
+
+namespace metaIPod
+{
+	public partial class DLG_ViewTrackDetails
+	{
+		private IITFileOrCDTrack thisITtrack;
+
+		private void trySave()
+		{
+			try
+			{
+				thisITtrack.Name = tboxName.Text;
+				thisITtrack.Artist = tboxArtist.Text;
+				thisITtrack.Album = tboxAlbum.Text;
+				thisITtrack.Genre = tboxGenre.Text;
+				// The rating box holds 0–5 stars and iTunes stores 0–100, so 4 becomes 80; a
+				// non-numeric or fractional entry like "3.5" throws, which skips every later
+				// assignment and the whole file save.
+				thisITtrack.Rating = checked(int.Parse(tboxRating.Text) * 20);
+				thisITtrack.Comment = tboxComments.Text;
+
+				// Save to the file as well
+				TagLib.File fileRef = TagLib.File.Create(thisITtrack.Location);
+				fileRef.Tag.Title = tbx_Name.Text;
+				// Only one performer and one genre are written back, so a file showing "A, B" ends
+				// up with the single value "A, B".
+				fileRef.Tag.Performers = new string[] { tbx_Artist.Text };
+				fileRef.Tag.Album = tbx_Album.Text;
+				fileRef.Tag.Genres = new string[] { tbx_Genre.Text };
+				fileRef.Tag.Comment = tbx_Comments.Text;
+				fileRef.Save();
+			}
+			catch (System.Exception ex)
+			{
+			}
+		}
+
+		private void OK_Button_Click(System.Object sender, System.EventArgs e)
+		{
+			trySave();
+
+			// Returns OK even when saving failed, since trySave swallows every error.
+			DialogResult = DialogResult.OK;
+			Close();
+		}
+
+		private void Cancel_Button_Click(System.Object sender, System.EventArgs e)
+		{
+			DialogResult = DialogResult.Cancel;
+			Close();
+		}
+
+		private void clearDisplays()
+		{
+			tboxAlbum.Text = "";
+			tboxArtist.Text = "";
+			tboxComments.Text = "";
+			tboxGenre.Text = "";
+			tboxName.Text = "";
+			tboxRating.Text = "";
+
+			tbx_Album.Text = "";
+			tbx_Artist.Text = "";
+			tbx_Comments.Text = "";
+			tbx_Genre.Text = "";
+			tbx_Name.Text = "";
+
+			lbl_FileLocation.Text = "N/A";
+
+			try
+			{
+				// Throws when no image is set yet; the catch covers the first load.
+				picBox_AlbumArt.Image.Dispose();
+			}
+			catch (System.Exception ex)
+			{
+			}
+		}
+
+		private void displayIT_TrackInfo(ref IITFileOrCDTrack thisTrackToDisplay)
+		{
+			tboxAlbum.Text = thisTrackToDisplay.Album;
+			tboxArtist.Text = thisTrackToDisplay.Artist;
+			tboxGenre.Text = thisTrackToDisplay.Genre;
+			tboxName.Text = thisTrackToDisplay.Name;
+			// Shows stars as Rating / 20, so 80 displays as 4; a rating of 50 displays as 2.5,
+			// which int.Parse later rejects.
+			tboxRating.Text = Conversions.ToString(thisTrackToDisplay.Rating / 20.0);
+			tboxComments.Text = thisTrackToDisplay.Comment;
+		}
+
+		private void displayMetadata(ref IITFileOrCDTrack thisTrackToDisplay)
+		{
+			string genreString, artistString;
+
+			TagLib.File fileRef;
+			try
+			{
+				fileRef = TagLib.File.Create(thisTrackToDisplay.Location);
+			}
+			catch (System.Exception ex5)
+			{
+				return;
+			}
+
+			tbx_Album.Text = fileRef.Tag.Album;
+
+			artistString = "";
+			int j;
+			// Joins multiple performers with ", " for display; an empty array leaves the box
+			// empty.
+			int loopTo = fileRef.Tag.Performers.Length - 1;
+			for (j = 0; j <= loopTo; j++)
+			{
+				if (j > 0)
+					artistString += ", ";
+				artistString += fileRef.Tag.Performers[j];
+			}
+			tbx_Artist.Text = artistString;
+
+			genreString = "";
+			int i;
+			int loopTo1 = fileRef.Tag.Genres.Length - 1;
+			for (i = 0; i <= loopTo1; i++)
+			{
+				if (i > 0)
+					genreString += ", ";
+				genreString += fileRef.Tag.Genres[i];
+			}
+			tbx_Genre.Text = genreString;
+
+			tbx_Name.Text = fileRef.Tag.Title;
+
+			tbx_Comments.Text = fileRef.Tag.Comment;
+		}
+
+		public void loadTrackInfo(ref IITFileOrCDTrack thisITtrack)
+		{
+			clearDisplays();
+			displayIT_TrackInfo(ref thisITtrack);
+			// Stored only after the iTunes fields are shown, so trySave and the artwork handler
+			// act on the last track loaded.
+			this.thisITtrack = thisITtrack;
+
+			// Tracks without a file location get no file tags, no preview and keep the "N/A"
+			// location from clearDisplays.
+			if (thisITtrack.Location != null)
+			{
+				lbl_FileLocation.Text = thisITtrack.Location;
+
+				try
+				{
+					AxQTControl1.URL = thisITtrack.Location;
+				}
+				catch (System.Exception ex)
+				{
+				}
+
+				displayMetadata(ref thisITtrack);
+			}
+
+			picBox_AlbumArt.Image = ITArtworkDisplayMethods.displayITalbumArt(ref thisITtrack);
+		}
+
+		public void openWithITTrack(ref IITFileOrCDTrack thisITtrack)
+		{
+			loadTrackInfo(ref thisITtrack);
+			Show();
+		}
+
+		private void lbl_selectNewAlbumArt_Click(object sender, System.EventArgs e)
+		{
+			if (ofd_SelectNewAlbumArt.ShowDialog() == DialogResult.OK)
+			{
+				if (ofd_SelectNewAlbumArt.CheckFileExists == true)
+				{
+					try
+					{
+						thisITtrack.AddArtworkFromFile(ofd_SelectNewAlbumArt.FileName);
+					}
+					catch (System.Exception ex)
+					{
+					}
+
+					try
+					{
+						picBox_AlbumArt.Image = Image.FromFile(ofd_SelectNewAlbumArt.FileName);
+					}
+					catch (System.Exception ex)
+					{
+					}
+				}
+			}
+		}
+
+		private void lbl_EnlargeArt_Click(object sender, System.EventArgs e)
+		{
+			try
+			{
+				My.MyProject.Forms.DLG_ViewImage.ShowWithImage(picBox_AlbumArt.Image);
+			}
+			catch (System.Exception ex)
+			{
+			}
+		}
+	}
+}
