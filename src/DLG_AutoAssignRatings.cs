@@ -6,10 +6,6 @@ namespace metaIPod {
     using System;
     using System.Windows.Forms;
     using System.Diagnostics;
-    using analytics;
-    using itdb;
-    using Settings;
-    using PodBay;
     
     public partial class DLG_AutoAssignRatings :System.Windows.Forms.Form
     {

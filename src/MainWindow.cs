@@ -834,7 +834,7 @@ namespace metaIPod
         internal virtual ToolStripMenuItem EditToolStripMenuItem { get; set; }
         internal virtual ToolStripMenuItem HelpToolStripMenuItem { get; set; }
         internal virtual Label Label5 { get; set; }
-        internal virtual TextBox searchText { get; set; }
+        internal virtual System.Windows.Forms.TextBox searchText { get; set; }
         internal virtual Label Label6 { get; set; }
         internal virtual ListView lv_connectedIPods { get; set; }
         internal virtual ColumnHeader col_name { get; set; }
