@@ -114,7 +114,8 @@ namespace iTunesLib
 
         public IITLibraryPlaylist LibraryPlaylist => (IITLibraryPlaylist)playlists[0];
         public IITSource LibrarySource => new iTunesSource(playlists);
-        public string LibraryXMLPath => path;
+        // Given with backslashes, as iTunes for Windows gives it (MONO_IOMAP=all maps them back).
+        public string LibraryXMLPath => path.Replace('/', '\\');
         internal string ArtworkFolder => path + ".artwork";
 
         public IITPlaylist CreatePlaylist(string playlistName)
@@ -334,11 +335,12 @@ namespace iTunesLib
         internal iTunesLibraryPlaylist(iTunesAppClass app) : base(app, "Library", app.tracks) { }
 
         // Adds an existing file once; returns its track (null when the file does not exist).
+        // Windows paths with backslashes are taken as iTunes takes them.
         public IITTrack AddFile(string filePath)
         {
             if (!File.Exists(filePath))
                 return null;
-            string full = Path.GetFullPath(filePath);
+            string full = Path.GetFullPath(filePath.Replace('\\', '/'));
             iTunesTrack track = tracks.Find(t => t.StoredLocation == full);
             if (track == null)
             {

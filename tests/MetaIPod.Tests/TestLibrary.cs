@@ -1,0 +1,84 @@
+using System;
+using System.IO;
+using System.Threading;
+using System.Windows.Forms;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace metaIPod.Tests
+{
+    /// <summary>
+    /// A stand-in iTunes library file in a temporary folder, tagged WAV files beside it, and the
+    /// program's shared state reset, so that each test starts as the program does.
+    /// </summary>
+    public class TestLibrary : IDisposable
+    {
+        public readonly string Folder = Path.Combine(Path.GetTempPath(), "metaIPodTest-" + Guid.NewGuid().ToString("N"));
+
+        public string LibraryFile { get { return Path.Combine(Folder, "iTunes Music Library.xml"); } }
+
+        public TestLibrary()
+        {
+            Directory.CreateDirectory(Folder);
+            Environment.SetEnvironmentVariable("METAIPOD_ITUNES_LIBRARY", LibraryFile);
+            Environment.SetEnvironmentVariable("METAIPOD_IPHONE_ROOT", null);
+            ITunesLibInterface.itApp = null;
+            GlobalVars.itunesLibInterface = null;
+            GlobalVars.iTunesLibraryTracks = null;
+            GlobalVars.myMusicTrackList = null;
+            GlobalVars.folderList.Clear();
+            GlobalVars.iPodList.Clear();
+            GlobalVars.globalFolderTracks.Clear();
+            GlobalVars.itTracksWithoutLocation.Clear();
+            GlobalVars.cancelFolderScan = false;
+            GlobalVars.scanForLostTracksEnabled = true;
+        }
+
+        /// <summary>Writes the library file: the given track and playlist elements in a library element.</summary>
+        public void Write(string elements)
+        {
+            File.WriteAllText(LibraryFile, "<library>" + elements + "</library>");
+        }
+
+        /// <summary>Writes a short WAV file with the given tags under the test folder and returns its path.</summary>
+        public string Song(string relativePath, string title, string artist, string album)
+        {
+            string path = Path.Combine(Folder, relativePath);
+            Directory.CreateDirectory(Path.GetDirectoryName(path));
+            using (var w = new BinaryWriter(File.Create(path)))
+            {
+                byte[] samples = new byte[800];
+                w.Write("RIFF".ToCharArray()); w.Write(36 + samples.Length); w.Write("WAVE".ToCharArray());
+                w.Write("fmt ".ToCharArray()); w.Write(16); w.Write((short)1); w.Write((short)1);
+                w.Write(8000); w.Write(8000); w.Write((short)1); w.Write((short)8);
+                w.Write("data".ToCharArray()); w.Write(samples.Length); w.Write(samples);
+            }
+            using (TagLib.File file = TagLib.File.Create(path))
+            {
+                file.Tag.Title = title;
+                file.Tag.Performers = new[] { artist };
+                file.Tag.Album = album;
+                file.Save();
+            }
+            return path;
+        }
+
+        /// <summary>Pumps the message loop until the condition holds (or fails after 20 seconds).</summary>
+        public static void WaitFor(Func<bool> condition)
+        {
+            DateTime end = DateTime.Now.AddSeconds(20);
+            while (!condition())
+            {
+                Assert.True(DateTime.Now < end, "timed out");
+                Application.DoEvents();
+                Thread.Sleep(10);
+            }
+        }
+
+        public void Dispose()
+        {
+            try { Directory.Delete(Folder, true); } catch (IOException) { }
+        }
+    }
+}
