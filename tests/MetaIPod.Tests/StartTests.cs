@@ -16,9 +16,7 @@ namespace metaIPod.Tests
                 lib.Write("<track id='1' name='A' location='" + a + "'/><track id='2' name='B' location='" + a + "'/>" +
                           "<track id='3' name='C' location='/nowhere/c.wav'/>");
 
-                MainWindow window = My.MyProject.Forms.MainWindow;
-                window.Show();
-                Application.DoEvents();
+                MainWindow window = lib.Start();
 
                 Assert.Equal(new[] { "iTunes Music Library", "My Music Folder" }, window.lv_connectedIPods.Items.Cast<ListViewItem>().Select(i => i.Text));
                 Assert.Equal("3", window.Label10.Text);

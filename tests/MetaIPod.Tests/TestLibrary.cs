@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Threading;
 using System.Windows.Forms;
 using Xunit;
@@ -62,6 +63,32 @@ namespace metaIPod.Tests
                 file.Save();
             }
             return path;
+        }
+
+        /// <summary>Opens MainWindow as MyApplication does, on this library.</summary>
+        public MainWindow Start()
+        {
+            MainWindow window = My.MyProject.Forms.MainWindow;
+            window.Show();
+            Application.DoEvents();
+            return window;
+        }
+
+        /// <summary>Acts on the next form of type T once it shows (e.g. a dialog opened with ShowDialog).</summary>
+        public static void WhenShown<T>(Action<T> act) where T : Form
+        {
+            var timer = new System.Windows.Forms.Timer();
+            timer.Interval = 50;
+            timer.Tick += delegate
+            {
+                T form = Application.OpenForms.OfType<T>().FirstOrDefault(f => f.Visible);
+                if (form != null)
+                {
+                    timer.Dispose();
+                    act(form);
+                }
+            };
+            timer.Start();
         }
 
         /// <summary>Pumps the message loop until the condition holds (or fails after 20 seconds).</summary>
