@@ -1582,9 +1582,9 @@ namespace metaIPod
 
                 FolderData myFolder = new FolderData();
                 myFolder.path = fbd_AddFolder.SelectedPath;
-                // The label is the text after the last backslash. For a drive root such as "D:\"
+                // The label is the text after the last separator. For a drive root such as "D:\"
                 // that text is empty, so the root name is used instead.
-                parsedString = myFolder.path.Remove(0, myFolder.path.LastIndexOf("\\") + 1);
+                parsedString = myFolder.path.Remove(0, myFolder.path.LastIndexOf(Path.DirectorySeparatorChar) + 1);
                 if (parsedString == "")
                 {
                     parsedString = Directory.GetDirectoryRoot(myFolder.path);
@@ -1678,7 +1678,7 @@ namespace metaIPod
                 }
                 GlobalVars.trackDataSources.Add(cTDS);
             }
-            ComboBox2.DataSource = (object)GlobalVars.trackDataSources;
+            ComboBox2.DataSource = GlobalVars.trackDataSources.ToArray();
             ComboBox2.DisplayMember = "getName";
         }
 
@@ -1891,6 +1891,15 @@ namespace metaIPod
 
         private void RemoveFolderSourceToolStripMenuItem_Click(object sender, System.EventArgs e)
         {
+            foreach (int i in lv_connectedIPods.SelectedIndices)
+            {
+                TrackDataSource selectedTDS = (TrackDataSource)GlobalVars.trackDataSources[i];
+                if (selectedTDS.isFolder)
+                {
+                    GlobalVars.folderList.Remove(selectedTDS.DataObject);
+                }
+            }
+            updateOverviewDisplay();
         }
 
         private void ComboBox2_SelectedIndexChanged(object sender, System.EventArgs e)

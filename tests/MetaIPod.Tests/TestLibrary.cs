@@ -74,14 +74,25 @@ namespace metaIPod.Tests
             return window;
         }
 
-        /// <summary>Acts on the next form of type T once it shows (e.g. a dialog opened with ShowDialog).</summary>
+        /// <summary>
+        /// Points the My Music Folder source at the test folder, clicks Start Analyzing and waits
+        /// until the analysis and the folder scan are done.
+        /// </summary>
+        public void Analyze(MainWindow window)
+        {
+            ((FolderData)GlobalVars.folderList[0]).path = Folder;
+            window.btn_StartAnalyzing.PerformClick();
+            WaitFor(() => window.btn_FixNoLocationTracks.Enabled && (!GlobalVars.scanForLostTracksEnabled || GlobalVars.myMusicTrackList != null && !window.btn_CancelFolderScan.Visible));
+        }
+
+        /// <summary>Acts on the next dialog of type T once ShowDialog shows it.</summary>
         public static void WhenShown<T>(Action<T> act) where T : Form
         {
             var timer = new System.Windows.Forms.Timer();
             timer.Interval = 50;
             timer.Tick += delegate
             {
-                T form = Application.OpenForms.OfType<T>().FirstOrDefault(f => f.Visible);
+                T form = Application.OpenForms.OfType<T>().LastOrDefault(f => f.Visible && f.Modal);
                 if (form != null)
                 {
                     timer.Dispose();
