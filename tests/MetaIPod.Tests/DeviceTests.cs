@@ -1,0 +1,68 @@
+using System.Linq;
+using System.Windows.Forms;
+using Xunit;
+
+namespace metaIPod.Tests
+{
+    public class DeviceTests
+    {
+        static PodTrack Track(int id, string name, byte stars, int plays)
+        {
+            var track = new PodTrack();
+            track.TrackIDNum = id;
+            track.Name = name;
+            track.Artist = "Band";
+            track.Album = "First";
+            track.Stars = stars;
+            track.playCount = plays;
+            return track;
+        }
+
+        static PodPlaylist Playlist(string title, byte isMaster)
+        {
+            var playlist = new PodPlaylist();
+            playlist.title = title;
+            playlist.isMasterList = isMaster;
+            playlist.trackIDs = new uint[] { 1 };
+            return playlist;
+        }
+
+        /// <summary>An iPod as the parser leaves it: each array ends with an empty slot.</summary>
+        public static PodObject IPod()
+        {
+            var pod = new PodObject();
+            pod.title = "My iPod";
+            pod.podDatabase.trackData = new[] { Track(1, "Played", 0, 5), Track(2, "Rated", 60, 0), Track(3, "Only Here", 40, 1), Track(4, "Same", 0, 0), null };
+            pod.podDatabase.playlistData = new[] { Playlist("My iPod", 1), Playlist("Road", 0), Playlist("Gym", 0), null };
+            return pod;
+        }
+
+        [Fact]
+        public void AnalysisComparesTheDeviceWithITunesAndTheInspectorListsItsTracks()
+        {
+            using (var lib = new TestLibrary())
+            {
+                string played = lib.Song("music/A/played.wav", "Played", "Band", "First");
+                string rated = lib.Song("music/A/rated.wav", "Rated", "Band", "First");
+                string same = lib.Song("music/A/same.wav", "Same", "Band", "First");
+                lib.Write("<track id='1' name='Played' playedCount='2' rating='20' location='" + played + "'/>" +
+                          "<track id='2' name='Rated' location='" + rated + "'/><track id='3' name='Same' location='" + same + "'/>" +
+                          "<playlist name='Road' tracks='1'/>");
+                GlobalVars.iPodList.Add(IPod());
+                MainWindow window = lib.Start();
+                lib.Analyze(window);
+
+                Assert.Equal("1", window.Label25.Text);  // tracks only on iPod
+                Assert.Equal("2", window.Label23.Text);  // better metadata on iPod
+                Assert.Equal("2", window.Label2.Text);   // playlists only on iPod
+                Assert.True(window.btn_FixOnlyOnIPodTracks.Enabled && window.btn_FixBetterMetaTags.Enabled && window.btn_FixPlaylistsOnlyOnIPod.Enabled);
+
+                Assert.Equal("My iPod", window.lv_connectedIPods.Items[2].Text);
+                window.ComboBox2.SelectedIndex = 2;
+                Assert.Equal(new[] { "Played", "Rated", "Only Here", "Same" }, window.ListView1.Items.Cast<ListViewItem>().Select(i => i.Text));
+                Assert.Equal("3", window.ListView1.Items[1].SubItems[3].Text);
+                window.Close();
+            }
+        }
+    }
+}
