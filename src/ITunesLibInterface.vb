@@ -142,9 +142,9 @@ Public Class ITunesLibInterface
 
         Try
             If thisPodTrack.Stars <> Nothing Then
-                ' Rating runs 0-100, e.g. 3 stars becomes 60. A zero star count leaves the
-                ' existing rating alone.
-                thisITTrack.Rating = thisPodTrack.Stars * 20
+                ' Stars holds the iTunesDB rating on iTunes' 0-100 scale, e.g. 60 for 3 stars. A
+                ' zero rating leaves the existing rating alone.
+                thisITTrack.Rating = thisPodTrack.Stars
             End If
         Catch ex As Exception
 
