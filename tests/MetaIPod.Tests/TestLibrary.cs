@@ -116,6 +116,11 @@ namespace metaIPod.Tests
 
         public void Dispose()
         {
+            // Windows a failed test left open would disturb the next tests.
+            foreach (Form form in Application.OpenForms.Cast<Form>().ToList())
+            {
+                form.Close();
+            }
             try { Directory.Delete(Folder, true); } catch (IOException) { }
         }
     }
