@@ -131,20 +131,21 @@ namespace metaIPod
                         {
                             try
                             {
+                                string target = Conversions.ToString(this.GetArtworkTargetDirectory(ref track.itTrackData));
                                 try
                                 {
                                     // Move is tried first. Copy is the fallback, for example when
                                     // the move crosses volumes. If both fail, the inner catch
                                     // swallows the error and the temp path is still used below.
-                                    File.Move(track.tempArtworkLocation, Conversions.ToString(this.GetArtworkTargetDirectory(ref track.itTrackData)));
+                                    File.Move(track.tempArtworkLocation, target);
                                 }
                                 catch (Exception exception1)
                                 {
                                     ProjectData.SetProjectError(exception1);
-                                    File.Copy(track.tempArtworkLocation, Conversions.ToString(this.GetArtworkTargetDirectory(ref track.itTrackData)));
+                                    File.Copy(track.tempArtworkLocation, target);
                                     ProjectData.ClearProjectError();
                                 }
-                                track.tempArtworkLocation = Conversions.ToString(this.GetArtworkTargetDirectory(ref track.itTrackData));
+                                track.tempArtworkLocation = target;
                             }
                             catch (Exception exception2)
                             {
@@ -724,7 +725,9 @@ namespace metaIPod
                             try
                             {
                                 string path = Conversions.ToString(this.GetArtworkTargetDirectory(ref other.itTrackData));
-                                ITArtworkDisplayMethods.displayITalbumArt(ref other.itTrackData).Save(path);
+                                System.IO.Directory.CreateDirectory(GlobalVars.targetArtworkDirectory);
+                                Image art = ITArtworkDisplayMethods.displayITalbumArt(ref other.itTrackData);
+                                using (FileStream file = System.IO.File.Create(path)) art.Save(file, art.RawFormat);
                                 track.tempArtworkLocation = path;
                             }
                             catch (Exception exception1)
