@@ -1,0 +1,114 @@
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using System.Xml.Linq;
+using Xunit;
+
+namespace metaIPod.Tests
+{
+    public class ITunesFixNoLocationAndLostTests
+    {
+        static XElement[] LibraryTracks(TestLibrary lib)
+        {
+            return XElement.Load(lib.LibraryFile).Elements("track").ToArray();
+        }
+
+        static string[] Column(ListView list, int column)
+        {
+            return list.Items.Cast<ListViewItem>().Select(i => i.SubItems[column].Text).ToArray();
+        }
+
+        static Control[] AllControls(Control parent)
+        {
+            return parent.Controls.Cast<Control>().SelectMany(c => new[] { c }.Concat(AllControls(c))).ToArray();
+        }
+
+        /// <summary>Picks the file in the next open-file dialog as the user does: types its path and clicks Open.</summary>
+        static void WhenAskedPick(OpenFileDialog dialog, string path)
+        {
+            TestLibrary.WhenShown<Form>(f =>
+            {
+                AllControls(f).OfType<ComboBox>().Single(c => c.Text == dialog.FileName).Text = path;
+                AllControls(f).OfType<Button>().Single(b => b.Text == "Open").PerformClick();
+            });
+        }
+
+        [Fact]
+        public void NoLocationOkReAddsAnAutoFoundTrackWithItsPlayCountAndDeletesTheOneQueuedAfterAResetByHand()
+        {
+            using (var lib = new TestLibrary())
+            {
+                string moved = lib.Song("music/Moved/gone.wav", "Gone", "Band", "First");
+                string wrong = lib.Song("elsewhere/wrong.wav", "Wrong", "Band", "First");
+                string old = Path.Combine(lib.Folder, "music/Old/gone.wav");
+                lib.Write("<track id='1' name='Gone' artist='Band' album='First' genre='Rock' rating='80' playedCount='7' location='" + old + "'/>" +
+                          "<track id='2' name='Dead' artist='Band' location='" + Path.Combine(lib.Folder, "dead.wav") + "'/>");
+                MainWindow window = lib.Start();
+                lib.Analyze(window);
+                Assert.Equal("2", window.Label13.Text);
+
+                TestLibrary.WhenShown<DLG_FixNoLocationTracks>(d =>
+                {
+                    Assert.Equal(new[] { "?", "?" }, Column(d.ListView1, 6));
+                    d.btn_autoFindTracks.PerformClick();
+                    Assert.Equal(new[] { moved, "?" }, Column(d.ListView1, 6));
+                    // A location set by hand shows in the list; reset takes it away again.
+                    d.ListView1.Items[1].Selected = true;
+                    WhenAskedPick(d.ofd_manuallyFindTrack, wrong);
+                    d.ManuallyFindLocationToolStripMenuItem.PerformClick();
+                    Assert.Equal(new[] { moved, wrong }, Column(d.ListView1, 6));
+                    d.ListView1.Items[1].Selected = true;
+                    d.ResetLocationToolStripMenuItem.PerformClick();
+                    Assert.Equal(new[] { moved, "?" }, Column(d.ListView1, 6));
+                    d.btn_DeleteNoLocationTracks.PerformClick();
+                    Assert.Equal(new[] { "Gone" }, Column(d.ListView1, 0));
+                    d.OK_Button.PerformClick();
+                });
+                window.btn_FixNoLocationTracks.PerformClick();
+
+                XElement track = LibraryTracks(lib).Single();
+                Assert.Equal(moved, (string)track.Attribute("location"));
+                Assert.Equal(7, (int)track.Attribute("playedCount"));
+                Assert.Equal(80, (int)track.Attribute("rating"));
+                Assert.Equal("Rock", (string)track.Attribute("genre"));
+                // The deleted track is counted off; the count does not drop for a re-pointed one.
+                Assert.Equal("1", window.Label13.Text);
+                window.Close();
+            }
+        }
+
+        [Fact]
+        public void LostTracksImportsACheckedFileAndOkDeletesTheLikelyDuplicate()
+        {
+            using (var lib = new TestLibrary())
+            {
+                string held = lib.Song("music/held.wav", "Held", "Band", "First");
+                string copy = lib.Song("music/copy/held.wav", "Held", "Band", "First");
+                string lost = lib.Song("music/lost.wav", "Lost", "Band", "First");
+                string other = lib.Song("music/other.wav", "Other", "Band", "First");
+                lib.Write("<track id='1' name='Held' artist='Band' location='" + held + "'/>");
+                MainWindow window = lib.Start();
+                lib.Analyze(window);
+                Assert.Equal("3", window.Label18.Text);
+
+                TestLibrary.WhenShown<DLG_FixLostTracks>(d =>
+                {
+                    ListViewItem[] items = d.ListView1.Items.Cast<ListViewItem>().OrderBy(i => i.SubItems[2].Text).ToArray();
+                    Assert.Equal(new[] { 1, 0, 0 }, items.Select(i => i.ImageIndex));
+                    items[1].Checked = true;
+                    d.btn_ImportCheckTracks.PerformClick();
+                    d.btn_deleteDuplicateTracks.PerformClick();
+                    Assert.Equal(new[] { "Other" }, Column(d.ListView1, 0));
+                    d.OK_Button.PerformClick();
+                });
+                window.btn_FixLostTracks.PerformClick();
+
+                Assert.Equal(new[] { held, lost }, LibraryTracks(lib).Select(t => (string)t.Attribute("location")));
+                Assert.False(File.Exists(copy));
+                Assert.True(File.Exists(other));
+                Assert.Equal("1", window.Label18.Text);
+                window.Close();
+            }
+        }
+    }
+}
