@@ -1428,7 +1428,7 @@ namespace metaIPod
         {
             // These handlers are raised from worker threads, so they marshal back to the UI thread
             // before touching controls.
-            if (ListView1.InvokeRequired)
+            if (this.InvokeRequired)
             {
                 this.Invoke(new MethodInvoker(delegate_updateStatusBar));
             }
@@ -1462,7 +1462,7 @@ namespace metaIPod
 
         private void delegate_analysisComplete()
         {
-            if (ListView1.InvokeRequired)
+            if (this.InvokeRequired)
             {
                 this.Invoke(new MethodInvoker(delegate_analysisComplete));
             }
@@ -1505,7 +1505,7 @@ namespace metaIPod
 
         private void delegate_updateLablesFromEvent()
         {
-            if (ListView1.InvokeRequired)
+            if (this.InvokeRequired)
             {
                 this.Invoke(new MethodInvoker(delegate_updateLablesFromEvent));
             }
