@@ -19,6 +19,8 @@ namespace metaIPod
             picBox_Image.Image = image;
             if (image != null)
             {
+                // A copy: the details window disposes its image when it loads the next track.
+                picBox_Image.Image = new Bitmap(image);
                 this.ClientSize = image.Size;
             }
             this.Show();

@@ -95,7 +95,7 @@ namespace metaIPod
 
                     thisITtrack.Artwork[targetImageNo].SaveArtworkToFile(tempImagePath);
 
-                    System.Drawing.Image retDisplayArt = System.Drawing.Image.FromFile(tempImagePath);
+                    System.Drawing.Image retDisplayArt = System.Drawing.Image.FromStream(new System.IO.MemoryStream(System.IO.File.ReadAllBytes(tempImagePath)));
                     //get art from file
                     return retDisplayArt;
                 }
