@@ -18,21 +18,6 @@ namespace metaIPod.Tests
             return list.Items.Cast<ListViewItem>().Select(i => i.SubItems[column].Text).ToArray();
         }
 
-        static Control[] AllControls(Control parent)
-        {
-            return parent.Controls.Cast<Control>().SelectMany(c => new[] { c }.Concat(AllControls(c))).ToArray();
-        }
-
-        /// <summary>Picks the file in the next open-file dialog as the user does: types its path and clicks Open.</summary>
-        static void WhenAskedPick(OpenFileDialog dialog, string path)
-        {
-            TestLibrary.WhenShown<Form>(f =>
-            {
-                AllControls(f).OfType<ComboBox>().Single(c => c.Text == dialog.FileName).Text = path;
-                AllControls(f).OfType<Button>().Single(b => b.Text == "Open").PerformClick();
-            });
-        }
-
         [Fact]
         public void NoLocationOkReAddsAnAutoFoundTrackWithItsPlayCountAndDeletesTheOneQueuedAfterAResetByHand()
         {
@@ -54,7 +39,7 @@ namespace metaIPod.Tests
                     Assert.Equal(new[] { moved, "?" }, Column(d.ListView1, 6));
                     // A location set by hand shows in the list; reset takes it away again.
                     d.ListView1.Items[1].Selected = true;
-                    WhenAskedPick(d.ofd_manuallyFindTrack, wrong);
+                    TestLibrary.PickFile(d.ofd_manuallyFindTrack, wrong);
                     d.ManuallyFindLocationToolStripMenuItem.PerformClick();
                     Assert.Equal(new[] { moved, wrong }, Column(d.ListView1, 6));
                     d.ListView1.Items[1].Selected = true;

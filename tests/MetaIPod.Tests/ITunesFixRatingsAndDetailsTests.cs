@@ -110,30 +110,6 @@ namespace metaIPod.Tests
             }
         }
 
-        // Picks the file in Mono's file dialog as a person would: its name typed, then Open. The
-        // dialog shows an empty folder, as closing it while it makes thumbnails of the images in
-        // view can deadlock Mono; until it shows, the last modal form may be the details window.
-        static void PickInTheFileDialog(OpenFileDialog dialog, string file)
-        {
-            dialog.InitialDirectory = Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(file), "empty")).FullName;
-            TestLibrary.WhenShown<Form>(f =>
-            {
-                Button open = f.Controls.OfType<Button>().FirstOrDefault(b => b.Text == "Open");
-                if (open == null)
-                {
-                    PickInTheFileDialog(dialog, file);
-                    return;
-                }
-                Controls(f).OfType<ComboBox>().First(c => c.Text == dialog.FileName).Text = file;
-                open.PerformClick();
-            });
-        }
-
-        static IEnumerable<Control> Controls(Control parent)
-        {
-            return parent.Controls.Cast<Control>().SelectMany(c => new[] { c }.Concat(Controls(c)));
-        }
-
         [Fact]
         public void NewArtFromAFileLandsInTheLibraryAndEnlargeShowsIt()
         {
@@ -143,7 +119,7 @@ namespace metaIPod.Tests
                 InDetailsOfAMismatchedTrack(lib, true, v =>
                 {
                     Assert.Equal(new Size(4, 3), v.picBox_AlbumArt.Image.Size);
-                    PickInTheFileDialog(v.ofd_SelectNewAlbumArt, newArt);
+                    TestLibrary.PickFile(v.ofd_SelectNewAlbumArt, newArt);
                     Invoke(v.lbl_selectNewAlbumArt, "OnClick");
                     Invoke(v.lbl_EnlargeArt, "OnClick");
                     DLG_ViewImage enlarged = My.MyProject.Forms.DLG_ViewImage;

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Threading;
@@ -100,6 +101,33 @@ namespace metaIPod.Tests
                 }
             };
             timer.Start();
+        }
+
+        /// <summary>
+        /// Picks the file in the next open-file dialog as a person would: its name typed, then Open.
+        /// The dialog shows an empty folder, as closing it while it makes thumbnails of the images
+        /// in view (or opening it on a folder that is gone) can hang Mono; until it shows, the last
+        /// modal form may still be the one that opens it.
+        /// </summary>
+        public static void PickFile(OpenFileDialog dialog, string file)
+        {
+            dialog.InitialDirectory = Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(file), "empty")).FullName;
+            WhenShown<Form>(f =>
+            {
+                Button open = f.Controls.OfType<Button>().FirstOrDefault(b => b.Text == "Open");
+                if (open == null)
+                {
+                    PickFile(dialog, file);
+                    return;
+                }
+                AllControls(f).OfType<ComboBox>().First(c => c.Text == dialog.FileName).Text = file;
+                open.PerformClick();
+            });
+        }
+
+        static IEnumerable<Control> AllControls(Control parent)
+        {
+            return parent.Controls.Cast<Control>().SelectMany(c => new[] { c }.Concat(AllControls(c)));
         }
 
         /// <summary>Pumps the message loop until the condition holds (or fails after 20 seconds).</summary>
