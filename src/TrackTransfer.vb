@@ -63,7 +63,7 @@ Public Class TrackTransfer
             If thisPod.isIPhone = False Then
                 IO.File.Copy(getTrackSourcePath(trackLocation, thisPod), targetFilePath, True)
             Else 'handle copying from iPhone
-                IPhoneInterface.copyFromPhone(trackLocation, targetFilePath)
+                IPhoneInterface.copyFromPhone(trackLocation.Replace(":", "/"), targetFilePath)
             End If
             thisPodTrack.PCLocation = targetFilePath
         Catch ex As Exception
