@@ -973,7 +973,9 @@ namespace metaIPod
 
         private void startPhoneSearch()
         {
-            if (this.InvokeRequired)
+            // The phone can be found while the window is still loading, when (under Mono) only
+            // its controls already know they belong to the UI thread.
+            if (lv_connectedIPods.InvokeRequired)
             {
                 this.Invoke(new MethodInvoker(startPhoneSearch));
             }

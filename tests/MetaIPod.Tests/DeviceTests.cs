@@ -1,3 +1,4 @@
+using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using Xunit;
@@ -65,6 +66,27 @@ namespace metaIPod.Tests
                 window.ComboBox2.SelectedIndex = 2;
                 Assert.Equal(new[] { "Played", "Rated", "Only Here", "Same" }, window.ListView1.Items.Cast<ListViewItem>().Select(i => i.Text));
                 Assert.Equal("3", window.ListView1.Items[1].SubItems[3].Text);
+                window.Close();
+            }
+        }
+    
+        [Fact]
+        public void APhoneIsListedWhileConnectedAndRemovedWhenDisconnected()
+        {
+            using (var lib = new TestLibrary())
+            using (var phone = new VbTests.TestPhone())
+            {
+                lib.Write("");
+                phone.WriteITunesDB(new VbTests.PodDBWriter.Track[0], new[] { new VbTests.PodDBWriter.Playlist("Dev's iPhone", true) });
+                phone.Plug();
+                MainWindow window = lib.Start();
+
+                TestLibrary.WaitFor(() => window.lv_connectedIPods.Items.Count == 3);
+                Assert.Equal("Dev's iPhone", window.lv_connectedIPods.Items[2].Text);
+                Assert.Equal(2, window.lv_connectedIPods.Items[2].ImageIndex);
+                Directory.Delete(phone.Root, true);
+                TestLibrary.WaitFor(() => window.lv_connectedIPods.Items.Count == 2);
+                Assert.Empty(GlobalVars.iPodList);
                 window.Close();
             }
         }
