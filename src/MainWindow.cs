@@ -977,7 +977,7 @@ namespace metaIPod
             // its controls already know they belong to the UI thread.
             if (lv_connectedIPods.InvokeRequired)
             {
-                this.Invoke(new MethodInvoker(startPhoneSearch));
+                lv_connectedIPods.Invoke(new MethodInvoker(startPhoneSearch));
             }
             else
             {

@@ -37,12 +37,6 @@ namespace metaIPod.Tests
             return form.Controls.Find(name, true).Single();
         }
 
-        static IITFileOrCDTrack[] LibraryTracks()
-        {
-            var app = new iTunesAppClass();
-            return Enumerable.Range(1, app.LibraryPlaylist.Tracks.Count).Select(i => (IITFileOrCDTrack)app.LibraryPlaylist.Tracks[i]).ToArray();
-        }
-
         [Fact]
         public void ImportingCheckedDeviceTracksCopiesTheirFilesUnderTheMusicFolderAndAddsThemWithTheDeviceData()
         {
@@ -70,7 +64,7 @@ namespace metaIPod.Tests
                     });
                     window.btn_FixOnlyOnIPodTracks.PerformClick();
 
-                    IITFileOrCDTrack[] added = LibraryTracks().Skip(1).ToArray();
+                    IITFileOrCDTrack[] added = TestLibrary.Tracks().Skip(1).ToArray();
                     Assert.Equal(new[] { "One Band First 80 5 3", "Two Band First 40 2 12" },
                                  added.Select(t => string.Join(" ", t.Name, t.Artist, t.Album, t.Rating, t.PlayedCount, t.TrackNumber)));
                     string album = Path.Combine(lib.Folder, "iTunes Music", "Band", "First");
@@ -108,7 +102,7 @@ namespace metaIPod.Tests
                     });
                     window.btn_FixOnlyOnIPodTracks.PerformClick();
 
-                    Assert.Equal(new[] { "One" }, LibraryTracks().Select(t => t.Name));
+                    Assert.Equal(new[] { "One" }, TestLibrary.Tracks().Select(t => t.Name));
                     window.Close();
                 }
             }
@@ -172,7 +166,7 @@ namespace metaIPod.Tests
                     IITTrackCollection roadTracks = app.LibrarySource.Playlists[2].Tracks;
                     Assert.Equal(new[] { "Three", "One" }, Enumerable.Range(1, roadTracks.Count).Select(i => roadTracks[i].Name));
                     // Only the playlist's tracks were copied (a location is null when its file is missing).
-                    Assert.Equal(new[] { "Three", "One" }, LibraryTracks().Where(t => t.Location != null).Select(t => t.Name));
+                    Assert.Equal(new[] { "Three", "One" }, TestLibrary.Tracks().Where(t => t.Location != null).Select(t => t.Name));
                     window.Close();
                 }
             }
@@ -199,7 +193,7 @@ namespace metaIPod.Tests
                     });
                     window.btn_FixBetterMetaTags.PerformClick();
 
-                    Assert.Equal(new[] { "Played 20 5", "Rated 60 0" }, LibraryTracks().Select(t => string.Join(" ", t.Name, t.Rating, t.PlayedCount)));
+                    Assert.Equal(new[] { "Played 20 5", "Rated 60 0" }, TestLibrary.Tracks().Select(t => string.Join(" ", t.Name, t.Rating, t.PlayedCount)));
                     Assert.Equal("0", window.Label23.Text);
                     window.Close();
                 }

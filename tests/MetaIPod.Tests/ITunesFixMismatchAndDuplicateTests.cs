@@ -13,12 +13,6 @@ namespace metaIPod.Tests
                    "' location='" + location + "'/>";
         }
 
-        static string[] LibraryLocations()
-        {
-            var app = new iTunesLib.iTunesAppClass();
-            return Enumerable.Range(1, app.LibraryPlaylist.Tracks.Count).Select(i => ((iTunesLib.IITFileOrCDTrack)app.LibraryPlaylist.Tracks[i]).Location).ToArray();
-        }
-
         [Fact]
         public void ApplyingTheITunesSideWritesTheITunesNameIntoTheFileTag()
         {
@@ -65,7 +59,7 @@ namespace metaIPod.Tests
                 });
                 window.btn_FixDuplicateTracks.PerformClick();
 
-                Assert.Equal(new[] { kept }, LibraryLocations());
+                Assert.Equal(new[] { kept }, TestLibrary.Tracks().Select(t => t.Location));
                 Assert.False(File.Exists(lesser));
                 Assert.Equal("0", window.Label17.Text);
                 window.Close();

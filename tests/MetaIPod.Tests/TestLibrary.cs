@@ -43,6 +43,13 @@ namespace metaIPod.Tests
             File.WriteAllText(LibraryFile, "<library>" + elements + "</library>");
         }
 
+        /// <summary>The tracks of the library file as it is now.</summary>
+        public static iTunesLib.IITFileOrCDTrack[] Tracks()
+        {
+            var app = new iTunesLib.iTunesAppClass();
+            return Enumerable.Range(1, app.LibraryPlaylist.Tracks.Count).Select(i => (iTunesLib.IITFileOrCDTrack)app.LibraryPlaylist.Tracks[i]).ToArray();
+        }
+
         /// <summary>Writes a short WAV file with the given tags under the test folder and returns its path.</summary>
         public string Song(string relativePath, string title, string artist, string album)
         {
