@@ -1680,7 +1680,7 @@ namespace metaIPod
                 }
                 GlobalVars.trackDataSources.Add(cTDS);
             }
-            ComboBox2.DataSource = GlobalVars.trackDataSources.ToArray();
+            ComboBox2.DataSource = GlobalVars.trackDataSources.ToArray(typeof(TrackDataSource));
             ComboBox2.DisplayMember = "getName";
         }
 

@@ -101,7 +101,7 @@ namespace metaIPod.Tests
                 window.btn_AddFolder.PerformClick();
 
                 Assert.Equal(new[] { "iTunes Music Library", "My Music Folder", "Extra" }, Sources(window));
-                Assert.Equal(3, window.ComboBox2.Items.Count);
+                Assert.Equal("Extra", window.ComboBox2.GetItemText(window.ComboBox2.Items[2]));
 
                 window.lv_connectedIPods.Items[0].Selected = true;
                 window.RemoveFolderSourceToolStripMenuItem.PerformClick();
