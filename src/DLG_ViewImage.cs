@@ -16,11 +16,10 @@ namespace metaIPod
 
         public void ShowWithImage(Image image)
         {
-            picBox_Image.Image = image;
+            // A copy: the details window disposes its image when it loads the next track.
+            picBox_Image.Image = image == null ? null : new Bitmap(image);
             if (image != null)
             {
-                // A copy: the details window disposes its image when it loads the next track.
-                picBox_Image.Image = new Bitmap(image);
                 this.ClientSize = image.Size;
             }
             this.Show();
