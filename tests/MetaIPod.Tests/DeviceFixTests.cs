@@ -1,7 +1,6 @@
 using System;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using iTunesLib;
 using Xunit;
@@ -121,7 +120,7 @@ namespace metaIPod.Tests
                     TestLibrary.WhenShown<DLG_FixOnlyOnIPodTracks>(d =>
                     {
                         d.ListView1.Items[0].Selected = true;
-                        typeof(ListView).GetMethod("OnItemActivate", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(d.ListView1, new object[] { EventArgs.Empty });
+                        TestLibrary.Raise(d.ListView1, "OnItemActivate");
                         Form details = Application.OpenForms.OfType<DLG_ViewPodTrackDetails>().Single();
                         Assert.Equal(new[] { "One", "Band", "First", "4", "5", "No Artwork" },
                                      new[] { "Label5", "Label6", "Label7", "Label9", "Label11", "lbl_AlbumArt" }.Select(n => Find(details, n).Text));

@@ -61,7 +61,7 @@ namespace metaIPod.Tests
         {
             string song = lib.Song("song.wav", "Old Name", "Band", "First");
             if (withArt)
-                Image(lib.LibraryFile + ".artwork/1.png", 4, 3, ImageFormat.Png);
+                TestLibrary.Image(lib.LibraryFile + ".artwork/1.png", 4, 3, ImageFormat.Png);
             lib.Write("<track id='1' name='New Name' artist='Band' album='First' rating='40' location='" + song + "'" + (withArt ? " artwork='1.png'" : "") + "/>");
             MainWindow window = lib.Start();
             lib.Analyze(window);
@@ -69,23 +69,10 @@ namespace metaIPod.Tests
             {
                 TestLibrary.WhenShown<DLG_ViewTrackDetails>(v => { act(v); d.Close(); });
                 d.ListView1.Items[0].Selected = true;
-                Invoke(d.ListView1, "OnItemActivate");
+                TestLibrary.Raise(d.ListView1, "OnItemActivate");
             });
             window.btn_FixMismatchMetadata.PerformClick();
             window.Close();
-        }
-
-        static string Image(string path, int width, int height, ImageFormat format)
-        {
-            Directory.CreateDirectory(Path.GetDirectoryName(path));
-            using (var bmp = new Bitmap(width, height))
-                bmp.Save(path, format);
-            return path;
-        }
-
-        static void Invoke(Control control, string onEvent)
-        {
-            control.GetType().GetMethod(onEvent, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(control, new object[] { EventArgs.Empty });
         }
 
         [Fact]
@@ -115,13 +102,13 @@ namespace metaIPod.Tests
         {
             using (var lib = new TestLibrary())
             {
-                string newArt = Image(Path.Combine(lib.Folder, "new.jpg"), 5, 6, ImageFormat.Jpeg);
+                string newArt = TestLibrary.Image(Path.Combine(lib.Folder, "new.jpg"), 5, 6, ImageFormat.Jpeg);
                 InDetailsOfAMismatchedTrack(lib, true, v =>
                 {
                     Assert.Equal(new Size(4, 3), v.picBox_AlbumArt.Image.Size);
                     TestLibrary.PickFile(v.ofd_SelectNewAlbumArt, newArt);
-                    Invoke(v.lbl_selectNewAlbumArt, "OnClick");
-                    Invoke(v.lbl_EnlargeArt, "OnClick");
+                    TestLibrary.Raise(v.lbl_selectNewAlbumArt, "OnClick");
+                    TestLibrary.Raise(v.lbl_EnlargeArt, "OnClick");
                     DLG_ViewImage enlarged = My.MyProject.Forms.DLG_ViewImage;
                     Assert.True(enlarged.Visible);
                     Assert.Equal(new Size(5, 6), enlarged.picBox_Image.Image.Size);

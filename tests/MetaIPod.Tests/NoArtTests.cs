@@ -3,7 +3,6 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using System.Xml.Linq;
 using Xunit;
@@ -25,15 +24,6 @@ namespace metaIPod.Tests
             return window;
         }
 
-        /// <summary>Writes a small PNG image at the path (through a FileStream, as GDI+ takes no backslashes).</summary>
-        static string MakeImage(string path)
-        {
-            using (var bitmap = new Bitmap(4, 4))
-            using (FileStream file = File.Create(path))
-                bitmap.Save(file, ImageFormat.Png);
-            return path;
-        }
-
         /// <summary>The artwork attribute of each track in the library file, in id order.</summary>
         static string[] Artwork(TestLibrary lib)
         {
@@ -49,7 +39,7 @@ namespace metaIPod.Tests
                 f.ImagePath = image;
                 ((Button)f.AcceptButton).PerformClick();
             });
-            typeof(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(dialog.ListView1, new object[] { EventArgs.Empty });
+            TestLibrary.Raise(dialog.ListView1, "OnDoubleClick");
         }
 
         [Fact]
@@ -58,7 +48,7 @@ namespace metaIPod.Tests
             using (var lib = new TestLibrary())
             {
                 MainWindow window = StartOnAlbum(lib, null);
-                string picked = MakeImage(Path.Combine(lib.Folder, "cover.png"));
+                string picked = TestLibrary.Image(Path.Combine(lib.Folder, "cover.png"), 4, 4, ImageFormat.Png);
                 TestLibrary.WhenShown<DLG_FixNoArtTracks>(d =>
                 {
                     PickArt(d, picked);
@@ -84,7 +74,7 @@ namespace metaIPod.Tests
             using (var lib = new TestLibrary())
             {
                 MainWindow window = StartOnAlbum(lib, null);
-                string picked = MakeImage(Path.Combine(lib.Folder, "cover.png"));
+                string picked = TestLibrary.Image(Path.Combine(lib.Folder, "cover.png"), 4, 4, ImageFormat.Png);
                 TestLibrary.WhenShown<DLG_FixNoArtTracks>(d =>
                 {
                     PickArt(d, picked);
@@ -106,7 +96,7 @@ namespace metaIPod.Tests
                 string folder = GlobalVars.targetArtworkDirectory;
                 if (Directory.Exists(folder))
                     Directory.Delete(folder, true);
-                MainWindow window = StartOnAlbum(lib, MakeImage(Path.Combine(lib.Folder, "cover.png")));
+                MainWindow window = StartOnAlbum(lib, TestLibrary.Image(Path.Combine(lib.Folder, "cover.png"), 4, 4, ImageFormat.Png));
                 TestLibrary.WhenShown<DLG_FixNoArtTracks>(d =>
                 {
                     d.btn_AutoSpreadArt.PerformClick();
@@ -130,7 +120,7 @@ namespace metaIPod.Tests
                 Directory.CreateDirectory(GlobalVars.targetArtworkDirectory);
                 // Pending art where the iPod scan leaves it.
                 Directory.CreateDirectory(GlobalVars.tempFileFolderLocation + "iPodImages");
-                string scanned = MakeImage(GlobalVars.tempFileFolderLocation + @"iPodImages\0.jpg");
+                string scanned = TestLibrary.Image(GlobalVars.tempFileFolderLocation + @"iPodImages\0.jpg", 4, 4, ImageFormat.Png);
                 GlobalVars.iTunesLibraryTracks[0].tempArtworkLocation = scanned;
                 TestLibrary.WhenShown<DLG_FixNoArtTracks>(d => d.OK_Button.PerformClick());
                 window.btn_FixTracksWithoutArt.PerformClick();

@@ -1,7 +1,10 @@
 using System;
 using System.Collections.Generic;
+using System.Drawing;
+using System.Drawing.Imaging;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using System.Windows.Forms;
 using Xunit;
@@ -135,6 +138,22 @@ namespace metaIPod.Tests
         static IEnumerable<Control> AllControls(Control parent)
         {
             return parent.Controls.Cast<Control>().SelectMany(c => new[] { c }.Concat(AllControls(c)));
+        }
+
+        /// <summary>Writes a small image of the given size and format (through a FileStream, as GDI+ takes no backslashes).</summary>
+        public static string Image(string path, int width, int height, ImageFormat format)
+        {
+            Directory.CreateDirectory(Path.GetDirectoryName(path));
+            using (var bitmap = new Bitmap(width, height))
+            using (FileStream file = File.Create(path))
+                bitmap.Save(file, format);
+            return path;
+        }
+
+        /// <summary>Raises a control's event as a user's action does, through its protected On method (e.g. "OnDoubleClick").</summary>
+        public static void Raise(Control control, string onEvent)
+        {
+            control.GetType().GetMethod(onEvent, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(control, new object[] { EventArgs.Empty });
         }
 
         /// <summary>Pumps the message loop until the condition holds (or fails after 20 seconds).</summary>
