@@ -267,7 +267,7 @@ namespace metaIPod
 
                         // The file is recreated with FileMode.Create, so it is truncated and all
                         // bytes, changed or not, are written back.
-                        FileStream newFile = new FileStream(thisPod.driveInfo.RootDirectory.ToString() + @"\iPod_Control\iTunes\iTunesPrefs", FileMode.Create, FileAccess.Write);
+                        FileStream newFile = new FileStream(thisPod.driveInfo.RootDirectory.ToString() + @"iPod_Control\iTunes\iTunesPrefs", FileMode.Create, FileAccess.Write);
                         BinaryWriter newStream = new BinaryWriter(newFile, System.Text.Encoding.UTF8);
 
                         int Loop1 = 0;

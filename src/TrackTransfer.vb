@@ -50,7 +50,7 @@ Public Class TrackTransfer
     End Function
 
     Private Shared Function getTrackSourcePath(ByRef thisTrackLocation As String, ByRef thisPod As metaIPod.PodObject) As String
-        Return thisPod.driveInfo.RootDirectory.ToString & thisTrackLocation.Replace(":", "\")
+        Return thisPod.driveInfo.RootDirectory.ToString & thisTrackLocation.Replace(":", "\").Substring(1)
     End Function
 
     Public Shared Function transferTrack(ByRef thisPodTrack As PodTrack, ByRef thisPod As PodObject) As Boolean

@@ -90,5 +90,28 @@ namespace metaIPod.Tests
                 window.Close();
             }
         }
+
+        [Fact]
+        public void DiskModeHijackingSetsByte31OfTheIPodsPrefsAndKeepsTheOtherBytes()
+        {
+            byte[] prefs = Enumerable.Range(100, 64).Select(b => (byte)b).ToArray();
+            prefs[31] = 0;
+            try
+            {
+                Directory.CreateDirectory("/iPod_Control/iTunes");
+                File.WriteAllBytes("/iPod_Control/iTunes/iTunesPrefs", prefs);
+                var pod = new PodObject();
+                pod.driveInfo = new DriveInfo("/");
+
+                new PodFinder().setDiskUse_Enabled(ref pod);
+
+                prefs[31] = 1;
+                Assert.Equal(prefs, File.ReadAllBytes("/iPod_Control/iTunes/iTunesPrefs"));
+            }
+            finally
+            {
+                Directory.Delete("/iPod_Control", true);
+            }
+        }
     }
 }

@@ -43,4 +43,30 @@ Public Class TransferTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ATrackFromAnIPodOnTheRootDriveIsCopiedUnderTheMusicFolderAndAddedWithTheDeviceData()
+        Using library As New TestLibrary
+            Try
+                PodDBWriter.Write("/iPod_Control/iTunes/iTunesDB", {New PodDBWriter.Track With {.Id = 1, .Name = "Pod Only", .Artist = "Band", .Album = "First", .TrackNumber = 1,
+                                                                                                .Rating = 80, .PlayCount = 5, .Location = ":iPod_Control:Music:F00:PODA.mp3"}},
+                                  {New PodDBWriter.Playlist("Test iPod", True, 1)})
+                Directory.CreateDirectory("/iPod_Control/Music/F00")
+                File.WriteAllText("/iPod_Control/Music/F00/PODA.mp3", "")
+                library.Write("")
+                Call New ITunesLibInterface().loadITLibTracks()
+                Dim pod As New PodObject With {.driveInfo = New DriveInfo("/")}
+                Call New PodDBParser().ScanIPod(pod)
+
+                Assert.True(TrackTransfer.transferTrack(pod.podDatabase.trackData(0), pod))
+
+                Dim target = Path.Combine(library.Folder, "iTunes Music", "Band", "First", "01 Pod Only.mp3")
+                Assert.True(File.Exists(target))
+                Dim added = CType(New iTunesLib.iTunesAppClass().LibraryPlaylist.Tracks(1), iTunesLib.IITFileOrCDTrack)
+                Assert.Equal({target, "80", "5"}, {added.Location, added.Rating.ToString(), added.PlayedCount.ToString()})
+            Finally
+                Directory.Delete("/iPod_Control", True)
+            End Try
+        End Using
+    End Sub
+
 End Class
