@@ -84,11 +84,11 @@ namespace metaIPod
                     itLibTrack temp = GlobalVars.iTunesLibraryTracks[x];
                     iTunesLib.IITTrack oldTrack = GlobalVars.iTunesLibraryTracks[x].itTrackData;
                     iTunesLib.IITTrack renamedTrack = renameTrackToExistingLocation(ref oldTrack, GlobalVars.iTunesLibraryTracks[x].noLocationDLGlocation);
-                    // The cast of a null renamedTrack yields null, so temp.itTrackData becomes
-                    // null when the titles did not match, yet b_hasLocation is still set true.
+                    // A null renamedTrack means the titles did not match: the track keeps its
+                    // old entry and stays without a location.
                     GlobalVars.iTunesLibraryTracks[x].itTrackData = (iTunesLib.IITFileOrCDTrack)oldTrack;
-                    temp.itTrackData = (iTunesLib.IITFileOrCDTrack)renamedTrack;
-                    GlobalVars.iTunesLibraryTracks[x].b_hasLocation = true;
+                    temp.itTrackData = (iTunesLib.IITFileOrCDTrack)(renamedTrack ?? oldTrack);
+                    GlobalVars.iTunesLibraryTracks[x].b_hasLocation = renamedTrack != null;
                 }
             }
         }
@@ -123,8 +123,7 @@ namespace metaIPod
 			    itLibTrack t = (itLibTrack) autoFoundTracks[x];
 			    iTunesLib.IITTrack tt = t.itTrackData;
 			    tt.Delete();
-                // Decremented once per queued entry, including entries added twice to
-                // autoFoundTracks, since that list may hold duplicates.
+                // Decremented once per queued entry; each track is queued only once.
                 noLocationTracksCount -= 1;
 			
 			    int z = 0;
@@ -195,7 +194,8 @@ namespace metaIPod
                     track.itArtist != null)
                 {
 
-                    if (GlobalVars.iTunesLibraryTracks[x].itTitle == track.itTitle &&
+                    if (GlobalVars.iTunesLibraryTracks[x].b_hasLocation &&
+                        GlobalVars.iTunesLibraryTracks[x].itTitle == track.itTitle &&
                         GlobalVars.iTunesLibraryTracks[x].itArtist == track.itArtist &&
                         GlobalVars.iTunesLibraryTracks[x].itAlbum == track.itAlbum)
                     {
@@ -218,7 +218,8 @@ namespace metaIPod
 				    track.itTitle != "" && 
 				    track.itArtist != null) { 
 
-                    if(GlobalVars.iTunesLibraryTracks[x].itTitle == track.itTitle &&
+                    if(GlobalVars.iTunesLibraryTracks[x].b_hasLocation &&
+                        GlobalVars.iTunesLibraryTracks[x].itTitle == track.itTitle &&
                         GlobalVars.iTunesLibraryTracks[x].itArtist == track.itArtist &&
 					    GlobalVars.iTunesLibraryTracks[x].itAlbum == track.itAlbum) {
                             return true;
@@ -329,9 +330,13 @@ namespace metaIPod
 			    ProgressBar1.Refresh();
                 
                 itLibTrack temp = GlobalVars.iTunesLibraryTracks[x];
+                if (temp.b_hasLocation)
+                {
+                    continue;
+                }
 
-                // Runs over every library track, including ones with a location, and overwrites
-                // any location chosen manually for them.
+                // Runs over every no-location track and overwrites any location chosen manually
+                // for them.
                 temp.noLocationDLGlocation = checkForMatch(ref temp);
                 
                 // A track flagged here as a duplicate keeps that flag; nothing below clears
@@ -465,9 +470,12 @@ namespace metaIPod
             {
 			    itLibTrack track = (itLibTrack) ListView1.SelectedItems[x].Tag;
    
-			    // Unlike the button handlers, this neither checks Contains nor rebuilds the list,
-			    // so the rows stay visible until the next buildList.
-			    autoFoundTracks.Add(track);
+			    // Unlike the button handlers, this does not rebuild the list, so the rows stay
+			    // visible until the next buildList.
+			    if (!autoFoundTracks.Contains(track))
+			    {
+			        autoFoundTracks.Add(track);
+			    }
             }           
         }
 
@@ -488,9 +496,7 @@ namespace metaIPod
         {
 		    int y=0;
 		    for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
-			    if (GlobalVars.iTunesLibraryTracks[x].b_hasDuplicate && GlobalVars.iTunesLibraryTracks[x].b_hasLocation == false) {
-				    // No Contains check here, so pressing this repeatedly queues the same track
-				    // more than once.
+			    if (GlobalVars.iTunesLibraryTracks[x].b_hasDuplicate && GlobalVars.iTunesLibraryTracks[x].b_hasLocation == false && !autoFoundTracks.Contains(GlobalVars.iTunesLibraryTracks[x])) {
 				    autoFoundTracks.Add(GlobalVars.iTunesLibraryTracks[x]);
 			    }
 		    }

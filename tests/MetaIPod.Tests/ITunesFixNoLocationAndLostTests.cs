@@ -13,6 +13,11 @@ namespace metaIPod.Tests
             return XElement.Load(lib.LibraryFile).Elements("track").ToArray();
         }
 
+        static string Track(string name, string location)
+        {
+            return "<track name='" + name + "' artist='Band' album='First' location='" + location + "'/>";
+        }
+
         static string[] Column(ListView list, int column)
         {
             return list.Items.Cast<ListViewItem>().Select(i => i.SubItems[column].Text).ToArray();
@@ -58,6 +63,55 @@ namespace metaIPod.Tests
                 Assert.Equal("Rock", (string)track.Attribute("genre"));
                 // The deleted track is counted off; the count does not drop for a re-pointed one.
                 Assert.Equal("1", window.Label13.Text);
+                window.Close();
+            }
+        }
+
+        /// <summary>
+        /// Auto-find leaves located tracks alone; only a no-location track with a located copy is a
+        /// duplicate; a track queued twice is deleted and counted once; a picked file of another
+        /// song leaves the track without a location.
+        /// </summary>
+        [Fact]
+        public void NoLocationOkTouchesOnlyTheTracksItShould()
+        {
+            using (var lib = new TestLibrary())
+            {
+                string held = lib.Song("music/held.wav", "Held", "Band", "First");
+                lib.Song("music/copy/held.wav", "Held", "Band", "First");
+                string twin = lib.Song("music/twin.wav", "Twin", "Band", "First");
+                string wrong = lib.Song("elsewhere/wrong.wav", "Wrong", "Band", "First");
+                string gone = Path.Combine(lib.Folder, "gone.wav");
+                lib.Write(Track("Held", held) + Track("Twin", twin) + Track("Twin", gone) + Track("Pair", gone) + Track("Pair", gone) + Track("Dead", gone));
+                MainWindow window = lib.Start();
+                lib.Analyze(window);
+                Assert.Equal("4", window.Label13.Text);
+
+                TestLibrary.WhenShown<DLG_FixNoLocationTracks>(d =>
+                {
+                    d.btn_autoFindTracks.PerformClick();
+                    d.btn_deleteTrackWithDuplicates.PerformClick();
+                    d.btn_deleteTrackWithDuplicates.PerformClick();
+                    Assert.Equal(new[] { "Pair", "Pair", "Dead" }, Column(d.ListView1, 0));
+                    d.ListView1.Items[0].Selected = true;
+                    d.DeleteTrackFromITunesToolStripMenuItem.PerformClick();
+                    d.DeleteTrackFromITunesToolStripMenuItem.PerformClick();
+                    d.ListView1.Items[0].Selected = false;
+                    d.ListView1.Items[2].Selected = true;
+                    TestLibrary.PickFile(d.ofd_manuallyFindTrack, wrong);
+                    d.ManuallyFindLocationToolStripMenuItem.PerformClick();
+                    d.OK_Button.PerformClick();
+                });
+                window.btn_FixNoLocationTracks.PerformClick();
+
+                Assert.Equal("2", window.Label13.Text);
+                Assert.Equal(held, (string)LibraryTracks(lib).First(t => (string)t.Attribute("name") == "Held").Attribute("location"));
+                TestLibrary.WhenShown<DLG_FixNoLocationTracks>(d =>
+                {
+                    Assert.Equal(new[] { "Pair", "Dead" }, Column(d.ListView1, 0));
+                    d.Cancel_Button.PerformClick();
+                });
+                window.btn_FixNoLocationTracks.PerformClick();
                 window.Close();
             }
         }
