@@ -414,8 +414,9 @@ namespace metaIPod
         }
         /// <summary>
         /// True only when both titles are non-empty and title, artist, album and the file extension
-        /// from the last dot onward are equal. The comparisons are case-sensitive. The result is a
-        /// boxed bool, which the caller converts back with Conversions.ToBoolean.
+        /// are equal; a track with no location has no extension. The comparisons are
+        /// case-sensitive. The result is a boxed bool, which the caller converts back with
+        /// Conversions.ToBoolean.
         /// </summary>
         private static object metaTagsMatch(ref itLibTrack i1t1, ref itLibTrack i1t2)
         {
@@ -426,7 +427,7 @@ namespace metaIPod
                 Operators.CompareString(i1t1.metaTitle, i1t2.metaTitle, false) == 0 &
                 Operators.CompareString(i1t1.metaArtist, i1t2.metaArtist, false) == 0 &
                 Operators.CompareString(i1t1.metaAlbum, i1t2.metaAlbum, false) == 0 &&
-                Operators.CompareString(i1t1.itTrackLocation.Remove(0, i1t1.itTrackLocation.LastIndexOf(".")),i1t2.itTrackLocation.Remove(0, i1t2.itTrackLocation.LastIndexOf(".")),false)==0)
+                Operators.CompareString(Path.GetExtension(i1t1.itTrackLocation), Path.GetExtension(i1t2.itTrackLocation), false)==0)
             {
                 return true;
             }
@@ -434,18 +435,18 @@ namespace metaIPod
         }
         /// <summary>
         /// True when the first track ranks below the second: it has no file and the second does.
-        /// Failing that, its rating is lower. Failing that, its play count is lower. The tests run
-        /// in that order and the first one that holds decides.
+        /// Failing that (both or neither have a file), its rating is lower. Failing that (equal
+        /// ratings), its play count is lower.
         /// </summary>
         private bool ifLesserTrack(ref itLibTrack i1t1, ref itLibTrack i1t2)
         {
-            if (i1t1.itTrackData.Location == null & i1t2.itTrackData.Location != null)
+            if ((i1t1.itTrackData.Location == null) != (i1t2.itTrackData.Location == null))
             {
-                return true;
+                return i1t1.itTrackData.Location == null;
             }
-            if (i1t1.itTrackData.Rating < i1t2.itTrackData.Rating)
+            if (i1t1.itTrackData.Rating != i1t2.itTrackData.Rating)
             {
-                return true;
+                return i1t1.itTrackData.Rating < i1t2.itTrackData.Rating;
             }
             else if (i1t1.itTrackData.PlayedCount < i1t2.itTrackData.PlayedCount)
             {

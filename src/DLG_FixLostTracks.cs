@@ -716,8 +716,12 @@ namespace metaIPod
                 var o = this.ListView1.CheckedItems[i];
                 // The same track can be queued more than once if it is checked again after a
                 // duplicate pass. deleteActualTracks then tries to delete it twice, and the second
-                // attempt's failure is swallowed.
-                tracksToDelete.Add(RuntimeHelpers.GetObjectValue(o.Tag));
+                // attempt's failure is swallowed. Imported rows (icon 2) stay checked but are not
+                // queued, as their files now belong to iTunes.
+                if (o.ImageIndex != 2)
+                {
+                    tracksToDelete.Add(RuntimeHelpers.GetObjectValue(o.Tag));
+                }
             }
             // The rebuild drops the queued rows and clears all check marks, because new items are
             // created unchecked.
@@ -760,8 +764,7 @@ namespace metaIPod
                 this.ListView1.Refresh();
                 
                 // Removing the track from globalFolderTracks means a later rebuild will no longer
-                // list it. Deleting an already imported row from the list has no effect here
-                // either.
+                // list it, and deleting checked rows skips it.
                 GlobalVars.globalFolderTracks.Remove(folderTrack);
             }
         }

@@ -68,12 +68,15 @@ namespace metaIPod.Tests
 
         /// <summary>
         /// The guess keeps one copy per set and checks the others: a copy with a file beats one whose file
-        /// has gone since the analysis, then the higher rating wins, then (equal ratings) more plays.
+        /// has gone since the analysis, whatever their plays; then the higher rating wins, whatever
+        /// the plays; then (equal ratings) more plays.
         /// </summary>
         [Theory]
         [InlineData(new[] { 40, 80, 60 }, new[] { 0, 0, 0 }, -1, 1)]
         [InlineData(new[] { 60, 60 }, new[] { 3, 7 }, -1, 1)]
         [InlineData(new[] { 80, 20 }, new[] { 0, 0 }, 0, 1)]
+        [InlineData(new[] { 80, 40 }, new[] { 1, 9 }, -1, 0)]
+        [InlineData(new[] { 60, 60 }, new[] { 1, 9 }, 1, 0)]
         public void TheGuessChecksEveryCopyButTheBestOne(int[] ratings, int[] plays, int gone, int best)
         {
             using (var lib = new TestLibrary())

@@ -136,6 +136,7 @@ namespace metaIPod.Tests
                     Assert.Equal(new[] { 1, 0, 0 }, items.Select(i => i.ImageIndex));
                     items[1].Checked = true;
                     d.btn_ImportCheckTracks.PerformClick();
+                    d.btn_deleteCheckedTracks.PerformClick();
                     d.btn_deleteDuplicateTracks.PerformClick();
                     Assert.Equal(new[] { "Other" }, Column(d.ListView1, 0));
                     d.OK_Button.PerformClick();
@@ -145,6 +146,7 @@ namespace metaIPod.Tests
                 Assert.Equal(new[] { held, lost }, LibraryTracks(lib).Select(t => (string)t.Attribute("location")));
                 Assert.False(File.Exists(copy));
                 Assert.True(File.Exists(other));
+                Assert.True(File.Exists(lost));
                 Assert.Equal("1", window.Label18.Text);
                 window.Close();
             }
