@@ -285,6 +285,9 @@ namespace metaIPod
 			// A new Thread is a foreground thread by default. The process stays alive until the
 			// copy finishes, even if the dialog closes.
 			System.Threading.Thread playlistTransferTH = new System.Threading.Thread(playlistTransferrer_start_copy);
+			// Disabled before the copy starts, so a second click cannot start a second copy over
+			// the same list; the last status update enables it again.
+			btn_CopyPlaylists.Enabled = arrayListOfChecks.Count == 0;
 
 			playlistTransferTH.Start();
 		}

@@ -10,7 +10,7 @@ namespace metaIPod
 	{
 		private IITFileOrCDTrack thisITtrack;
 
-		private void trySave()
+		private bool trySave()
 		{
 			try
 			{
@@ -18,9 +18,9 @@ namespace metaIPod
 				thisITtrack.Artist = tboxArtist.Text;
 				thisITtrack.Album = tboxAlbum.Text;
 				thisITtrack.Genre = tboxGenre.Text;
-				// The rating box holds 0–5 stars and iTunes stores 0–100, so 4 becomes 80; a
-				// non-numeric or fractional entry like "3.5" throws, which skips every later
-				// assignment and the whole file save.
+				// The rating box holds 0–5 stars and iTunes stores 0–100, so 4 becomes 80 and 3.5
+				// becomes 70; a non-numeric entry throws, which skips every later assignment and
+				// the whole file save.
 				thisITtrack.Rating = checked(int.Parse(tboxRating.Text) * 20);
 				thisITtrack.Comment = tboxComments.Text;
 
@@ -37,14 +37,20 @@ namespace metaIPod
 			}
 			catch (System.Exception ex)
 			{
+				MessageBox.Show(ex.Message, Text);
+				return false;
 			}
+			return true;
 		}
 
 		private void OK_Button_Click(System.Object sender, System.EventArgs e)
 		{
-			trySave();
+			// A failed save keeps the window open, after trySave has shown why.
+			if (!trySave())
+			{
+				return;
+			}
 
-			// Returns OK even when saving failed, since trySave swallows every error.
 			DialogResult = DialogResult.OK;
 			Close();
 		}
@@ -88,8 +94,7 @@ namespace metaIPod
 			tboxArtist.Text = thisTrackToDisplay.Artist;
 			tboxGenre.Text = thisTrackToDisplay.Genre;
 			tboxName.Text = thisTrackToDisplay.Name;
-			// Shows stars as Rating / 20, so 80 displays as 4; a rating of 50 displays as 2.5,
-			// which int.Parse later rejects.
+			// Shows stars as Rating / 20, so 80 displays as 4 and 50 as 2.5.
 			tboxRating.Text = Conversions.ToString(thisTrackToDisplay.Rating / 20.0);
 			tboxComments.Text = thisTrackToDisplay.Comment;
 		}

@@ -155,6 +155,7 @@ namespace metaIPod.Tests
                         ListViewItem road = d.ListView1.Items[1];
                         road.Checked = true;
                         d.btn_CopyPlaylists.PerformClick();
+                        d.btn_CopyPlaylists.PerformClick(); // a second click while it copies is ignored
                         TestLibrary.WaitFor(() => road.ImageIndex == 3); // copied
                         d.OK_Button.PerformClick();
                     });

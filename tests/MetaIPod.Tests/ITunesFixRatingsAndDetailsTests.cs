@@ -84,14 +84,19 @@ namespace metaIPod.Tests
                 {
                     Assert.Equal(new[] { "New Name", "Old Name", "2", "song.wav" }, new[] { v.tboxName.Text, v.tbx_Name.Text, v.tboxRating.Text, v.AxQTControl1.Text });
                     v.tboxName.Text = "iTunes Name";
-                    v.tboxRating.Text = "4";
+                    v.tboxRating.Text = "four";
                     v.tbx_Name.Text = "Tag Name";
                     v.tbx_Genre.Text = "Jazz";
+                    // A failed save says why and keeps the window open.
+                    TestLibrary.WhenShown<Form>(m => m.Close());
+                    v.OK_Button.PerformClick();
+                    Assert.True(v.Visible);
+                    v.tboxRating.Text = "4.5";
                     v.OK_Button.PerformClick();
                 });
 
                 XElement track = XDocument.Load(lib.LibraryFile).Root.Element("track");
-                Assert.Equal(new[] { "iTunes Name", "80" }, new[] { (string)track.Attribute("name"), (string)track.Attribute("rating") });
+                Assert.Equal(new[] { "iTunes Name", "90" }, new[] { (string)track.Attribute("name"), (string)track.Attribute("rating") });
                 using (TagLib.File file = TagLib.File.Create(Path.Combine(lib.Folder, "song.wav")))
                     Assert.Equal(new[] { "Tag Name", "Band", "Jazz" }, new[] { file.Tag.Title, file.Tag.FirstPerformer, file.Tag.FirstGenre });
             }
