@@ -48,7 +48,7 @@ Public Class ArtworkDBParser
         Dim numOfImages As Integer
         numOfImages = CInt(photoDB_ByteStream.ReadUInt32)
         photoDB_ByteStream.ReadBytes(lengthOfHeader - 12)
-        ReDim podImageInfo(numOfImages)
+        ReDim podImageInfo(numOfImages - 1)
         For indexA As Integer = 1 To numOfImages
             tempPodImageData = New PodArtwork
             readMHII()
@@ -178,7 +178,7 @@ Public Class ArtworkDBParser
         lengthOfHeader = CInt(photoDB_ByteStream.ReadUInt32)
         Dim numOfImages As Integer
         numOfImages = CInt(photoDB_ByteStream.ReadUInt32)
-        ReDim thisPod.podArtworkAlbums(numOfImages)
+        ReDim thisPod.podArtworkAlbums(numOfImages - 1)
         photoDB_ByteStream.ReadBytes(lengthOfHeader - 12)
         For indexA As Integer = 0 To numOfImages - 1
             tempAlbumInfo = New PodImageAlbum
@@ -199,7 +199,7 @@ Public Class ArtworkDBParser
         totalLength = CInt(photoDB_ByteStream.ReadUInt32)
         numOfAlbums = CInt(photoDB_ByteStream.ReadUInt32)
         numOfImages = CInt(photoDB_ByteStream.ReadUInt32)
-        ReDim tempAlbumInfo.trackIDs(numOfImages)
+        ReDim tempAlbumInfo.trackIDs(numOfImages - 1)
         tempAlbumInfo.albumName = "(" & numOfImages & " Images)"
         unknownA = CInt(photoDB_ByteStream.ReadUInt32)
         Dim unknownC As Integer

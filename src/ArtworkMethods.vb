@@ -53,7 +53,7 @@ Public Class ArtworkMethods
         Try
             Dim hasArtwork As Boolean = False
             Dim bestArt As PodArtwork
-            For indexA As Integer = 0 To thisPod.podArtwork.Length - 2
+            For indexA As Integer = 0 To thisPod.podArtwork.Length - 1
                 bestArt = thisPod.podArtwork(indexA)
                 If bestArt.songID = thisPodTrack.songID Then
                     hasArtwork = True

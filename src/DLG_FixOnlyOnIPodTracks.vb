@@ -34,8 +34,7 @@ Public Class DLG_FixOnlyOnIPodTracks
             Return
         End Try
         Dim tmpANDroid As Integer
-        ' The loop stops at Length - 2, so the last entry of trackData is never listed.
-        For tmpANDroid = 0 To selectedIPod.podDatabase.trackData.Length - 2
+        For tmpANDroid = 0 To selectedIPod.podDatabase.trackData.Length - 1
             Dim myTrack As PodTrack = selectedIPod.podDatabase.trackData(tmpANDroid)
             Dim myLVI As ListViewItem = New ListViewItem(myTrack.Name)
             myLVI.SubItems.Add(myTrack.Artist)

@@ -11,17 +11,18 @@ Public Class DLG_ViewTrackDetails
             myITtrack.Artist = tboxArtist.Text
             myITtrack.Album = tboxAlbum.Text
             myITtrack.Genre = tboxGenre.Text
-            ' iTunes stores rating as 0–100 and this box shows stars, so "4" becomes 80; text that
-            ' is not an integer throws here, and the file tags below are then not written.
-            myITtrack.Rating = (Integer.Parse(tboxRating.Text) * 20)
+            ' iTunes stores rating as 0–100 and this box shows stars, so "4" becomes 80 and "4.5"
+            ' 90, and a blank box is 0; text that is not a number throws here, and the file tags
+            ' below are then not written.
+            myITtrack.Rating = CInt(If(tboxRating.Text = "", 0, CDbl(tboxRating.Text)) * 20)
             myITtrack.Comment = tboxComments.Text
 
             Dim editTrack As TagLib.File = TagLib.File.Create(myITtrack.Location)
 
             editTrack.Tag.Title = tbx_Name.Text
-            editTrack.Tag.Performers(0) = tbx_Artist.Text
+            editTrack.Tag.Performers = New String() {tbx_Artist.Text}
             editTrack.Tag.Album = tbx_Album.Text
-            editTrack.Tag.Genres(0) = tbx_Genre.Text
+            editTrack.Tag.Genres = New String() {tbx_Genre.Text}
             editTrack.Tag.Comment = tbx_Comments.Text
             editTrack.Save()
 

@@ -54,6 +54,7 @@ Public Class IPhoneInterface
     Public Event iPhoneIsDisconnected()
 
     Private Function getItunesDBfile() As Boolean
+        isJailbreaked = False
         If System.IO.File.Exists(GlobalVars.tempFileFolderLocation & "iTunesDB") Then System.IO.File.Delete(GlobalVars.tempFileFolderLocation & "iTunesDB")
         If thisiPhone.Exists("/iTunes_Control/iTunes/iTunesDB") Then
             System.IO.Directory.CreateDirectory(GlobalVars.tempFileFolderLocation)

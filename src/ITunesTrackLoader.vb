@@ -7,7 +7,8 @@ Public Class ITunesTrackLoader
 
     ''' <summary>
     ''' Remembers each extension found in the library, in lower case and without duplicates, so
-    ''' folder scans accept it too. A path without a dot throws and is skipped.
+    ''' folder scans accept it too. A path without a dot throws and is skipped; .pdf is skipped
+    ''' too, as PDF tracks are left out of the track list.
     ''' </summary>
     Private Sub addITunesFileTypeExtension(ByVal filePath As String)
         Dim extension As String
@@ -16,7 +17,7 @@ Public Class ITunesTrackLoader
         Catch ex As Exception
             Exit Sub
         End Try
-
+        If extension = ".pdf" Then Exit Sub
 
         For thisExtension As Integer = 0 To iTunesFileTypeExtensions.Count - 1
             If extension = iTunesFileTypeExtensions(thisExtension) Then Exit Sub

@@ -31,9 +31,9 @@ Public Class PlaylistTransfer
         For thisPlaylistTrack As Integer = 0 To thesePodTracks.Length - 1
             currentTrackTransferring = thisPlaylistTrack
             RaiseEvent StatusUpdateEvent()
-            ' Tracks already on the PC are not transferred again. currentTrackTransferring is
-            ' 0-based, so the last update shows Length-1.
-            If Not thesePodTracks(thisPlaylistTrack).isAlreadyOnPC Then
+            ' Tracks already on the PC, and IDs with no track on the device, are not transferred.
+            ' currentTrackTransferring is 0-based, so the last update shows Length-1.
+            If thesePodTracks(thisPlaylistTrack) IsNot Nothing AndAlso Not thesePodTracks(thisPlaylistTrack).isAlreadyOnPC Then
                 TrackTransfer.transferTrack(thesePodTracks(thisPlaylistTrack), thisPod)
             End If
         Next

@@ -60,8 +60,8 @@ Public Class PodDBParser
     Private Sub find_lib_mhits(ByRef thisPod As PodObject)
         'Find all tracks and track information in the iPod database 
         Dim totalTrackCount As Integer = thisPod.podDatabase.trackData.Length
-        Dim trackDataArray(totalTrackCount) As PodTrack
-        Dim trackIDrefArray(totalTrackCount) As UInteger
+        Dim trackDataArray(totalTrackCount - 1) As PodTrack
+        Dim trackIDrefArray(totalTrackCount - 1) As UInteger
 
         For i = 0 To totalTrackCount - 1
             'Create a new track object to save our data
@@ -189,7 +189,7 @@ Public Class PodDBParser
     Private Sub find_playlists(ByRef thisPod As PodObject)
         'Finds all the playlists on the iPod and saves them as objects
         Dim totalPlaylistCount As Integer = thisPod.podDatabase.playlistData.Length
-        Dim playlistDataArray(totalPlaylistCount) As PodPlaylist
+        Dim playlistDataArray(totalPlaylistCount - 1) As PodPlaylist
 
         For i = 0 To totalPlaylistCount - 1
 

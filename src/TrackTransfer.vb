@@ -3,9 +3,9 @@ Imports System.IO
 Namespace metaIPod
 Public Class TrackTransfer
 
-    'Cleans bad characters the Windows and Mac OS don't like :: / ? < > % 
+    'Cleans bad characters the Windows and Mac OS don't like :: / ? < > % * | "
     Public Shared Function replaceBadFileNameCharacters(ByVal thisPath As String) As String
-        Return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "")
+        Return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "").Replace("*", "").Replace("|", "").Replace("""", "")
     End Function
 
     'Same as above but also removes \

@@ -29,10 +29,8 @@ Public Class ArtworkDBParserTests
         Using phone As New TestPhone
             Dim pod = ReadArtwork(phone)
 
-            Assert.Equal(3, pod.podArtwork.Length) ' and a spare slot, which the program's loops leave out
-            Assert.Null(pod.podArtwork(2))
-            Assert.Equal({100, 101}, pod.podArtwork.Take(2).Select(Function(a) a.idNum))
-            Assert.Equal({&HAABBCCDDEEFF0011UL, 7UL}, pod.podArtwork.Take(2).Select(Function(a) a.songID))
+            Assert.Equal({100, 101}, pod.podArtwork.Select(Function(a) a.idNum))
+            Assert.Equal({&HAABBCCDDEEFF0011UL, 7UL}, pod.podArtwork.Select(Function(a) a.songID))
             Dim sizes = pod.podArtwork(0).subDatas
             Assert.Equal({":F1016_1.ithmb", ":F1_1.ithmb"}, sizes.Select(Function(s) s.dataString))
             Assert.Equal({1016, 1}, sizes.Select(Function(s) s.correlationID))
@@ -49,10 +47,10 @@ Public Class ArtworkDBParserTests
     <Fact>
     Public Sub GetPodArtworkDataReadsTheAlbumOfPictures()
         Using phone As New TestPhone
-            Dim album = ReadArtwork(phone).podArtworkAlbums(0)
+            Dim album = ReadArtwork(phone).podArtworkAlbums.Single()
 
             Assert.Equal("(2 Images)", album.albumName)
-            Assert.Equal({100, 101, 0}, album.trackIDs)
+            Assert.Equal({100, 101}, album.trackIDs)
         End Using
     End Sub
 

@@ -7,10 +7,10 @@ Imports Xunit
 
 Public Class IPhoneInterfaceTests
 
-    Private Shared Sub WriteSongs(ByVal phone As TestPhone)
+    Private Shared Sub WriteSongs(ByVal phone As TestPhone, Optional ByVal jailbroken As Boolean = False)
         phone.WriteITunesDB({New PodDBWriter.Track With {.Id = 1, .Name = "One", .Location = ":iTunes_Control:Music:F00:ABCD.mp3"},
                              New PodDBWriter.Track With {.Id = 2, .Name = "Two", .Location = ":iTunes_Control:Music:F01:EFGH.mp3"}},
-                            {New PodDBWriter.Playlist("Dev's iPhone", True, 1, 2)})
+                            {New PodDBWriter.Playlist("Dev's iPhone", True, 1, 2)}, jailbroken)
     End Sub
 
     <Fact>
@@ -27,7 +27,7 @@ Public Class IPhoneInterfaceTests
             Dim pod As PodObject = GlobalVars.iPodList.Cast(Of PodObject).Single()
             Assert.True(pod.isIPhone)
             Assert.Equal("Dev's iPhone", pod.title)
-            Assert.Equal({"One", "Two"}, pod.podDatabase.trackData.Take(2).Select(Function(t) t.Name))
+            Assert.Equal({"One", "Two"}, pod.podDatabase.trackData.Select(Function(t) t.Name))
             Assert.Null(pod.podArtwork) ' the phone has no ArtworkDB
         End Using
     End Sub
@@ -35,7 +35,7 @@ Public Class IPhoneInterfaceTests
     <Fact>
     Public Sub RemovingThePhoneRaisesIPhoneIsDisconnectedAndPluggingItBackConnectsIt()
         Using phone As New TestPhone
-            WriteSongs(phone)
+            WriteSongs(phone, True)
             Dim iPhone = phone.Connect()
             Dim disconnected As New ManualResetEventSlim, found As New ManualResetEventSlim, nowConnected As New ManualResetEventSlim
             AddHandler iPhone.iPhoneIsDisconnected, Sub() disconnected.Set()
@@ -46,11 +46,18 @@ Public Class IPhoneInterfaceTests
 
             Assert.True(disconnected.Wait(TestPhone.Timeout))
             Assert.False(nowConnected.IsSet) ' not on the first connection
-            WriteSongs(phone)
+            WriteSongs(phone, True)
             phone.Plug()
             Assert.True(found.Wait(TestPhone.Timeout))
             Assert.True(nowConnected.Wait(TestPhone.Timeout))
             Assert.Equal(2, GlobalVars.iPodList.Count) ' MainWindow removes a disconnected phone, not IPhoneInterface
+            disconnected.Reset() : found.Reset()
+            Directory.Delete(phone.Root, True)
+            Assert.True(disconnected.Wait(TestPhone.Timeout))
+            WriteSongs(phone) ' then a phone that is not jailbroken
+            phone.Plug()
+            Assert.True(found.Wait(TestPhone.Timeout))
+            Assert.Equal({True, True, False}, GlobalVars.iPodList.Cast(Of PodObject).Select(Function(p) p.isJailbreaked))
         End Using
     End Sub
 

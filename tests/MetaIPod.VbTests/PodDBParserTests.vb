@@ -22,7 +22,7 @@ Public Class PodDBParserTests
                             New PodDBWriter.Track With {.Id = 12, .Name = "Été", .Artist = "Zoë", .Album = "Second", .Genre = "Pop", .PlayCount = 1, .SongId = 2}},
                            New PodDBWriter.Playlist("Dev's iPhone", True, 11, 12), New PodDBWriter.Playlist("Road", False, 12))
 
-            Dim tracks = pod.podDatabase.trackData.Take(2).ToArray()
+            Dim tracks = pod.podDatabase.trackData
             Assert.Equal({"Hello World", "Été"}, tracks.Select(Function(t) t.Name))
             Assert.Equal({"The Band", "Zoë"}, tracks.Select(Function(t) t.Artist))
             Assert.Equal({"First", "Second"}, tracks.Select(Function(t) t.Album))
@@ -36,16 +36,13 @@ Public Class PodDBParserTests
             Assert.Equal(9, tracks(0).TotalTracksInAlbum)
             Assert.Equal(#5/1/2009 10:30:00 AM#, tracks(0).dateAdded)
 
-            Dim playlists = pod.podDatabase.playlistData.Take(2).ToArray()
+            Dim playlists = pod.podDatabase.playlistData
             Assert.Equal({"Dev's iPhone", "Road"}, playlists.Select(Function(p) p.title))
             Assert.Equal(New Byte() {1, 0}, playlists.Select(Function(p) p.isMasterList))
             Assert.Equal(New UInteger() {11, 12, 0}, playlists(0).trackIDs)
             Assert.Equal(New UInteger() {12, 0}, playlists(1).trackIDs)
             Assert.Equal("Dev's iPhone", pod.title)
-            ' Each list has a spare slot at its end, which the program's loops leave out.
-            Assert.Null(pod.podDatabase.trackData(2))
-            Assert.Null(pod.podDatabase.playlistData(2))
-            Assert.Equal(New UInteger() {11, 12, 0}, pod.podDatabase.trackIDrefArray)
+            Assert.Equal(New UInteger() {11, 12}, pod.podDatabase.trackIDrefArray)
         End Using
     End Sub
 

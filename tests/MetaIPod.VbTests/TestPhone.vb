@@ -24,8 +24,9 @@ Public Class TestPhone
         Environment.SetEnvironmentVariable("METAIPOD_IPHONE_ROOT", Root)
     End Sub
 
-    Public Sub WriteITunesDB(ByVal tracks As IEnumerable(Of PodDBWriter.Track), ByVal playlists As IEnumerable(Of PodDBWriter.Playlist))
-        PodDBWriter.Write(Path.Combine(unplugged, "iTunes_Control", "iTunes", "iTunesDB"), tracks, playlists)
+    Public Sub WriteITunesDB(ByVal tracks As IEnumerable(Of PodDBWriter.Track), ByVal playlists As IEnumerable(Of PodDBWriter.Playlist),
+                             Optional ByVal jailbroken As Boolean = False)
+        PodDBWriter.Write(Path.Combine(unplugged, If(jailbroken, GlobalVars.rootFromJailbreak.Substring(1), ""), "iTunes_Control", "iTunes", "iTunesDB"), tracks, playlists)
     End Sub
 
     Public Sub WriteArtworkDB(ByVal images As IEnumerable(Of ArtworkDBWriter.Image))

@@ -10,7 +10,7 @@ Public Class TransferTests
     <InlineData(0, " ")>
     Public Sub TheDestinationFollowsTheFileNameStyleWithoutBadCharactersAndWithAPaddedTrackNumber(ByVal number As Integer, ByVal prefix As String)
         GlobalVars.musicFolderRootDir = "C:\Music\iTunes\iTunes Music\"
-        Dim track As New PodTrack With {.Name = "What? <Live>", .Artist = "AC/DC", .Album = "Back\In: Black%", .TrackNumberInAlbum = number,
+        Dim track As New PodTrack With {.Name = "What?* <""Live""|>", .Artist = "AC/DC", .Album = "Back\In: Black%", .TrackNumberInAlbum = number,
                                         .FileSource = ":iTunes_Control:Music:F00:AB.CD.mp3"}
 
         Assert.Equal("C:\Music\iTunes\iTunes Music\ACDC\BackIn Black\" & prefix & "What Live.mp3", TrackTransfer.getTrackDestinationPath(track))
@@ -23,7 +23,7 @@ Public Class TransferTests
             File.WriteAllText(known, "")
             library.Write("<track id='1' name='Known' artist='Band' location='" & known & "'/>")
             phone.WriteITunesDB({New PodDBWriter.Track With {.Id = 1, .Name = "Known", .Artist = "Band", .Location = ":iTunes_Control:Music:F00:KNOWN.wav"}},
-                                {New PodDBWriter.Playlist("Phone", True, 1), New PodDBWriter.Playlist("Road", False, 1)})
+                                {New PodDBWriter.Playlist("Phone", True, 1), New PodDBWriter.Playlist("Road", False, 1, 9)}) ' 9: no such track
             phone.Connect()
             Directory.CreateDirectory(Path.Combine(phone.Root, "iTunes_Control", "Music", "F00"))
             File.Copy(known, Path.Combine(phone.Root, "iTunes_Control", "Music", "F00", "KNOWN.wav"))
