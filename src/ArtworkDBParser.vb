@@ -276,7 +276,7 @@ Public Class ArtworkDBParser
         End Try
 
         Try
-            Dim photoDB_Filestream As FileStream = New FileStream(artworkDBfileName, FileMode.Open)
+            Dim photoDB_Filestream As FileStream = New FileStream(artworkDBfileName, FileMode.Open, FileAccess.Read)
             photoDB_ByteStream = New BinaryReader(photoDB_Filestream, Encoding.UTF8)
             Dim mhfdSections As Integer
             Dim sectionLoop As Integer
@@ -299,6 +299,7 @@ Public Class ArtworkDBParser
 
 
         Catch ex As Exception
+            If photoDB_ByteStream IsNot Nothing Then photoDB_ByteStream.Close()
             Exit Sub
         End Try
     End Sub

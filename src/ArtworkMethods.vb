@@ -21,9 +21,12 @@ Public Class ArtworkMethods
             fileName = thisPod.driveInfo.RootDirectory.ToString() & "iPod_Control\Artwork" & thisSubData.dataString.Replace(":", "\")
             Dim binReader As BinaryReader
             binReader = New BinaryReader(New FileStream(fileName, FileMode.Open, FileAccess.Read))
-            binReader.BaseStream.Seek(CLng(thisSubData.iThumbOffset), SeekOrigin.Begin)
-            byteData = binReader.ReadBytes(thisSubData.imageSize)
-            binReader.Close()
+            Try
+                binReader.BaseStream.Seek(CLng(thisSubData.iThumbOffset), SeekOrigin.Begin)
+                byteData = binReader.ReadBytes(thisSubData.imageSize)
+            Finally
+                binReader.Close()
+            End Try
         End If
 
 

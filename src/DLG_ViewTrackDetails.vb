@@ -167,14 +167,17 @@ Public Class DLG_ViewTrackDetails
             If ofd_SelectNewAlbumArt.CheckFileExists Then
 
                 Try
-                    ' Separate Try blocks, so the preview still updates when adding artwork to
-                    ' iTunes fails.
+                    ' When adding artwork to iTunes fails, the preview keeps the old art.
                     myITtrack.AddArtworkFromFile(ofd_SelectNewAlbumArt.FileName)
                 Catch ex As Exception
+                    Exit Sub
                 End Try
 
                 Try
+                    ' FromFile keeps the file open until the image is disposed.
+                    Dim oldImage As Image = picBox_AlbumArt.Image
                     picBox_AlbumArt.Image = Image.FromFile(ofd_SelectNewAlbumArt.FileName)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                 Catch ex As Exception
                 End Try
 

@@ -89,13 +89,16 @@ Public Class IPhoneInterface
         If thisiPhone.Exists(sourceOnPhone) Then
             fin = iPhoneFile.OpenRead(thisiPhone, sourceOnPhone)
             fout = File.OpenWrite(destinationOnComputer)
-            read = fin.Read(Buffer, 0, Buffer.Length)
-            While (read > 0)
-                fout.Write(Buffer, 0, read)
+            Try
                 read = fin.Read(Buffer, 0, Buffer.Length)
-            End While
-            fin.Close()
-            fout.Close()
+                While (read > 0)
+                    fout.Write(Buffer, 0, read)
+                    read = fin.Read(Buffer, 0, Buffer.Length)
+                End While
+            Finally
+                fin.Close()
+                fout.Close()
+            End Try
             b = True
         End If
         copyFromPhone = b
@@ -111,12 +114,20 @@ Public Class IPhoneInterface
 
             thisiPhone.SetCurrentDirectory("")
             fin = iPhoneFile.OpenRead(thisiPhone, sourceOnPhone)
+            Try
+                Dim newPos As ULong = CULng(fin.Seek(thisOffset, SeekOrigin.Begin))
+                ' The device may return less than asked, so read on until the buffer is full.
+                Dim read As Integer = fin.Read(buffer, 0, thisLength)
+                Dim total As Integer = read
+                While (read > 0 And total < thisLength)
+                    read = fin.Read(buffer, total, thisLength - total)
+                    total += read
+                End While
 
-            Dim newPos As ULong = CULng(fin.Seek(thisOffset, SeekOrigin.Begin))
-            fin.Read(buffer, 0, thisLength)
-
-            fin.Flush()
-            fin.Close()
+                fin.Flush()
+            Finally
+                fin.Close()
+            End Try
         End If
         copyFromPhoneWithOffset = buffer
 

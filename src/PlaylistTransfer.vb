@@ -10,11 +10,10 @@ Public Class PlaylistTransfer
     Public Event StatusUpdateEvent()
 
     Public Function getPodTracksForPlaylist(ByRef thisPlaylist As PodPlaylist, ByRef thisPod As PodObject) As PodTrack()
-        ' The last trackID is not looked up: 5 IDs give 4 tracks, and a single ID gives an empty
-        ' array. IDs with no match leave Nothing.
-        Dim thePodTracks(thisPlaylist.trackIDs.Length - 2) As PodTrack
+        ' IDs with no match leave Nothing.
+        Dim thePodTracks(thisPlaylist.trackIDs.Length - 1) As PodTrack
 
-        For thisTrack As Integer = 0 To thisPlaylist.trackIDs.Length - 2
+        For thisTrack As Integer = 0 To thisPlaylist.trackIDs.Length - 1
             For SearchTrack As Integer = 0 To thisPod.podDatabase.trackData.Length - 1
                 If thisPlaylist.trackIDs(thisTrack) = thisPod.podDatabase.trackData(SearchTrack).TrackIDNum Then
                     thePodTracks(thisTrack) = thisPod.podDatabase.trackData(SearchTrack)

@@ -211,7 +211,7 @@ Public Class PodDBParser
             iTunesDBfile.ReadBytes(headerLength - 21)
 
             'Create arrays for each track in the playlist
-            Dim trackIDs(mhypPlaylistItemCount) As UInteger
+            Dim trackIDs(mhypPlaylistItemCount - 1) As UInteger
             playlistDataArray(i).trackIDs = trackIDs
 
             'Find MHODs
@@ -265,67 +265,69 @@ Public Class PodDBParser
 
         'Create file strings based on if we're scanning an ipod or an iphone
         If thisPod.isIPhone Then
-            fileStrm = New IO.FileStream(GlobalVars.tempFileFolderLocation & "iTunesDB", IO.FileMode.Open)
+            fileStrm = New IO.FileStream(GlobalVars.tempFileFolderLocation & "iTunesDB", IO.FileMode.Open, IO.FileAccess.Read)
         Else 'it's an iPod
-            fileStrm = New IO.FileStream(thisPod.driveInfo.RootDirectory.ToString & "iPod_Control\iTunes\iTunesDB", System.IO.FileMode.Open)
+            fileStrm = New IO.FileStream(thisPod.driveInfo.RootDirectory.ToString & "iPod_Control\iTunes\iTunesDB", System.IO.FileMode.Open, IO.FileAccess.Read)
         End If
 
-        iTunesDBfile = New System.IO.BinaryReader(fileStrm, System.Text.Encoding.UTF8)
+        Try
+            iTunesDBfile = New System.IO.BinaryReader(fileStrm, System.Text.Encoding.UTF8)
 
-        'Read and write length of Track Data
-        Dim Header As String = New String(iTunesDBfile.ReadChars(4))
-        Dim headerLength As Integer = iTunesDBfile.ReadUInt32()
-        thisPod.podDatabase.mhbdTotalSize = iTunesDBfile.ReadUInt32()
+            'Read and write length of Track Data
+            Dim Header As String = New String(iTunesDBfile.ReadChars(4))
+            Dim headerLength As Integer = iTunesDBfile.ReadUInt32()
+            thisPod.podDatabase.mhbdTotalSize = iTunesDBfile.ReadUInt32()
 
-        'we don't need these 8 bytes
-        iTunesDBfile.ReadBytes(8)
-        Dim total_mhsds As Integer = iTunesDBfile.ReadUInt32()
-        thisPod.podDatabase.totalMHSDs = total_mhsds
+            'we don't need these 8 bytes
+            iTunesDBfile.ReadBytes(8)
+            Dim total_mhsds As Integer = iTunesDBfile.ReadUInt32()
+            thisPod.podDatabase.totalMHSDs = total_mhsds
 
-        'Skip remaining HEADER data
-        iTunesDBfile.ReadBytes(headerLength - 24)
+            'Skip remaining HEADER data
+            iTunesDBfile.ReadBytes(headerLength - 24)
 
-        For i = 0 To total_mhsds - 1
-            'Skip remaining MSHD data
-            Dim mshdHeader = New String(iTunesDBfile.ReadChars(4))
-            Dim mshdHeaderLength As Integer = iTunesDBfile.ReadUInt32()
-            Dim totalMHSLength As Integer = iTunesDBfile.ReadUInt32()
-            Dim listType As Integer = iTunesDBfile.ReadUInt32()
-            'seek to start of next header
-            iTunesDBfile.ReadBytes(mshdHeaderLength - 16)
+            For i = 0 To total_mhsds - 1
+                'Skip remaining MSHD data
+                Dim mshdHeader = New String(iTunesDBfile.ReadChars(4))
+                Dim mshdHeaderLength As Integer = iTunesDBfile.ReadUInt32()
+                Dim totalMHSLength As Integer = iTunesDBfile.ReadUInt32()
+                Dim listType As Integer = iTunesDBfile.ReadUInt32()
+                'seek to start of next header
+                iTunesDBfile.ReadBytes(mshdHeaderLength - 16)
 
-            'If we find the list of tracks save its data and start processing it
-            If listType = 1 Then  'MHSD type 1 - Find the library and start processing it
-                thisPod.podDatabase.mhsd1TotalSize = totalMHSLength
-                Dim MHLThdr As String = New String(iTunesDBfile.ReadChars(4)) 'MHLT
-                Dim MHLTlen As Integer = iTunesDBfile.ReadUInt32()
-                Dim total_tracks As UInteger = iTunesDBfile.ReadUInt32()
+                'If we find the list of tracks save its data and start processing it
+                If listType = 1 Then  'MHSD type 1 - Find the library and start processing it
+                    thisPod.podDatabase.mhsd1TotalSize = totalMHSLength
+                    Dim MHLThdr As String = New String(iTunesDBfile.ReadChars(4)) 'MHLT
+                    Dim MHLTlen As Integer = iTunesDBfile.ReadUInt32()
+                    Dim total_tracks As UInteger = iTunesDBfile.ReadUInt32()
 
-                'Create a new PodTrack object and increase its size to match the # of tracks
-                thisPod.podDatabase.trackData = New PodTrack(total_tracks - 1) {}
+                    'Create a new PodTrack object and increase its size to match the # of tracks
+                    thisPod.podDatabase.trackData = New PodTrack(total_tracks - 1) {}
 
-                iTunesDBfile.ReadBytes(MHLTlen - 12) 'filler data
-                find_lib_mhits(thisPod)
+                    iTunesDBfile.ReadBytes(MHLTlen - 12) 'filler data
+                    find_lib_mhits(thisPod)
 
-            ElseIf listType = 2 Then  'MHSD type 2 - Find the playlists!
-                thisPod.podDatabase.mhsd2TotalSize = totalMHSLength
+                ElseIf listType = 2 Then  'MHSD type 2 - Find the playlists!
+                    thisPod.podDatabase.mhsd2TotalSize = totalMHSLength
 
-                Dim MHLPhdr As String = New String(iTunesDBfile.ReadChars(4)) 'MHLP
-                Dim MHLPlen As Integer = iTunesDBfile.ReadUInt32()
-                Dim total_playlists As UInteger = iTunesDBfile.ReadUInt32()
+                    Dim MHLPhdr As String = New String(iTunesDBfile.ReadChars(4)) 'MHLP
+                    Dim MHLPlen As Integer = iTunesDBfile.ReadUInt32()
+                    Dim total_playlists As UInteger = iTunesDBfile.ReadUInt32()
 
-                thisPod.podDatabase.playlistData = New PodPlaylist(total_playlists - 1) {}
+                    thisPod.podDatabase.playlistData = New PodPlaylist(total_playlists - 1) {}
 
-                'Seek to the start of the first MHYP 
-                iTunesDBfile.ReadBytes(MHLPlen - 12)
-                find_playlists(thisPod)
+                    'Seek to the start of the first MHYP 
+                    iTunesDBfile.ReadBytes(MHLPlen - 12)
+                    find_playlists(thisPod)
 
-            Else
-                iTunesDBfile.ReadBytes(totalMHSLength - mshdHeaderLength)  'we're not reading this data so skip it
-            End If
-        Next
-
-        fileStrm.Close()
+                Else
+                    iTunesDBfile.ReadBytes(totalMHSLength - mshdHeaderLength)  'we're not reading this data so skip it
+                End If
+            Next
+        Finally
+            fileStrm.Close()
+        End Try
 
         RaiseEvent OnDBScanComplete()
     End Sub

@@ -117,15 +117,17 @@ Public Class PodFinder
             If byteArray(31) <> 1 Then
                 byteArray(31) = Byte.Parse("1")
 
-                Dim f2 As New IO.FileStream(thisPod.driveInfo.RootDirectory.ToString & "\iPod_Control\iTunes\iTunesPrefs", IO.FileMode.Create, IO.FileAccess.Write)
+                Dim f2 As New IO.FileStream(thisPod.driveInfo.RootDirectory.ToString & "iPod_Control\iTunes\iTunesPrefs", IO.FileMode.Create, IO.FileAccess.Write)
                 Dim w As New IO.BinaryWriter(f2, System.Text.Encoding.UTF8)
 
-                For i = 0 To byteArray.Count - 1
-                    w.Write(byteArray(i))
-                Next
-
-                w.Close()
-                f2.Close()
+                Try
+                    For i = 0 To byteArray.Count - 1
+                        w.Write(byteArray(i))
+                    Next
+                Finally
+                    w.Close()
+                    f2.Close()
+                End Try
             End If
 
         Catch ex As Exception

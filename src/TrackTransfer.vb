@@ -29,8 +29,8 @@ Public Class TrackTransfer
             tempFileName = tempFileName.Replace("%n", "")
         End If
 
-        'Remove any trailing dots in the file name to avoid a confusion with file extensions elsewhere
-        tempFileName.Replace(".", "")
+        'Remove the dots in the file name (the extension is added after) to avoid a confusion with file extensions elsewhere
+        tempFileName = tempFileName.Replace(".", "")
         tempDestPath = musicFolderRootDir & replaceBadFileNameCharacters(tempFileName & getFileExtension(thisPodTrack.FileSource))
         Return tempDestPath
     End Function

@@ -39,8 +39,8 @@ Public Class PodDBParserTests
             Dim playlists = pod.podDatabase.playlistData
             Assert.Equal({"Dev's iPhone", "Road"}, playlists.Select(Function(p) p.title))
             Assert.Equal(New Byte() {1, 0}, playlists.Select(Function(p) p.isMasterList))
-            Assert.Equal(New UInteger() {11, 12, 0}, playlists(0).trackIDs)
-            Assert.Equal(New UInteger() {12, 0}, playlists(1).trackIDs)
+            Assert.Equal(New UInteger() {11, 12}, playlists(0).trackIDs)
+            Assert.Equal(New UInteger() {12}, playlists(1).trackIDs)
             Assert.Equal("Dev's iPhone", pod.title)
             Assert.Equal(New UInteger() {11, 12}, pod.podDatabase.trackIDrefArray)
         End Using
