@@ -10,11 +10,10 @@ Public Class PlaylistTransfer
     Public Event StatusUpdateEvent()
 
     Public Function getPodTracksForPlaylist(ByRef thisPlaylist As PodPlaylist, ByRef thisPod As PodObject) As PodTrack()
-        ' The last trackID is not looked up: 5 IDs give 4 tracks, and a single ID gives an empty
-        ' array. IDs with no match leave Nothing.
-        Dim thePodTracks(thisPlaylist.trackIDs.Length - 2) As PodTrack
+        ' IDs with no match leave Nothing.
+        Dim thePodTracks(thisPlaylist.trackIDs.Length - 1) As PodTrack
 
-        For thisTrack As Integer = 0 To thisPlaylist.trackIDs.Length - 2
+        For thisTrack As Integer = 0 To thisPlaylist.trackIDs.Length - 1
             For SearchTrack As Integer = 0 To thisPod.podDatabase.trackData.Length - 1
                 If thisPlaylist.trackIDs(thisTrack) = thisPod.podDatabase.trackData(SearchTrack).TrackIDNum Then
                     thePodTracks(thisTrack) = thisPod.podDatabase.trackData(SearchTrack)
@@ -31,9 +30,9 @@ Public Class PlaylistTransfer
         For thisPlaylistTrack As Integer = 0 To thesePodTracks.Length - 1
             currentTrackTransferring = thisPlaylistTrack
             RaiseEvent StatusUpdateEvent()
-            ' Tracks already on the PC are not transferred again. currentTrackTransferring is
-            ' 0-based, so the last update shows Length-1.
-            If Not thesePodTracks(thisPlaylistTrack).isAlreadyOnPC Then
+            ' Tracks already on the PC, and IDs with no track on the device, are not transferred.
+            ' currentTrackTransferring is 0-based, so the last update shows Length-1.
+            If thesePodTracks(thisPlaylistTrack) IsNot Nothing AndAlso Not thesePodTracks(thisPlaylistTrack).isAlreadyOnPC Then
                 TrackTransfer.transferTrack(thesePodTracks(thisPlaylistTrack), thisPod)
             End If
         Next

@@ -3,9 +3,9 @@ Imports System.IO
 Namespace metaIPod
 Public Class TrackTransfer
 
-    'Cleans bad characters the Windows and Mac OS don't like :: / ? < > % 
+    'Cleans bad characters the Windows and Mac OS don't like :: / ? < > % * | "
     Public Shared Function replaceBadFileNameCharacters(ByVal thisPath As String) As String
-        Return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "")
+        Return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "").Replace("*", "").Replace("|", "").Replace("""", "")
     End Function
 
     'Same as above but also removes \
@@ -29,8 +29,8 @@ Public Class TrackTransfer
             tempFileName = tempFileName.Replace("%n", "")
         End If
 
-        'Remove any trailing dots in the file name to avoid a confusion with file extensions elsewhere
-        tempFileName.Replace(".", "")
+        'Remove the dots in the file name (the extension is added after) to avoid a confusion with file extensions elsewhere
+        tempFileName = tempFileName.Replace(".", "")
         tempDestPath = musicFolderRootDir & replaceBadFileNameCharacters(tempFileName & getFileExtension(thisPodTrack.FileSource))
         Return tempDestPath
     End Function
