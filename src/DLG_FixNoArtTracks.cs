@@ -509,7 +509,7 @@ namespace metaIPod
             {
                 PodTrack[] trackData = ((PodObject) GlobalVars.iPodList[i]).podDatabase.trackData;
                 int num2 = 0;
-                int num5 = Information.UBound(trackData, 1) - 1;
+                int num5 = Information.UBound(trackData, 1);
                 for (int j = num2; j <= num5; j++)
                 {
                     if (((Operators.CompareString(trackData[j].Name, track.metaTitle, false) == 0) & (Operators.CompareString(trackData[j].Artist, track.metaArtist, false) == 0)) & (Operators.CompareString(track.metaTitle, "", false) != 0))

@@ -575,9 +575,7 @@ namespace metaIPod {
 			}
 
 			int i = 0;
-			// Stops at Length - 2, so the last element of trackData is never listed. With a length
-			// of 1 or 0 the loop body never runs.
-			while (i <= iPodObject.podDatabase.trackData.Length - 2) {
+			while (i <= iPodObject.podDatabase.trackData.Length - 1) {
 				var track = iPodObject.podDatabase.trackData[i];
 				var row = new ListViewItem(track.Name);
 				row.SubItems.Add(track.Artist);

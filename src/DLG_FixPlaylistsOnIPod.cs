@@ -42,9 +42,7 @@ namespace metaIPod
 			int j;
 			bool existsInBothApps;
 
-			// The last playlistData entry is never listed, because the loop stops at Length - 2.
-			// For an array of 5 entries, j runs from 0 to 3.
-			for (j = 0; j <= pod.podDatabase.playlistData.Length - 2; j++) {
+			for (j = 0; j <= pod.podDatabase.playlistData.Length - 1; j++) {
 				existsInBothApps = false;
 
 				for (int k = 0; k <= GlobalVars.globalITLibraryPlaylists.Length - 1; k++) {
@@ -66,9 +64,7 @@ namespace metaIPod
 					lvi = new ListViewItem(pod.podDatabase.playlistData[j].title, 1);
 				}
 
-				// The count shown is trackIDs.Length - 1. An array of 11 IDs displays as 10
-				// tracks.
-				lvi.SubItems.Add(Conversions.ToString(pod.podDatabase.playlistData[j].trackIDs.Length - 1));
+				lvi.SubItems.Add(Conversions.ToString(pod.podDatabase.playlistData[j].trackIDs.Length));
 				lvi.Tag = pod.podDatabase.playlistData[j];
 
 				// When hiding is on, items are still built for every playlist but only unmatched
@@ -95,7 +91,7 @@ namespace metaIPod
 
 				for (int k = 0; k <= GlobalVars.iPodList.Count - 1; k++) {
 					PodObject p = (PodObject)GlobalVars.iPodList[k];
-					for (int i = 0; i <= p.podDatabase.playlistData.Length - 2; i++) {
+					for (int i = 0; i <= p.podDatabase.playlistData.Length - 1; i++) {
 						// This break leaves only the innermost loop. The remaining pods are still
 						// scanned, which changes nothing once existsInBothApps is true.
 						if (p.podDatabase.playlistData[i].title == GlobalVars.globalITLibraryPlaylists[j].playlistName) {

@@ -21,7 +21,7 @@ namespace metaIPod
 				// The rating box holds 0–5 stars and iTunes stores 0–100, so 4 becomes 80 and 3.5
 				// becomes 70; a non-numeric entry throws, which skips every later assignment and
 				// the whole file save.
-				thisITtrack.Rating = checked(int.Parse(tboxRating.Text) * 20);
+				thisITtrack.Rating = checked((int)System.Math.Round(Conversions.ToDouble(tboxRating.Text) * 20));
 				thisITtrack.Comment = tboxComments.Text;
 
 				// Save to the file as well

@@ -1266,10 +1266,7 @@ namespace metaIPod
 
 
                 int k = 0;
-                // The bound stops one short of the last entry, so the final element of trackData
-                // is never compared; the same "Length - 2" bound is used wherever pod tracks are
-                // listed.
-                for (k = 0; k <= myCurrentPodObject.podDatabase.trackData.Length - 1 - 1; k++)
+                for (k = 0; k <= myCurrentPodObject.podDatabase.trackData.Length - 1; k++)
                 {
                     bool trackFoundInITunes = false;
                     int j = 0;
@@ -1310,9 +1307,8 @@ namespace metaIPod
 
                 //compare playlists
                 int k1 = 0;
-                // Like the track loop, this skips the last playlist entry; each remaining playlist
-                // is matched to iTunes by title alone.
-                for (k1 = 0; k1 <= myCurrentPodObject.podDatabase.playlistData.Length - 1 - 1; k1++)
+                // Each playlist is matched to iTunes by title alone.
+                for (k1 = 0; k1 <= myCurrentPodObject.podDatabase.playlistData.Length - 1; k1++)
                 {
                     bool playlistFoundInItunes = false;
                     int j = 0;
@@ -1600,12 +1596,12 @@ namespace metaIPod
 
         private TreeNode createPlaylistNode(ref PodObject m_pObject)
         {
-            // The array leaves out the first and last playlist entries. For 5 playlists it holds 5
-            // - 3 + 1 = 3 nodes, filled from indexes 1 to 3.
-            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 3 + 1];
+            // The array leaves out the first playlist entry. For 5 playlists it holds 5 - 2 + 1 = 4
+            // nodes, filled from indexes 1 to 4.
+            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 2 + 1];
 
             int i = 0;
-            for (i = 1; i <= m_pObject.podDatabase.playlistData.Length - 1 - 1; i++)
+            for (i = 1; i <= m_pObject.podDatabase.playlistData.Length - 1; i++)
             {
                 TreeNode currentNode = new TreeNode(m_pObject.podDatabase.playlistData[i].title);
                 currentNode.Tag = m_pObject.podDatabase.playlistData[i];
@@ -1727,7 +1723,7 @@ namespace metaIPod
             for (i = 0; i <= m_pPlaylist.trackIDs.Length - 1; i++)
             {
                 int j = 0;
-                for (j = 0; j <= m_pObject.podDatabase.trackData.Length - 2; j++)
+                for (j = 0; j <= m_pObject.podDatabase.trackData.Length - 1; j++)
                 {
                     // Only the first matching track is shown for each playlist ID, and IDs with no
                     // matching track are left out.
@@ -1973,7 +1969,7 @@ namespace metaIPod
             {
                 PodObject localPodObject = (PodObject)selectedTDS.DataObject;
                 int i = 0;
-                for (i = 0; i <= localPodObject.podDatabase.trackData.Length - 2; i++)
+                for (i = 0; i <= localPodObject.podDatabase.trackData.Length - 1; i++)
                 {
                     PodTrack localPodTrack = localPodObject.podDatabase.trackData[i];
                     ListViewItem lilTC = new ListViewItem(localPodTrack.Name);

@@ -29,16 +29,16 @@ namespace metaIPod.Tests
         }
 
         /// <summary>
-        /// A device as the parser leaves it: each array ends with an empty slot. It is a phone, so
-        /// that PodFinder's drive checks leave it alone.
+        /// A device as the parser leaves it. It is a phone, so that PodFinder's drive checks leave
+        /// it alone.
         /// </summary>
         public static PodObject IPod()
         {
             var pod = new PodObject();
             pod.isIPhone = true;
             pod.title = "My iPod";
-            pod.podDatabase.trackData = new[] { Track(1, "Played", 0, 5), Track(2, "Rated", 60, 0), Track(3, "Only Here", 40, 1), Track(4, "Same", 0, 0), null };
-            pod.podDatabase.playlistData = new[] { Playlist("My iPod", 1), Playlist("Road", 0), Playlist("Gym", 0), null };
+            pod.podDatabase.trackData = new[] { Track(1, "Played", 0, 5), Track(2, "Rated", 60, 0), Track(3, "Only Here", 40, 1), Track(4, "Same", 0, 0) };
+            pod.podDatabase.playlistData = new[] { Playlist("My iPod", 1), Playlist("Road", 0), Playlist("Gym", 0) };
             return pod;
         }
 

@@ -88,7 +88,7 @@ namespace metaIPod.Tests
                     v.tbx_Name.Text = "Tag Name";
                     v.tbx_Genre.Text = "Jazz";
                     // A failed save says why and keeps the window open.
-                    TestLibrary.WhenShown<Form>(m => m.Close());
+                    TestLibrary.WhenShown<Form>(m => m.Close(), m => m != v && m.Text == v.Text);
                     v.OK_Button.PerformClick();
                     Assert.True(v.Visible);
                     v.tboxRating.Text = "4.5";

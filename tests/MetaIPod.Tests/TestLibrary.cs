@@ -96,14 +96,14 @@ namespace metaIPod.Tests
             WaitFor(() => window.btn_FixNoLocationTracks.Enabled && (!GlobalVars.scanForLostTracksEnabled || GlobalVars.myMusicTrackList != null && !window.btn_CancelFolderScan.Visible));
         }
 
-        /// <summary>Acts on the next dialog of type T once ShowDialog shows it.</summary>
-        public static void WhenShown<T>(Action<T> act) where T : Form
+        /// <summary>Acts on the next dialog of type T (that the filter takes, if one is given) once ShowDialog shows it.</summary>
+        public static void WhenShown<T>(Action<T> act, Func<T, bool> which = null) where T : Form
         {
             var timer = new System.Windows.Forms.Timer();
             timer.Interval = 50;
             timer.Tick += delegate
             {
-                T form = Application.OpenForms.OfType<T>().LastOrDefault(f => f.Visible && f.Modal);
+                T form = Application.OpenForms.OfType<T>().LastOrDefault(f => f.Visible && f.Modal && (which == null || which(f)));
                 if (form != null)
                 {
                     timer.Dispose();
