@@ -1109,7 +1109,7 @@ namespace metaIPod
                 {
                     filesInFolder.AddRange(localITTrackLoader.removeDuplicateTracks(ref tmpTrackPaths, ref filesInFolder));
                 }
-                else
+                else if (tmpTrackPaths.Count > 0)
                 {
                     filesInFolder = (ArrayList)tmpTrackPaths;
                 }

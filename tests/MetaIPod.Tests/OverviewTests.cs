@@ -39,6 +39,8 @@ namespace metaIPod.Tests
             using (var lib = new TestLibrary())
             {
                 MainWindow window = StartOnSixTracks(lib);
+                // An empty folder after the music folder takes nothing away.
+                GlobalVars.folderList.Add(new FolderData { name = "empty", path = Directory.CreateDirectory(Path.Combine(lib.Folder, "empty")).FullName });
                 lib.Analyze(window);
 
                 Assert.Equal("1", window.Label13.Text);  // no location
