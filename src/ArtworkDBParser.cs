@@ -315,6 +315,9 @@ namespace metaIPod
 			System.Int32 loopTo = numOfMHYIs;
 			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
 			{
+				// The album's own records get a holder of their own, so no image's data is
+				// overwritten.
+				this.currentSubImage = new PodSubImageData();
 				this.parseSubMiniData();
 			}
 			

@@ -210,6 +210,8 @@ Public Class ArtworkDBParser
         zeroPad = photoDB_ByteStream.ReadByte
         photoDB_ByteStream.ReadBytes(lengthOfHeader - 32)
         For indexA As Integer = 1 To numOfAlbums
+            ' The album's own records get a holder of their own, so no picture's data is overwritten.
+            tempSubData = New PodSubImageData
             readMHOD()
         Next
         For indexA As Integer = 0 To numOfImages - 1

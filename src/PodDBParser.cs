@@ -152,9 +152,9 @@ namespace metaIPod
 					
 					this.dbReader.ReadBytes(4);
 					tempRefVar[ii].byteSize = checked((int) this.dbReader.ReadUInt32());
-					// The factor is about 1/1048576, so this gives the size in MiB, rounded.
-					// Example: 5242880 bytes gives 5.
-					tempRefVar[ii].Size = checked((int) Math.Round(tempRefVar[ii].byteSize * 0.0009536743160000001));
+					// Dividing by 1048576 gives the size in MiB, rounded. Example: 5242880 bytes
+					// gives 5.
+					tempRefVar[ii].Size = checked((int) Math.Round(tempRefVar[ii].byteSize / 1048576.0));
 					
 					tempRefVar[ii].timeInMillis = this.dbReader.ReadUInt32();
 					// Rounds to whole seconds first, so the formatted time never shows

@@ -90,7 +90,7 @@ Public Class PodDBParser
             iTunesDBfile.ReadBytes(4)
 
             trackDataArray(i).byteSize = iTunesDBfile.ReadUInt32() 'in bytes
-            trackDataArray(i).Size = (trackDataArray(i).byteSize * 0.000953674316)
+            trackDataArray(i).Size = (trackDataArray(i).byteSize / 1048576) 'in MiB
             trackDataArray(i).timeInMillis = iTunesDBfile.ReadUInt32() 'in milliseconds
             trackDataArray(i).timeInSeconds = trackDataArray(i).timeInMillis / 1000
             trackDataArray(i).Time = millisToTime(trackDataArray(i).timeInSeconds * 1000)

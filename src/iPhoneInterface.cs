@@ -122,6 +122,7 @@ namespace metaIPod
         private bool completeFilesFromPhone()
         {
             //  iPhone-specific initialization
+            isJailbreaked = false;
 
             // delete any current iTunesDB
             if (File.Exists(GlobalVars.tempFileFolderLocation + "iTunesDB"))
@@ -149,8 +150,8 @@ namespace metaIPod
                 System.IO.Directory.CreateDirectory(GlobalVars.tempFileFolderLocation);
 
                 copyFromPhone(GlobalVars.rootFromJailbreak + "/iTunes_Control/iTunes/iTunesDB", GlobalVars.tempFileFolderLocation + "iTunesDB");
-                // Once set, this static flag stays true and makes every later copyFromPhone call
-                // prefix the jailbreak root.
+                // Until the next connection resets it, this static flag makes every later
+                // copyFromPhone call prefix the jailbreak root.
                 isJailbreaked = true;
                 return true;
             }

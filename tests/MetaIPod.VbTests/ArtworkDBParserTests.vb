@@ -41,6 +41,7 @@ Public Class ArtworkDBParserTests
             Assert.Equal({0, 1}, sizes.Select(Function(s) s.horizontalPadding))
             Assert.Equal({0, 2}, sizes.Select(Function(s) s.verticalPadding))
             Assert.Equal(20000, pod.podArtwork(1).subDatas.Single().iThumbOffset)
+            Assert.Equal(":F1016_1.ithmb", pod.podArtwork(1).subDatas.Single().dataString) ' not the album's title
         End Using
     End Sub
 

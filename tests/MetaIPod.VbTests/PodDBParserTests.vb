@@ -17,7 +17,7 @@ Public Class PodDBParserTests
         Using New TestPhone
             Dim pod = Scan({New PodDBWriter.Track With {.Id = 11, .Name = "Hello World", .Artist = "The Band", .Album = "First", .Genre = "Rock",
                                                         .Location = ":iTunes_Control:Music:F00:ABCD.mp3", .Rating = 80, .PlayCount = 5,
-                                                        .TrackNumber = 3, .TrackCount = 9, .SongId = &H1122334455667788UL,
+                                                        .TrackNumber = 3, .TrackCount = 9, .SongId = &H1122334455667788UL, .Size = 5242880,
                                                         .DateAdded = #5/1/2009 10:30:00 AM#},
                             New PodDBWriter.Track With {.Id = 12, .Name = "Été", .Artist = "Zoë", .Album = "Second", .Genre = "Pop", .PlayCount = 1, .SongId = 2}},
                            New PodDBWriter.Playlist("Dev's iPhone", True, 11, 12), New PodDBWriter.Playlist("Road", False, 12))
@@ -34,6 +34,7 @@ Public Class PodDBParserTests
             Assert.Equal(":iTunes_Control:Music:F00:ABCD.mp3", tracks(0).FileSource)
             Assert.Equal(3, tracks(0).TrackNumberInAlbum)
             Assert.Equal(9, tracks(0).TotalTracksInAlbum)
+            Assert.Equal(5, tracks(0).Size) ' MiB
             Assert.Equal(#5/1/2009 10:30:00 AM#, tracks(0).dateAdded)
 
             Dim playlists = pod.podDatabase.playlistData

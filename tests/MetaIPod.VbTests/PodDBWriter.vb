@@ -94,7 +94,7 @@ End Class
 ''' Writes an ArtworkDB in the layout ArtworkDBParser reads: an mhfd header, an mhsd of type 1
 ''' holding the mhli image list (an mhii per image, an mhod of type 2 per stored size holding an
 ''' mhni with its file name in an mhod string) and an mhsd of type 2 holding the mhla album list
-''' (one mhba album of all images, an mhia per image).
+''' (one mhba album of all images: its title in an mhod string, an mhia per image).
 ''' </summary>
 Public Class ArtworkDBWriter
 
@@ -114,7 +114,7 @@ Public Class ArtworkDBWriter
 
     Public Shared Sub Write(ByVal path As String, ByVal images As IEnumerable(Of Image))
         Dim imageList = PodDBWriter.Chunk("mhli", 92, PodDBWriter.Join(images.Select(AddressOf ImageChunk)), 8, images.Count)
-        Dim album = PodDBWriter.Chunk("mhba", 148, PodDBWriter.Join(images.Select(Function(i) PodDBWriter.Chunk("mhia", 40, {}, 16, i.Id))), 16, images.Count)
+        Dim album = PodDBWriter.Chunk("mhba", 148, PodDBWriter.Join({FileName("All")}.Concat(images.Select(Function(i) PodDBWriter.Chunk("mhia", 40, {}, 16, i.Id)))), 12, 1, 16, images.Count)
         Dim sections = {PodDBWriter.Chunk("mhsd", 96, imageList, 12, 1), PodDBWriter.Chunk("mhsd", 96, PodDBWriter.Chunk("mhla", 92, album, 8, 1), 12, 2)}
         Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         File.WriteAllBytes(path, PodDBWriter.Chunk("mhfd", 132, PodDBWriter.Join(sections), 20, sections.Length))
