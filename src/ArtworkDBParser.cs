@@ -434,7 +434,7 @@ namespace metaIPod
 			{
 				
 				//'' Obtain File stream from ArtworkDB
-				ArtworkDBFStream = new System.IO.FileStream(artworkdbLocation, System.IO.FileMode.Open);
+				ArtworkDBFStream = new System.IO.FileStream(artworkdbLocation, System.IO.FileMode.Open, System.IO.FileAccess.Read);
 				this.artReader = new System.IO.BinaryReader(ArtworkDBFStream, System.Text.Encoding.UTF8);
 				
 				//''Begin parsing

@@ -237,7 +237,6 @@ namespace metaIPod
                 try
                 {
                     itLibTrack track = (itLibTrack) this.ListView1.Items[i].Tag;
-                    track.b_metaTagsOptimal = true;
                     // With MultiSelect off, selecting item i deselects the previous item and
                     // raises SelectedIndexChanged, which fills the labels for this track.
                     // SelectedItems[0] below is then item i.
@@ -263,11 +262,12 @@ namespace metaIPod
                     {
                         track.itTrackData.PlayedCount = track.podTrack.playCount;
                     }
+                    // Flagged only once the library took the values, so a track that failed
+                    // stays listed and counted.
+                    track.b_metaTagsOptimal = true;
                     int index = this.ListView1.SelectedItems[0].Index;
                     this.ListView1.Items[index] = this.makeNewListItem(ref track);
-                    // Value is set to i, not i + 1, so the bar reaches Count - 1 at most before it
-                    // is hidden.
-                    this.ProgressBar1.Value = i;
+                    this.ProgressBar1.Value = i + 1;
                     this.ProgressBar1.Refresh();
                 }
                 catch (Exception exception2)

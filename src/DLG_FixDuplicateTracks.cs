@@ -518,6 +518,11 @@ namespace metaIPod
                 for (int m = Information.UBound(arr.ToArray(), 1); t <= m; t++)
                 {
                     var itLTT = (itLibTrack)arr[t];
+                    // Tracks already queued for deletion stay hidden, as in the plain list.
+                    if (ifDuplicateIsOfDeletedTrack(ref itLTT))
+                    {
+                        continue;
+                    }
                     ListViewItem _itemToAdd = iTunesLibraryTrackToAdd(ref itLTT);
                     // Every copy except the keeper starts checked.
                     if (MoreRecent != t)

@@ -640,7 +640,8 @@ namespace metaIPod
         private ListViewItem new_listViewItem_from_folderTrack(ref folderTrack track)
         {
             // Every rebuild of the list re-reads tags from disk for each remaining track. A file
-            // that has vanished or cannot be parsed throws here and aborts the whole refresh.
+            // that has vanished or cannot be parsed throws here, and update_ListView1 leaves it
+            // out.
             var tagFile = TagLib.File.Create(track.location);
 
             string title = tagFile.Tag.Title;
@@ -697,8 +698,14 @@ namespace metaIPod
                 folderTrack track = (folderTrack)GlobalVars.globalFolderTracks[i];
                 if (!folderTrack_is_in_tracksToDelete(ref track))
                 {
-                    ListViewItem listViewItem = new_listViewItem_from_folderTrack(ref track);
-                    this.ListView1.Items.Add(listViewItem);
+                    try
+                    {
+                        ListViewItem listViewItem = new_listViewItem_from_folderTrack(ref track);
+                        this.ListView1.Items.Add(listViewItem);
+                    }
+                    catch (Exception)
+                    {
+                    }
                 }
             }
         }

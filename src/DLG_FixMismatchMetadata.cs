@@ -972,7 +972,8 @@ namespace metaIPod
 				// tracks with a non-empty location, so a path is present here.
 				TagLib.File tagFile = TagLib.File.Create(theTrack.itTrackLocation);
 				// Each field has its own try, so a failure on title does not stop artist or album
-				// from being applied.
+				// from being applied; the track stays mismatched if any field failed.
+				bool applied = true;
 				try
 				{
 					// radio_iPodRating is the upper, library-side radio of the Title group. When
@@ -991,6 +992,7 @@ namespace metaIPod
 				}
 				catch (Exception)
 				{
+					applied = false;
 				}
 				try
 				{
@@ -1009,6 +1011,7 @@ namespace metaIPod
 				}
 				catch (Exception)
 				{
+					applied = false;
 				}
 				try
 				{
@@ -1024,19 +1027,21 @@ namespace metaIPod
 				}
 				catch (Exception)
 				{
+					applied = false;
 				}
 				// The file is saved only after all three fields are set. If Create or Save throws,
-				// the outer catch skips clearing the mismatch flag and refreshing the row, so the
-				// track stays marked as mismatched.
+				// the outer catch says why and skips clearing the mismatch flag and refreshing the
+				// row, so the track stays marked as mismatched.
 				tagFile.Save();
-				theTrack.b_metaTagsMismatched = false;
+				theTrack.b_metaTagsMismatched = !applied;
 				// Replacing the item rebuilds its icon from the current title and artist, so a
 				// resolved row shows the check image. Album is not part of that test.
 				this.ListView1.Items[this.ListView1.SelectedItems[0].Index] = this.generateListViewItem(ref theTrack);
 				this.ListView1.Refresh();
 			}
-			catch (Exception)
+			catch (Exception ex)
 			{
+				MessageBox.Show(ex.Message, Text);
 			}
 		}
 

@@ -568,6 +568,7 @@ namespace metaIPod
                             ProjectData.SetProjectError(exception1);
                             ProjectData.ClearProjectError();
                         }
+                        albumArtForTrack.Dispose();
                     }
                     if (this.UpdatedStatusEvent != null)
                     {
@@ -784,6 +785,11 @@ namespace metaIPod
         /// </summary>
         private void btn_AutoSpreadArt_Click(object sender, EventArgs e)
         {
+            // One worker at a time: a spread or an iPod scan that is running is left to finish.
+            if (this.isThreadAlive)
+            {
+                return;
+            }
             this.isThreadAlive = true;
             this.ProgressBar1.Maximum = GlobalVars.iTunesLibraryTracks.Length;
             this.ProgressBar1.Visible = true;

@@ -27,11 +27,11 @@ namespace metaIPod
 				// Save to the file as well
 				TagLib.File fileRef = TagLib.File.Create(thisITtrack.Location);
 				fileRef.Tag.Title = tbx_Name.Text;
-				// Only one performer and one genre are written back, so a file showing "A, B" ends
-				// up with the single value "A, B".
-				fileRef.Tag.Performers = new string[] { tbx_Artist.Text };
+				// Several performers or genres are shown joined with ", ", so they are split there
+				// again.
+				fileRef.Tag.Performers = tbx_Artist.Text.Split(new string[] { ", " }, System.StringSplitOptions.None);
 				fileRef.Tag.Album = tbx_Album.Text;
-				fileRef.Tag.Genres = new string[] { tbx_Genre.Text };
+				fileRef.Tag.Genres = tbx_Genre.Text.Split(new string[] { ", " }, System.StringSplitOptions.None);
 				fileRef.Tag.Comment = tbx_Comments.Text;
 				fileRef.Save();
 			}
@@ -190,11 +190,19 @@ namespace metaIPod
 					}
 					catch (System.Exception ex)
 					{
+						// The preview keeps the old art when iTunes did not take the new one.
+						return;
 					}
 
 					try
 					{
+						// FromFile keeps the file open until the image is disposed.
+						Image oldImage = picBox_AlbumArt.Image;
 						picBox_AlbumArt.Image = Image.FromFile(ofd_SelectNewAlbumArt.FileName);
+						if (oldImage != null)
+						{
+							oldImage.Dispose();
+						}
 					}
 					catch (System.Exception ex)
 					{

@@ -2016,6 +2016,7 @@ namespace metaIPod
         {
             DLG_AutoAssignRatings localfrm = new DLG_AutoAssignRatings();
             localfrm.ShowDialog();
+            localfrm.Dispose();
             DLG_AutoAssignRatings.updateTracksWithoutRatingsCount();
             Label3.Text = DLG_AutoAssignRatings.tracksWithoutRatingsCount.ToString();
         }

@@ -363,70 +363,76 @@ namespace metaIPod
 		{
 			if (thisPod.isIPhone)
 			{
-				this.dbFileStream = new FileStream(GlobalVars.tempFileFolderLocation + "iTunesDB", FileMode.Open);
+				this.dbFileStream = new FileStream(GlobalVars.tempFileFolderLocation + "iTunesDB", FileMode.Open, FileAccess.Read);
 			}
 			else
 			{
-				this.dbFileStream = new FileStream(thisPod.driveInfo.RootDirectory.ToString() + "iPod_Control\\iTunes\\iTunesDB", FileMode.Open);
+				this.dbFileStream = new FileStream(thisPod.driveInfo.RootDirectory.ToString() + "iPod_Control\\iTunes\\iTunesDB", FileMode.Open, FileAccess.Read);
 			}
 			
-			this.dbReader = new BinaryReader(this.dbFileStream, System.Text.Encoding.UTF8);
-			
-			string mhliString = new string(this.dbReader.ReadChars(4));
-			int mhbdHeaderLength = checked((int) this.dbReader.ReadUInt32());
-			thisPod.podDatabase.mhbdTotalSize = this.dbReader.ReadUInt32();
-			this.dbReader.ReadBytes(8);
-			int mhliChunkLength = checked((int) this.dbReader.ReadUInt32());
-			thisPod.podDatabase.totalMHSDs = checked((uint) mhliChunkLength);
-			this.dbReader.ReadBytes(checked(mhbdHeaderLength - 24));
-			int kk = 0;
-			checked
+			try
 			{
-				int loopTo = mhliChunkLength - 1;
-				int i;
-				for (i = kk; i <= loopTo; i++)
+				this.dbReader = new BinaryReader(this.dbFileStream, System.Text.Encoding.UTF8);
+			
+				string mhliString = new string(this.dbReader.ReadChars(4));
+				int mhbdHeaderLength = checked((int) this.dbReader.ReadUInt32());
+				thisPod.podDatabase.mhbdTotalSize = this.dbReader.ReadUInt32();
+				this.dbReader.ReadBytes(8);
+				int mhliChunkLength = checked((int) this.dbReader.ReadUInt32());
+				thisPod.podDatabase.totalMHSDs = checked((uint) mhliChunkLength);
+				this.dbReader.ReadBytes(checked(mhbdHeaderLength - 24));
+				int kk = 0;
+				checked
 				{
-					mhliString = new string(this.dbReader.ReadChars(4));
-					int mhbdHeaderLengthX = checked((int) this.dbReader.ReadUInt32());
-					
-					int mhliTotalLength = checked((int) this.dbReader.ReadUInt32());
-					int mhliType = checked((int) this.dbReader.ReadUInt32());
-					this.dbReader.ReadBytes(checked(mhbdHeaderLengthX - 16));
-					//' padded rest of header bytes
-					
-					switch (mhliType)
+					int loopTo = mhliChunkLength - 1;
+					int i;
+					for (i = kk; i <= loopTo; i++)
 					{
-						case 1:
-							thisPod.podDatabase.mhsd1TotalSize = checked((uint) mhliTotalLength);
-							mhliString = new string(this.dbReader.ReadChars(4));
-							int mhsdChunkLength = checked((int) this.dbReader.ReadUInt32());
-							// The rounding arithmetic works out to count - 1 + 1, i.e. exactly the
-							// count, so a count of 0 gives an empty array.
-							PodTrack[] tempRefVar = new PodTrack[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
-							thisPod.podDatabase.trackData = tempRefVar;
-							this.dbReader.ReadBytes(checked(mhsdChunkLength - 12));
-							this.parseMHIT_WithLocalVar(ref thisPod);
-							// continue bypasses the skip below, because the parse methods have
-							// already consumed the content. Any other type is skipped by its total
-							// length minus its header.
-							continue;
-						case 2:
-							thisPod.podDatabase.mhsd2TotalSize = checked((uint) mhliTotalLength);
-							mhliString = new string(this.dbReader.ReadChars(4));
-							int mhsdChunkLength2 = checked((int) this.dbReader.ReadUInt32());
-							PodPlaylist[] tempRefVar2 = new PodPlaylist[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
-							thisPod.podDatabase.playlistData = tempRefVar2;
-							this.dbReader.ReadBytes(checked(mhsdChunkLength2 - 12));
-							this.parseMHYP_WithLocalVar(ref thisPod);
-							continue;
+						mhliString = new string(this.dbReader.ReadChars(4));
+						int mhbdHeaderLengthX = checked((int) this.dbReader.ReadUInt32());
+					
+						int mhliTotalLength = checked((int) this.dbReader.ReadUInt32());
+						int mhliType = checked((int) this.dbReader.ReadUInt32());
+						this.dbReader.ReadBytes(checked(mhbdHeaderLengthX - 16));
+						//' padded rest of header bytes
+					
+						switch (mhliType)
+						{
+							case 1:
+								thisPod.podDatabase.mhsd1TotalSize = checked((uint) mhliTotalLength);
+								mhliString = new string(this.dbReader.ReadChars(4));
+								int mhsdChunkLength = checked((int) this.dbReader.ReadUInt32());
+								// The rounding arithmetic works out to count - 1 + 1, i.e. exactly the
+								// count, so a count of 0 gives an empty array.
+								PodTrack[] tempRefVar = new PodTrack[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
+								thisPod.podDatabase.trackData = tempRefVar;
+								this.dbReader.ReadBytes(checked(mhsdChunkLength - 12));
+								this.parseMHIT_WithLocalVar(ref thisPod);
+								// continue bypasses the skip below, because the parse methods have
+								// already consumed the content. Any other type is skipped by its total
+								// length minus its header.
+								continue;
+							case 2:
+								thisPod.podDatabase.mhsd2TotalSize = checked((uint) mhliTotalLength);
+								mhliString = new string(this.dbReader.ReadChars(4));
+								int mhsdChunkLength2 = checked((int) this.dbReader.ReadUInt32());
+								PodPlaylist[] tempRefVar2 = new PodPlaylist[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
+								thisPod.podDatabase.playlistData = tempRefVar2;
+								this.dbReader.ReadBytes(checked(mhsdChunkLength2 - 12));
+								this.parseMHYP_WithLocalVar(ref thisPod);
+								continue;
+						}
+						this.dbReader.ReadBytes(checked(mhliTotalLength - mhbdHeaderLengthX));
 					}
-					this.dbReader.ReadBytes(checked(mhliTotalLength - mhbdHeaderLengthX));
 				}
-				this.dbFileStream.Close();
-				
-				if (this.OnDBScanComplete != null)
-					this.OnDBScanComplete();
 			}
+			finally
+			{
+				this.dbFileStream.Close();
+			}
+			
+			if (this.OnDBScanComplete != null)
+				this.OnDBScanComplete();
 		}
 	}
 }

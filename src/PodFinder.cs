@@ -270,15 +270,20 @@ namespace metaIPod
                         FileStream newFile = new FileStream(thisPod.driveInfo.RootDirectory.ToString() + @"iPod_Control\iTunes\iTunesPrefs", FileMode.Create, FileAccess.Write);
                         BinaryWriter newStream = new BinaryWriter(newFile, System.Text.Encoding.UTF8);
 
-                        int Loop1 = 0;
-                        while (Loop1 <= (bytesFromFile.Count - 1))
+                        try
                         {
-                            newStream.Write((byte)bytesFromFile[Loop1]);
-                            Loop1 += 1;
+                            int Loop1 = 0;
+                            while (Loop1 <= (bytesFromFile.Count - 1))
+                            {
+                                newStream.Write((byte)bytesFromFile[Loop1]);
+                                Loop1 += 1;
+                            }
                         }
-
-                        newStream.Close();
-                        newFile.Close();
+                        finally
+                        {
+                            newStream.Close();
+                            newFile.Close();
+                        }
                     }
                 }
                 catch (Exception ex)

@@ -186,17 +186,22 @@ namespace metaIPod
                 PodPhone.iPhoneFile file = PodPhone.iPhoneFile.OpenRead(_phone, sourceOnPhone);
 
                 FileStream newFile = File.OpenWrite(destinationOnComputer);
-                int read = file.Read(buffer, 0, buffer.Length);
-
-                // Copies in 8192-byte chunks until the phone file reports zero bytes read.
-                while (read > 0)
+                try
                 {
-                    newFile.Write(buffer, 0, read);
-                    read = file.Read(buffer, 0, buffer.Length);
-                }
+                    int read = file.Read(buffer, 0, buffer.Length);
 
-                file.Close();
-                newFile.Close();
+                    // Copies in 8192-byte chunks until the phone file reports zero bytes read.
+                    while (read > 0)
+                    {
+                        newFile.Write(buffer, 0, read);
+                        read = file.Read(buffer, 0, buffer.Length);
+                    }
+                }
+                finally
+                {
+                    file.Close();
+                    newFile.Close();
+                }
 
                 return true;
             }
@@ -222,10 +227,16 @@ namespace metaIPod
                 PodPhone.iPhoneFile file;
                 _phone.SetCurrentDirectory("");
                 file = PodPhone.iPhoneFile.OpenRead(_phone, sourceOnPhone);
-                file.Seek(thisOffset, SeekOrigin.Begin);
-                file.Read(returnBytes, 0, thisLength);
-                file.Flush();
-                file.Close();
+                try
+                {
+                    file.Seek(thisOffset, SeekOrigin.Begin);
+                    file.Read(returnBytes, 0, thisLength);
+                    file.Flush();
+                }
+                finally
+                {
+                    file.Close();
+                }
             }
 
             return returnBytes;

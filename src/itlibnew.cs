@@ -210,7 +210,7 @@ namespace metaIPod
                 thisFilename = thisFilename.Replace("%n", "");
             }
 
-            thisFilename.Replace(".", "");
+            thisFilename = thisFilename.Replace(".", "");
 
             destinationFilepath = GlobalVars.musicFolderRootDir + replaceBadFileNameCharacters(thisFilename + getPodTrackExtension(thisPodTrack.FileSource));
 
