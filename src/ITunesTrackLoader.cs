@@ -37,6 +37,9 @@ namespace metaIPod
                 ProjectData.ClearProjectError();
                 return;
             }
+            // PDF tracks are left out of the track list, so PDF files are not looked for either.
+            if (thisType == ".pdf")
+                return;
 
             // Linear check keeps each extension in the list only once.
             int lastIndex = checked(suppFileTypes.Count - 1);

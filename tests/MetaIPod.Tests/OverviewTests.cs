@@ -190,7 +190,10 @@ namespace metaIPod.Tests
                 string ogg = Path.Combine(lib.Folder, "music/A/other.ogg");
                 File.WriteAllText(ogg, "");
                 File.WriteAllText(Path.Combine(lib.Folder, "known.ogg"), "");
-                lib.Write("<track name='Held' location='" + held + "'/><track name='Known' location='" + Path.Combine(lib.Folder, "known.ogg") + "'/>");
+                string booklet = Path.Combine(lib.Folder, "music/A/booklet.pdf");
+                File.WriteAllText(booklet, "");
+                lib.Write("<track name='Held' location='" + held + "'/><track name='Known' location='" + Path.Combine(lib.Folder, "known.ogg") + "'/>" +
+                          "<track name='Booklet' location='" + booklet + "'/>");
                 ITunesTrackLoader loader = Load();
 
                 ArrayList found = loader.loadFolderData(Path.Combine(lib.Folder, "music"));
