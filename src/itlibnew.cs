@@ -175,7 +175,7 @@ namespace metaIPod
     {
         public static string replaceBadFileNameCharacters(string thisPath)
         {
-            return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "");
+            return thisPath.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "").Replace("*", "").Replace("|", "").Replace("\"", "");
         }
 
         private static string replaceDirectoryFileDividers(string thisString)
