@@ -93,6 +93,9 @@ namespace metaIPod.Tests
                     Assert.True(v.Visible);
                     v.tboxRating.Text = "4.5";
                     v.OK_Button.PerformClick();
+                    // Mono keeps the message box among the window's owned forms; released here, not by a
+                    // finalizer when the test domain unloads.
+                    v.Dispose();
                 });
 
                 XElement track = XDocument.Load(lib.LibraryFile).Root.Element("track");
