@@ -435,7 +435,7 @@ namespace metaIPod
 
         private string ReplaceInvalidPathCharacters(string stringForReplacement)
         {
-            return stringForReplacement.Replace(":", "").Replace("<", "").Replace(">", "").Replace("?", "").Replace("%", "").Replace("/", "").Replace("*", "").Replace("|", "").Replace("\"", "");
+            return TrackTransfer.replaceBadFileNameCharacters(stringForReplacement);
         }
 
         private void setAlbumArt()

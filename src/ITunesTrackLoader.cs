@@ -304,7 +304,8 @@ namespace metaIPod
                     for (int j = i + 1; j <= unchecked(GlobalVars.iTunesLibraryTracks.Length - 1); j++)
                     {
                         // Pairs need equal title, artist, album and extension, with track i
-                        // located and titles not empty. Once j is flagged it is never matched again, so three copies count as two.
+                        // located and titles not empty. Once j is flagged it is never matched
+                        // again, so three copies count as two.
                         if (GlobalVars.iTunesLibraryTracks[i].b_hasLocation & !(Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].metaTitle, "", false) == 0) & !(GlobalVars.iTunesLibraryTracks[i].metaTitle == null) & !(Operators.CompareString(GlobalVars.iTunesLibraryTracks[j].metaTitle, "", false) == 0) & (Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].metaTitle, GlobalVars.iTunesLibraryTracks[j].metaTitle, false) == 0 & Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].metaArtist, GlobalVars.iTunesLibraryTracks[j].metaArtist, false) == 0) & Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].metaAlbum, GlobalVars.iTunesLibraryTracks[j].metaAlbum, false) == 0 & !GlobalVars.iTunesLibraryTracks[j].b_hasDuplicate && Operators.CompareString(Path.GetExtension(GlobalVars.iTunesLibraryTracks[i].itTrackLocation), Path.GetExtension(GlobalVars.iTunesLibraryTracks[j].itTrackLocation), false) == 0)
                         {
                             GlobalVars.iTunesLibraryTracks[i].b_hasDuplicate = true;
