@@ -40,9 +40,9 @@ namespace metaIPod
 		private string CharStrOut(int lengthStr)
 		{
 			string tempCharStr = "";
-			double ss;
+			double ii;
 			double loopTo = (double) lengthStr / 2 - 1;
-			for (ss = 0.0; ss <= loopTo; ss++)
+			for (ii = 0.0; ii <= loopTo; ii++)
 			{
 				tempCharStr += Conversions.ToString(Strings.ChrW(Convert.ToInt32(dbReader.ReadUInt16())));
 			}
@@ -52,7 +52,7 @@ namespace metaIPod
 		// Function returns a string for "system query times" which are used in the iTunes Page, takes milliseconds only.
 		private string SystemTime(long longTimeMillis)
 		{
-			System.Int32 Hours = 0;
+			int Hours = 0;
 			
 			//'Initialize variables
 			string strTime = "";
@@ -121,80 +121,80 @@ namespace metaIPod
 		/// Track records. Header fields up to songID add up to 120 bytes. Both arrays have count +
 		/// 1 slots, and the spare slot is left null or 0.
 		/// </summary>
-		private void parseMHIT_WithLocalVar(ref PodObject o)
+		private void parseMHIT(ref PodObject thisPod)
 		{
 			checked
 			{
 				string mhliString;
 				
-				int numOfSongs = o.podDatabase.trackData.Length;
-				uint[] tempArr = new uint[checked(numOfSongs + 1)];
-				PodTrack[] tempRefVar = new PodTrack[checked(numOfSongs + 1)];
+				int numOfSongs = thisPod.podDatabase.trackData.Length;
+				uint[] trackIDs = new uint[checked(numOfSongs + 1)];
+				PodTrack[] tracks = new PodTrack[checked(numOfSongs + 1)];
 				int ii = 0;
 				int loopTo = checked(numOfSongs - 1);
-				for (ii = ii; ii <= loopTo; ii++)
+				for (ii = 0; ii <= loopTo; ii++)
 				{
-					tempRefVar[ii] = new PodTrack();
+					tracks[ii] = new PodTrack();
 					mhliString = new string(this.dbReader.ReadChars(4));
 					//' Chunk = mhit
 					int mhliHeaderLength = checked((int) this.dbReader.ReadUInt32());
 					int mhliChunkLength = checked((int) this.dbReader.ReadUInt32());
 					int mhodCount = checked((int) this.dbReader.ReadUInt32());
 					
-					tempRefVar[ii].TrackIDNum = checked((int) this.dbReader.ReadUInt32());
-					tempArr[ii] = checked((uint) tempRefVar[ii].TrackIDNum);
+					tracks[ii].TrackIDNum = checked((int) this.dbReader.ReadUInt32());
+					trackIDs[ii] = checked((uint) tracks[ii].TrackIDNum);
 					
 					int mhliUnknownLongArea_time_add_mod_create = checked((int) this.dbReader.ReadUInt32());
 					int mhliSetTimeMark = checked((int) this.dbReader.ReadUInt32());
 					this.dbReader.ReadBytes(3);
 					
-					tempRefVar[ii].Stars = this.dbReader.ReadByte();
+					tracks[ii].Stars = this.dbReader.ReadByte();
 					
 					this.dbReader.ReadBytes(4);
-					tempRefVar[ii].byteSize = checked((int) this.dbReader.ReadUInt32());
+					tracks[ii].byteSize = checked((int) this.dbReader.ReadUInt32());
 					// Dividing by 1048576 gives the size in MiB, rounded. Example: 5242880 bytes
 					// gives 5.
-					tempRefVar[ii].Size = checked((int) Math.Round(tempRefVar[ii].byteSize / 1048576.0));
+					tracks[ii].Size = checked((int) Math.Round(tracks[ii].byteSize / 1048576.0));
 					
-					tempRefVar[ii].timeInMillis = this.dbReader.ReadUInt32();
+					tracks[ii].timeInMillis = this.dbReader.ReadUInt32();
 					// Rounds to whole seconds first, so the formatted time never shows
 					// milliseconds.
-					tempRefVar[ii].timeInSeconds = checked((long) Math.Round((double) tempRefVar[ii].timeInMillis / 1000));
+					tracks[ii].timeInSeconds = checked((long) Math.Round((double) tracks[ii].timeInMillis / 1000));
 					//'Now it is time to build the form a person would expect it as.. (4:52)
-					tempRefVar[ii].Time = this.SystemTime(checked(tempRefVar[ii].timeInSeconds * 1000L));
+					tracks[ii].Time = this.SystemTime(checked(tracks[ii].timeInSeconds * 1000L));
 					
-					tempRefVar[ii].TrackNumberInAlbum = checked((int) this.dbReader.ReadUInt32());
-					tempRefVar[ii].TotalTracksInAlbum = checked((int) this.dbReader.ReadUInt32());
+					tracks[ii].TrackNumberInAlbum = checked((int) this.dbReader.ReadUInt32());
+					tracks[ii].TotalTracksInAlbum = checked((int) this.dbReader.ReadUInt32());
 					
-					tempRefVar[ii].Year = this.dbReader.ReadUInt32();
-					tempRefVar[ii].bitrate = checked((int) this.dbReader.ReadUInt32());
+					tracks[ii].Year = this.dbReader.ReadUInt32();
+					tracks[ii].bitrate = checked((int) this.dbReader.ReadUInt32());
 					this.dbReader.ReadBytes(20);
 					//' 20 bytes set to null, do not know
 					
-					tempRefVar[ii].playCount = checked((int) this.dbReader.ReadUInt32());
+					tracks[ii].playCount = checked((int) this.dbReader.ReadUInt32());
 					this.dbReader.ReadBytes(20);
 					//' 20 bytes set to null, do not know
 					
 					System.DateTime tempDateStruct = new System.DateTime(1904, 1, 1, 0, 0, 0, 0);
-					tempRefVar[ii].dateAdded = tempDateStruct.AddSeconds(this.dbReader.ReadUInt32());
+					tracks[ii].dateAdded = tempDateStruct.AddSeconds(this.dbReader.ReadUInt32());
 					
 					this.dbReader.ReadBytes(4);
 					
-					tempRefVar[ii].songID = this.dbReader.ReadUInt64();
+					tracks[ii].songID = this.dbReader.ReadUInt64();
 					this.dbReader.ReadBytes(checked(mhliHeaderLength - 120));
 					
 					
 					//''Set blank variables
-					tempRefVar[ii].Album = "Unknown Album";
-					tempRefVar[ii].Artist = "Unknown Artist";
-					tempRefVar[ii].Name = "Unknown Name";
-					tempRefVar[ii].Genre = "Unknown Genre";
-					tempRefVar[ii].Filetype = "Unknown Type";
+					tracks[ii].Album = "Unknown Album";
+					tracks[ii].Artist = "Unknown Artist";
+					tracks[ii].Name = "Unknown Name";
+					tracks[ii].Genre = "Unknown Genre";
+					tracks[ii].Filetype = "Unknown Type";
 					
 					//' Recieves Title, Artist, Album, Genre, Filetype, Comment, TimeAdd, TimeMod, DevPath
 					int jj = 0;
 					int loopTo1 = checked(mhodCount - 1);
-					for (jj = jj; jj <= loopTo1; jj++)
+					for (jj = 0; jj <= loopTo1; jj++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
 						//' mhod - title is first stinger
@@ -213,25 +213,25 @@ namespace metaIPod
 							switch (mhodType)
 							{
 								case 1:
-									tempRefVar[ii].Name = this.CharStrOut(mhodStrLength);
+									tracks[ii].Name = this.CharStrOut(mhodStrLength);
 									break;
 								case 2:
-									tempRefVar[ii].FileSource = this.CharStrOut(mhodStrLength);
+									tracks[ii].FileSource = this.CharStrOut(mhodStrLength);
 									break;
 								case 3:
-									tempRefVar[ii].Album = this.CharStrOut(mhodStrLength);
+									tracks[ii].Album = this.CharStrOut(mhodStrLength);
 									break;
 								case 4:
-									tempRefVar[ii].Artist = this.CharStrOut(mhodStrLength);
+									tracks[ii].Artist = this.CharStrOut(mhodStrLength);
 									break;
 								case 5:
-									tempRefVar[ii].Genre = this.CharStrOut(mhodStrLength);
+									tracks[ii].Genre = this.CharStrOut(mhodStrLength);
 									break;
 								case 6:
-									tempRefVar[ii].Filetype = this.CharStrOut(mhodStrLength);
-									if (tempRefVar[ii].Filetype.Contains("Purchased"))
+									tracks[ii].Filetype = this.CharStrOut(mhodStrLength);
+									if (tracks[ii].Filetype.Contains("Purchased"))
 									{
-										tempRefVar[ii].isPurchased = true;
+										tracks[ii].isPurchased = true;
 									}
 									break;
 								default:
@@ -247,27 +247,27 @@ namespace metaIPod
 					
 					// Flags come from the file-type text. isMusic and isVideo are only ever set to
 					// true here.
-					if (tempRefVar[ii].Filetype.Contains("Protected"))
+					if (tracks[ii].Filetype.Contains("Protected"))
 					{
-						tempRefVar[ii].isProtected = true;
+						tracks[ii].isProtected = true;
 					}
 					else
 					{
-						tempRefVar[ii].isProtected = false;
+						tracks[ii].isProtected = false;
 					}
 					
-					if (tempRefVar[ii].Filetype.Contains("audio"))
+					if (tracks[ii].Filetype.Contains("audio"))
 					{
-						tempRefVar[ii].isMusic = true;
+						tracks[ii].isMusic = true;
 					}
-					else if (tempRefVar[ii].Filetype.Contains("video"))
+					else if (tracks[ii].Filetype.Contains("video"))
 					{
-						tempRefVar[ii].isVideo = true;
+						tracks[ii].isVideo = true;
 					}
 					
 				}
-				o.podDatabase.trackIDrefArray = tempArr;
-				o.podDatabase.trackData = tempRefVar;
+				thisPod.podDatabase.trackIDrefArray = trackIDs;
+				thisPod.podDatabase.trackData = tracks;
 			}
 
 		}
@@ -276,40 +276,39 @@ namespace metaIPod
 		/// Playlists. The header fields read add up to 21 bytes. The trackIDs array has item count
 		/// + 1 slots.
 		/// </summary>
-		private void parseMHYP_WithLocalVar(ref PodObject o)
+		private void parseMHYP(ref PodObject thisPod)
 		{
 			checked
 			{
 				string mhliString;
 				
-				int numberOfPlayLists = o.podDatabase.playlistData.Length;
-				PodPlaylist[] tempRefVar = new PodPlaylist[checked(numberOfPlayLists + 1)];
+				int numberOfPlayLists = thisPod.podDatabase.playlistData.Length;
+				PodPlaylist[] playlists = new PodPlaylist[checked(numberOfPlayLists + 1)];
 				
 				int ii = 0;
 				int loopTo = checked(numberOfPlayLists - 1);
-				for (ii = ii; ii <= loopTo; ii++)
+				for (ii = 0; ii <= loopTo; ii++)
 				{
-					tempRefVar[ii] = new PodPlaylist();
+					playlists[ii] = new PodPlaylist();
 					mhliString = new string(this.dbReader.ReadChars(4));
 					//' Playlist Header
 					int headerLengthPL = checked((int) this.dbReader.ReadUInt32());
 					
 					long mhypTotalLength = this.dbReader.ReadUInt32();
-					tempRefVar[ii].mhypTotalLength = checked((uint) mhypTotalLength);
+					playlists[ii].mhypTotalLength = checked((uint) mhypTotalLength);
 					
 					long mhypPlaylistCount = this.dbReader.ReadUInt32();
 					long mhypPlaylistItemCountTotalCount = this.checkCount(this.dbReader.ReadUInt32());
-					tempRefVar[ii].mhypPlaylistItemCount = checked((uint) mhypPlaylistItemCountTotalCount);
+					playlists[ii].mhypPlaylistItemCount = checked((uint) mhypPlaylistItemCountTotalCount);
 					
-					tempRefVar[ii].isMasterList = this.dbReader.ReadByte();
+					playlists[ii].isMasterList = this.dbReader.ReadByte();
 					
 					this.dbReader.ReadBytes(checked(headerLengthPL - 21));
 					
-					uint[] tempRefVar2 = new uint[checked((long) (mhypPlaylistItemCountTotalCount + 1))];
-					tempRefVar[ii].trackIDs = tempRefVar2;
+					playlists[ii].trackIDs = new uint[checked((long) (mhypPlaylistItemCountTotalCount + 1))];
 					int kk = 0;
 					long loopTo1 = Convert.ToInt64(mhypPlaylistCount - 1);
-					for (kk = kk; kk <= loopTo1; kk++)
+					for (kk = 0; kk <= loopTo1; kk++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
 						int mhypHeaderLength = checked((int) this.dbReader.ReadUInt32());
@@ -321,7 +320,7 @@ namespace metaIPod
 							// rest of the chunk is the title characters.
 							this.dbReader.ReadBytes(24);
 							//' 24 more bytes to change the string byte location forwards by 16 bytes from elsewhere
-							tempRefVar[ii].title = this.CharStrOut(checked(mhypChunkLength - 40));
+							playlists[ii].title = this.CharStrOut(checked(mhypChunkLength - 40));
 						}
 						else
 						{
@@ -331,7 +330,7 @@ namespace metaIPod
 					}
 					int jj = 0;
 					loopTo1 = checked((long) (mhypPlaylistItemCountTotalCount - 1));
-					for (jj = jj; jj <= loopTo1; jj++)
+					for (jj = 0; jj <= loopTo1; jj++)
 					{
 						// The tag is read as a number only to move forward; its value is not used.
 						mhliString = Conversions.ToString(this.dbReader.ReadUInt32());
@@ -342,18 +341,18 @@ namespace metaIPod
 						this.dbReader.ReadBytes(8);
 						// Tag, lengths, type, 8 skipped bytes and the id make 28 bytes, so the
 						// rest of the chunk is skipped.
-						tempRefVar[ii].trackIDs[jj] = Convert.ToUInt32(this.dbReader.ReadUInt32());
+						playlists[ii].trackIDs[jj] = this.dbReader.ReadUInt32();
 						this.dbReader.ReadBytes(checked(mhipChunkLength - 28));
 					}
 					
 					// A master playlist's title becomes the device title. If several are flagged,
 					// the last one read wins.
-					if (tempRefVar[ii].isMasterList != 0)
+					if (playlists[ii].isMasterList != 0)
 					{
-						o.title = tempRefVar[ii].title;
+						thisPod.title = playlists[ii].title;
 					}
 				}
-				o.podDatabase.playlistData = tempRefVar;
+				thisPod.podDatabase.playlistData = playlists;
 			}
 
 		}
@@ -378,13 +377,13 @@ namespace metaIPod
 				int mhbdHeaderLength = checked((int) this.dbReader.ReadUInt32());
 				thisPod.podDatabase.mhbdTotalSize = this.dbReader.ReadUInt32();
 				this.dbReader.ReadBytes(8);
-				int mhliChunkLength = checked((int) this.dbReader.ReadUInt32());
-				thisPod.podDatabase.totalMHSDs = checked((uint) mhliChunkLength);
+				int mhsdCount = checked((int) this.dbReader.ReadUInt32());
+				thisPod.podDatabase.totalMHSDs = checked((uint) mhsdCount);
 				this.dbReader.ReadBytes(checked(mhbdHeaderLength - 24));
 				int kk = 0;
 				checked
 				{
-					int loopTo = mhliChunkLength - 1;
+					int loopTo = mhsdCount - 1;
 					int i;
 					for (i = kk; i <= loopTo; i++)
 					{
@@ -402,12 +401,9 @@ namespace metaIPod
 								thisPod.podDatabase.mhsd1TotalSize = checked((uint) mhliTotalLength);
 								mhliString = new string(this.dbReader.ReadChars(4));
 								int mhsdChunkLength = checked((int) this.dbReader.ReadUInt32());
-								// The rounding arithmetic works out to count - 1 + 1, i.e. exactly the
-								// count, so a count of 0 gives an empty array.
-								PodTrack[] tempRefVar = new PodTrack[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
-								thisPod.podDatabase.trackData = tempRefVar;
+								thisPod.podDatabase.trackData = new PodTrack[checked((int) this.checkCount(this.dbReader.ReadUInt32()))];
 								this.dbReader.ReadBytes(checked(mhsdChunkLength - 12));
-								this.parseMHIT_WithLocalVar(ref thisPod);
+								this.parseMHIT(ref thisPod);
 								// continue bypasses the skip below, because the parse methods have
 								// already consumed the content. Any other type is skipped by its total
 								// length minus its header.
@@ -416,10 +412,9 @@ namespace metaIPod
 								thisPod.podDatabase.mhsd2TotalSize = checked((uint) mhliTotalLength);
 								mhliString = new string(this.dbReader.ReadChars(4));
 								int mhsdChunkLength2 = checked((int) this.dbReader.ReadUInt32());
-								PodPlaylist[] tempRefVar2 = new PodPlaylist[checked((int) Math.Round(Convert.ToDouble((double) this.checkCount(this.dbReader.ReadUInt32()) - 1) + 1))];
-								thisPod.podDatabase.playlistData = tempRefVar2;
+								thisPod.podDatabase.playlistData = new PodPlaylist[checked((int) this.checkCount(this.dbReader.ReadUInt32()))];
 								this.dbReader.ReadBytes(checked(mhsdChunkLength2 - 12));
-								this.parseMHYP_WithLocalVar(ref thisPod);
+								this.parseMHYP(ref thisPod);
 								continue;
 						}
 						this.dbReader.ReadBytes(checked(mhliTotalLength - mhbdHeaderLengthX));
