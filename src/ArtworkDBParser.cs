@@ -90,12 +90,11 @@ namespace metaIPod
 			
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
 			
-			metaIPod.PodArtwork[] temparr = new metaIPod.PodArtwork[checked(this.checkCount(numOfMiniTypes) + 1)];
-			this.artworkList = temparr;
+			this.artworkList = new metaIPod.PodArtwork[checked(this.checkCount(numOfMiniTypes) + 1)];
 			
 			System.Int32 ii = 1;
 			System.Int32 loopTo = numOfMiniTypes;
-			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.currentArtwork = new PodArtwork();
 				this.parseListObjects();
@@ -120,8 +119,7 @@ namespace metaIPod
 			System.DateTime originalRecordDate;
 			numOfImageData = checked((System.Int32) this.artReader.ReadUInt32());
 			// Sized to exactly the sub-record count, with no spare slot, unlike the parent list.
-			PodSubImageData[] tempRefVarLength = new metaIPod.PodSubImageData[checked(this.checkCount(numOfImageData) - 1 + 1)];
-			this.currentArtwork.subDatas = tempRefVarLength;
+			this.currentArtwork.subDatas = new metaIPod.PodSubImageData[this.checkCount(numOfImageData)];
 			
 			System.UInt32 miid = this.artReader.ReadUInt32();
 			//' Really Need this one
@@ -147,7 +145,7 @@ namespace metaIPod
 			
 			System.Int32 ii = 1;
 			System.Int32 loopTo = numOfImageData;
-			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.currentSubImage = new PodSubImageData();
 				this.parseSubMiniData();
@@ -188,13 +186,11 @@ namespace metaIPod
 			else
 			{
 				//' MHOD - For Char*,Long,Long,Long
-				System.String tempData2;
 				// String record: three uint32 fields (12 bytes), then the UTF-16 characters.
 				System.Int32 lengthOfStr = checked((System.Int32) this.artReader.ReadUInt32());
 				System.Int32 positionOfStr = checked((System.Int32) this.artReader.ReadUInt32());
 				System.Int32 encodingLeEndian = checked((System.Int32) this.artReader.ReadUInt32());
-				tempData2 = this.getCharStr(lengthOfStr);
-				this.currentSubImage.dataString = tempData2;
+				this.currentSubImage.dataString = this.getCharStr(lengthOfStr);
 				this.artReader.ReadBytes(mhniChunkLength);
 				//' padding bytes at end of record
 			}
@@ -246,9 +242,9 @@ namespace metaIPod
 		private System.String getCharStr(System.Int32 lengthStr)
 		{
 			System.String tempStuffStr = "";
-			System.Double ss = 1.0;
-			System.Double loopTo = lengthStr / 2.0;
-			for (ss = ss; ss <= loopTo; ss++)
+			double ii = 1.0;
+			double loopTo = lengthStr / 2.0;
+			for (ii = 1.0; ii <= loopTo; ii++)
 			{
 				tempStuffStr += Microsoft.VisualBasic.CompilerServices.Conversions.ToString(Strings.ChrW(System.Convert.ToInt32(this.artReader.ReadUInt16())));
 			}
@@ -260,22 +256,21 @@ namespace metaIPod
 		/// Album list: 12-byte header, then one album record per count. The array has count + 1
 		/// slots, so the last slot stays null.
 		/// </summary>
-		private void parseMHBD1(ref PodObject o)
+		private void parseMHLA(ref PodObject thisPod)
 		{
 			System.String mhliString = new System.String(this.artReader.ReadChars(4));
 			System.Int32 mhyiHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
 			System.Int32 numofAlbums = checked((System.Int32) this.artReader.ReadUInt32());
-			PodImageAlbum[] tempRefVar8 = new metaIPod.PodImageAlbum[checked(this.checkCount(numofAlbums) + 1)];
-			o.podArtworkAlbums = tempRefVar8;
+			thisPod.podArtworkAlbums = new metaIPod.PodImageAlbum[checked(this.checkCount(numofAlbums) + 1)];
 			this.artReader.ReadBytes(checked(mhyiHeaderLength - 12));
 			
-			System.Int32 right = checked(numofAlbums - 1);
-			System.Int32 yy = 0;
-			for (yy = yy; yy <= right; yy = checked(yy + 1))
+			int loopTo = checked(numofAlbums - 1);
+			int ii = 0;
+			for (ii = 0; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.currentAlbum = new PodImageAlbum();
 				this.parseMHYIs_listed();
-				o.podArtworkAlbums[yy] = this.currentAlbum;
+				thisPod.podArtworkAlbums[ii] = this.currentAlbum;
 			}
 		}
 		
@@ -296,8 +291,7 @@ namespace metaIPod
 			mhliChunkLength = checked((System.Int32) this.artReader.ReadUInt32());
 			numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
 			numOfTracks = checked((System.Int32) this.artReader.ReadUInt32());
-			int[] tempRefVar9 = new int[checked(this.checkCount(numOfTracks) + 1)];
-			this.currentAlbum.trackIDs = tempRefVar9;
+			this.currentAlbum.trackIDs = new int[checked(this.checkCount(numOfTracks) + 1)];
 			this.currentAlbum.albumName = "(" +
 				Microsoft.VisualBasic.CompilerServices.Conversions.ToString(numOfTracks) +
 				" Images)";
@@ -305,7 +299,7 @@ namespace metaIPod
 			albumID = checked((System.Int32) this.artReader.ReadUInt32());
 			encodingGarb = checked((System.Int32) this.artReader.ReadUInt32());
 			
-			System.Int32 text1a = this.artReader.ReadUInt16();
+			int unknownUInt16 = this.artReader.ReadUInt16();
 			
 			System.Int32 paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
 			mhliChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
@@ -313,7 +307,7 @@ namespace metaIPod
 			this.artReader.ReadBytes(checked(imhiHeaderLength - 32));
 			System.Int32 ii = 1;
 			System.Int32 loopTo = numOfMHYIs;
-			for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				// The album's own records get a holder of their own, so no image's data is
 				// overwritten.
@@ -323,7 +317,7 @@ namespace metaIPod
 			
 			System.Int32 iMHITS = 0;
 			System.Int32 loopTo1 = checked(numOfTracks - 1);
-			for (iMHITS = iMHITS; iMHITS <= loopTo1; iMHITS = checked(iMHITS + 1))
+			for (iMHITS = 0; iMHITS <= loopTo1; iMHITS = checked(iMHITS + 1))
 			{
 				this.currentAlbum.trackIDs[iMHITS] = this.parseMHITS();
 			}
@@ -358,9 +352,9 @@ namespace metaIPod
 			
 			System.Int32 numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
-			System.Int32 right = numOfMHYIs;
-			System.Int32 zx = 1;
-			for (zx = zx; zx <= right; zx = checked(zx + 1))
+			int loopTo = numOfMHYIs;
+			int ii = 1;
+			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.parseSubFACETypes();
 			}
@@ -415,9 +409,7 @@ namespace metaIPod
 			}
 			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(ex);
 				parserException = ex;
-				ProjectData.ClearProjectError();
 				return;
 			}
 			
@@ -444,7 +436,7 @@ namespace metaIPod
 				
 				System.Int32 ii = 1;
 				loopTo = numOfChilds;
-				for (ii = ii; ii <= loopTo; ii = checked(ii + 1))
+				for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 				{
 					//' for each read in number of childs
 					albumResult = this.parseListTypes();
@@ -459,7 +451,7 @@ namespace metaIPod
 					else if (albumResult == 2)
 					{
 						//' mhsd - albumlist
-						this.parseMHBD1(ref thisPod);
+						this.parseMHLA(ref thisPod);
 					}
 					else if (albumResult == 3)
 					{
@@ -473,9 +465,7 @@ namespace metaIPod
 			}
 			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(ex);
 				parserException = ex;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{

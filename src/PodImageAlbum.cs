@@ -2,7 +2,7 @@
 
 namespace metaIPod
 {
-	// albumLink - containted in mhbd1
+	// albumLink - containted in mhla
 	public class PodImageAlbum
 	{
 		/// <summary>
