@@ -28,7 +28,7 @@ namespace metaIPod
 		/// left can't be real. It is rejected before it sizes an array. Example: with 100 bytes
 		/// left, a count of 200 throws InvalidDataException.
 		/// </summary>
-		private System.Int32 checkCount(System.Int32 count)
+		private int checkCount(int count)
 		{
 			System.IO.Stream artStream = this.artReader.BaseStream;
 			if (count < 0 || count > artStream.Length - artStream.Position)
@@ -42,21 +42,21 @@ namespace metaIPod
 		/// File header: a 4-char tag plus seven uint32 fields make 32 bytes, so the header length
 		/// minus 32 skips whatever follows. The returned child count drives the top-level loop.
 		/// </summary>
-		private System.Int32 parseMHFDAndGIAL()
+		private int parseMHFDAndGIAL()
 		{
-			System.String mhfdString = new System.String(this.artReader.ReadChars(4));
+			string mhfdString = new string(this.artReader.ReadChars(4));
 			// The checked cast throws OverflowException for values above int.MaxValue instead of
 			// wrapping to a negative number.
-			System.Int32 mhfdHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 numOfChilds;
+			int mhfdHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int numOfChilds;
 			
-			System.Int32 mhfdTotalFileSize = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 displayFakeOffset = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 displayOffset = checked((System.Int32) this.artReader.ReadUInt32());
-			numOfChilds = checked((System.Int32) this.artReader.ReadUInt32());
+			int mhfdTotalFileSize = checked((int) this.artReader.ReadUInt32());
+			int displayFakeOffset = checked((int) this.artReader.ReadUInt32());
+			int displayOffset = checked((int) this.artReader.ReadUInt32());
+			numOfChilds = checked((int) this.artReader.ReadUInt32());
 			
-			System.Int32 thirdOffset = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 fileHash = checked((System.Int32) this.artReader.ReadUInt32());
+			int thirdOffset = checked((int) this.artReader.ReadUInt32());
+			int fileHash = checked((int) this.artReader.ReadUInt32());
 			this.artReader.ReadBytes(checked(mhfdHeaderLength - 32));
 			return numOfChilds;
 		}
@@ -65,14 +65,14 @@ namespace metaIPod
 		/// List-holder header: tag, length and two uint32 fields make 16 bytes. The caller treats
 		/// the last field read as the list type (1, 2 or 3).
 		/// </summary>
-		private System.Int32 parseListTypes()
+		private int parseListTypes()
 		{
-			System.String mhlsString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhlsHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhlsString = new string(this.artReader.ReadChars(4));
+			int mhlsHeaderLength = checked((int) this.artReader.ReadUInt32());
 			
-			System.Int32 mhlsCount = checked((System.Int32) this.artReader.ReadUInt32());
+			int mhlsCount = checked((int) this.artReader.ReadUInt32());
 			
-			System.Int32 numOfMiniTypes = checked((System.Int32) this.artReader.ReadUInt32());
+			int numOfMiniTypes = checked((int) this.artReader.ReadUInt32());
 			
 			this.artReader.ReadBytes(checked(mhlsHeaderLength - 16));
 			return numOfMiniTypes;
@@ -84,16 +84,16 @@ namespace metaIPod
 		/// </summary>
 		private void parseMHLI()
 		{
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 numOfMiniTypes = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int numOfMiniTypes = checked((int) this.artReader.ReadUInt32());
 			
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
 			
 			this.artworkList = new metaIPod.PodArtwork[checked(this.checkCount(numOfMiniTypes) + 1)];
 			
-			System.Int32 ii = 1;
-			System.Int32 loopTo = numOfMiniTypes;
+			int ii = 1;
+			int loopTo = numOfMiniTypes;
 			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.currentArtwork = new PodArtwork();
@@ -109,29 +109,29 @@ namespace metaIPod
 		/// </summary>
 		private void parseListObjects()
 		{
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.UInt32 mhliHeaderLength = this.artReader.ReadUInt32();
-			System.UInt32 mhliTotalLength = this.artReader.ReadUInt32();
-			System.Int32 numOfImageData;
-			System.UInt32 artistDBID;
-			System.UInt32 totalSizeOfOriginalRounded;
-			System.UInt64 songID;
+			string mhliString = new string(this.artReader.ReadChars(4));
+			uint mhliHeaderLength = this.artReader.ReadUInt32();
+			uint mhliTotalLength = this.artReader.ReadUInt32();
+			int numOfImageData;
+			uint artistDBID;
+			uint totalSizeOfOriginalRounded;
+			ulong songID;
 			System.DateTime originalRecordDate;
-			numOfImageData = checked((System.Int32) this.artReader.ReadUInt32());
+			numOfImageData = checked((int) this.artReader.ReadUInt32());
 			// Sized to exactly the sub-record count, with no spare slot, unlike the parent list.
 			this.currentArtwork.subDatas = new metaIPod.PodSubImageData[this.checkCount(numOfImageData)];
 			
-			System.UInt32 miid = this.artReader.ReadUInt32();
+			uint miid = this.artReader.ReadUInt32();
 			//' Really Need this one
-			this.currentArtwork.idNum = checked((System.Int32) miid);
+			this.currentArtwork.idNum = checked((int) miid);
 			songID = this.artReader.ReadUInt64();
 			this.currentArtwork.songID = songID;
-			System.UInt32 unknownID = this.artReader.ReadUInt32();
+			uint unknownID = this.artReader.ReadUInt32();
 			artistDBID = this.artReader.ReadUInt32();
 			//' uint32_t
 			
-			this.currentArtwork.rating = checked((System.Int32) artistDBID);
-			System.UInt32 setToZero = this.artReader.ReadUInt32();
+			this.currentArtwork.rating = checked((int) artistDBID);
+			uint setToZero = this.artReader.ReadUInt32();
 			// Dates are stored as seconds from 1904-01-01, so a stored 0 gives that date itself.
 			originalRecordDate = new System.DateTime(1904, 1, 1, 0, 0, 0, 0);
 			this.currentArtwork.originalDate = originalRecordDate.AddSeconds(this.artReader.ReadUInt32());
@@ -141,10 +141,10 @@ namespace metaIPod
 			this.currentArtwork.sizeOfOriginal = totalSizeOfOriginalRounded;
 			//' (actual size of original image file)
 			
-			this.artReader.ReadBytes(checked((System.Int32) (mhliHeaderLength - 52L)));
+			this.artReader.ReadBytes(checked((int) (mhliHeaderLength - 52L)));
 			
-			System.Int32 ii = 1;
-			System.Int32 loopTo = numOfImageData;
+			int ii = 1;
+			int loopTo = numOfImageData;
 			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				this.currentSubImage = new PodSubImageData();
@@ -160,12 +160,12 @@ namespace metaIPod
 		/// </summary>
 		private void parseSubMiniData()
 		{
-			System.String mhniString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhniHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 mhniChunkLength;
-			System.Int32 containedDataLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.UInt16 dataObjectType = System.Convert.ToUInt16((int) this.artReader.ReadUInt16());
-			System.Int32 paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			string mhniString = new string(this.artReader.ReadChars(4));
+			int mhniHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int mhniChunkLength;
+			int containedDataLength = checked((int) this.artReader.ReadUInt32());
+			ushort dataObjectType = System.Convert.ToUInt16((int) this.artReader.ReadUInt16());
+			int paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
 			
 			mhniChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
 			this.artReader.ReadBytes(checked(mhniHeaderLength - 16));
@@ -181,15 +181,15 @@ namespace metaIPod
 			else if (dataObjectType == 1)
 			{
 				//' MHOD - For filename
-				System.String filenameData = this.artReader.ReadBytes(checked(containedDataLength - mhniHeaderLength)).ToString();
+				string filenameData = this.artReader.ReadBytes(checked(containedDataLength - mhniHeaderLength)).ToString();
 			}
 			else
 			{
 				//' MHOD - For Char*,Long,Long,Long
 				// String record: three uint32 fields (12 bytes), then the UTF-16 characters.
-				System.Int32 lengthOfStr = checked((System.Int32) this.artReader.ReadUInt32());
-				System.Int32 positionOfStr = checked((System.Int32) this.artReader.ReadUInt32());
-				System.Int32 encodingLeEndian = checked((System.Int32) this.artReader.ReadUInt32());
+				int lengthOfStr = checked((int) this.artReader.ReadUInt32());
+				int positionOfStr = checked((int) this.artReader.ReadUInt32());
+				int encodingLeEndian = checked((int) this.artReader.ReadUInt32());
 				this.currentSubImage.dataString = this.getCharStr(lengthOfStr);
 				this.artReader.ReadBytes(mhniChunkLength);
 				//' padding bytes at end of record
@@ -203,30 +203,30 @@ namespace metaIPod
 		/// </summary>
 		private void parseMHNI()
 		{
-			System.Int32 imageThird;
+			int imageThird;
 			
-			System.String mhniString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhniHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 encodingStr = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 positionOffset = checked((System.Int32) this.artReader.ReadUInt32());
-			System.UInt32 correlationID = this.artReader.ReadUInt32();
-			this.currentSubImage.correlationID = checked((System.Int32) correlationID);
-			System.UInt32 imageOff = this.artReader.ReadUInt32();
-			this.currentSubImage.iThumbOffset = checked((System.Int32) imageOff);
-			System.Int32 dataSize = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhniString = new string(this.artReader.ReadChars(4));
+			int mhniHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int encodingStr = checked((int) this.artReader.ReadUInt32());
+			int positionOffset = checked((int) this.artReader.ReadUInt32());
+			uint correlationID = this.artReader.ReadUInt32();
+			this.currentSubImage.correlationID = checked((int) correlationID);
+			uint imageOff = this.artReader.ReadUInt32();
+			this.currentSubImage.iThumbOffset = checked((int) imageOff);
+			int dataSize = checked((int) this.artReader.ReadUInt32());
 			this.currentSubImage.imageSize = dataSize;
 			
-			System.Int32 paddingVert = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int paddingVert = System.Convert.ToInt32(this.artReader.ReadUInt16());
 			this.currentSubImage.verticalPadding = paddingVert;
-			System.Int32 paddingHori = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int paddingHori = System.Convert.ToInt32(this.artReader.ReadUInt16());
 			this.currentSubImage.horizontalPadding = paddingHori;
-			System.Int32 heightLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int heightLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
 			this.currentSubImage.imageHeight = heightLength;
-			System.Int32 widthLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int widthLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
 			this.currentSubImage.imageWidth = widthLength;
 			
-			imageThird = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 dataSize2 = checked((System.Int32) this.artReader.ReadUInt32());
+			imageThird = checked((int) this.artReader.ReadUInt32());
+			int dataSize2 = checked((int) this.artReader.ReadUInt32());
 			this.currentSubImage.imageSize2 = dataSize2;
 			this.artReader.ReadBytes(checked(mhniHeaderLength - 44));
 			//' padding bytes at end of record
@@ -239,9 +239,9 @@ namespace metaIPod
 		/// Reads lengthStr / 2 UTF-16 code units. An odd length such as 5 reads 2 units and leaves
 		/// one byte unread. A length of 0 returns an empty string.
 		/// </summary>
-		private System.String getCharStr(System.Int32 lengthStr)
+		private string getCharStr(int lengthStr)
 		{
-			System.String tempStuffStr = "";
+			string tempStuffStr = "";
 			double ii = 1.0;
 			double loopTo = lengthStr / 2.0;
 			for (ii = 1.0; ii <= loopTo; ii++)
@@ -258,9 +258,9 @@ namespace metaIPod
 		/// </summary>
 		private void parseMHLA(ref PodObject thisPod)
 		{
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhyiHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 numofAlbums = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int mhyiHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int numofAlbums = checked((int) this.artReader.ReadUInt32());
 			thisPod.podArtworkAlbums = new metaIPod.PodImageAlbum[checked(this.checkCount(numofAlbums) + 1)];
 			this.artReader.ReadBytes(checked(mhyiHeaderLength - 12));
 			
@@ -281,32 +281,32 @@ namespace metaIPod
 		/// </summary>
 		private void parseMHYIs_listed()
 		{
-			System.Int32 mhliChunkLength;
-			System.Int32 numOfTracks;
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 imhiHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 numOfMHYIs;
-			System.Int32 albumID;
-			System.Int32 encodingGarb;
-			mhliChunkLength = checked((System.Int32) this.artReader.ReadUInt32());
-			numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
-			numOfTracks = checked((System.Int32) this.artReader.ReadUInt32());
+			int mhliChunkLength;
+			int numOfTracks;
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int imhiHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int numOfMHYIs;
+			int albumID;
+			int encodingGarb;
+			mhliChunkLength = checked((int) this.artReader.ReadUInt32());
+			numOfMHYIs = checked((int) this.artReader.ReadUInt32());
+			numOfTracks = checked((int) this.artReader.ReadUInt32());
 			this.currentAlbum.trackIDs = new int[checked(this.checkCount(numOfTracks) + 1)];
 			this.currentAlbum.albumName = "(" +
 				Microsoft.VisualBasic.CompilerServices.Conversions.ToString(numOfTracks) +
 				" Images)";
 			
-			albumID = checked((System.Int32) this.artReader.ReadUInt32());
-			encodingGarb = checked((System.Int32) this.artReader.ReadUInt32());
+			albumID = checked((int) this.artReader.ReadUInt32());
+			encodingGarb = checked((int) this.artReader.ReadUInt32());
 			
 			int unknownUInt16 = this.artReader.ReadUInt16();
 			
-			System.Int32 paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			int paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
 			mhliChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
 			
 			this.artReader.ReadBytes(checked(imhiHeaderLength - 32));
-			System.Int32 ii = 1;
-			System.Int32 loopTo = numOfMHYIs;
+			int ii = 1;
+			int loopTo = numOfMHYIs;
 			for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 			{
 				// The album's own records get a holder of their own, so no image's data is
@@ -315,8 +315,8 @@ namespace metaIPod
 				this.parseSubMiniData();
 			}
 			
-			System.Int32 iMHITS = 0;
-			System.Int32 loopTo1 = checked(numOfTracks - 1);
+			int iMHITS = 0;
+			int loopTo1 = checked(numOfTracks - 1);
 			for (iMHITS = 0; iMHITS <= loopTo1; iMHITS = checked(iMHITS + 1))
 			{
 				this.currentAlbum.trackIDs[iMHITS] = this.parseMHITS();
@@ -326,17 +326,17 @@ namespace metaIPod
 		/// <summary>
 		/// Album item header is 20 bytes; only the track id is kept.
 		/// </summary>
-		private System.Int32 parseMHITS()
+		private int parseMHITS()
 		{
-			System.Int32 trackID;
-			System.String mhliString = "";
-			System.Int32 mhliHeaderLength = default;
-			System.Int32 mhliChunkLength = default;
-			mhliString = new System.String(this.artReader.ReadChars(4));
-			mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
-			mhliChunkLength = checked((System.Int32) this.artReader.ReadUInt32());
-			System.UInt32 timeOffset = this.artReader.ReadUInt32();
-			trackID = checked((System.Int32) this.artReader.ReadUInt32());
+			int trackID;
+			string mhliString = "";
+			int mhliHeaderLength = default;
+			int mhliChunkLength = default;
+			mhliString = new string(this.artReader.ReadChars(4));
+			mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
+			mhliChunkLength = checked((int) this.artReader.ReadUInt32());
+			uint timeOffset = this.artReader.ReadUInt32();
+			trackID = checked((int) this.artReader.ReadUInt32());
 			
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 20));
 			return trackID;
@@ -347,10 +347,10 @@ namespace metaIPod
 		/// </summary>
 		private void parseMhlFACES()
 		{
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
 			
-			System.Int32 numOfMHYIs = checked((System.Int32) this.artReader.ReadUInt32());
+			int numOfMHYIs = checked((int) this.artReader.ReadUInt32());
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 12));
 			int loopTo = numOfMHYIs;
 			int ii = 1;
@@ -366,13 +366,13 @@ namespace metaIPod
 		private void parseSubFACETypes()
 		{
 			
-			System.String mhliString = new System.String(this.artReader.ReadChars(4));
-			System.Int32 mhliHeaderLength = checked((System.Int32) this.artReader.ReadUInt32());
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
 			
-			System.Int32 faceCount = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 numOfSubMHIIs = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 faceID = checked((System.Int32) this.artReader.ReadUInt32());
-			System.Int32 containedDataLen = checked((System.Int32) this.artReader.ReadUInt32());
+			int faceCount = checked((int) this.artReader.ReadUInt32());
+			int numOfSubMHIIs = checked((int) this.artReader.ReadUInt32());
+			int faceID = checked((int) this.artReader.ReadUInt32());
+			int containedDataLen = checked((int) this.artReader.ReadUInt32());
 			this.artReader.ReadBytes(checked(mhliHeaderLength - 24));
 		}
 		
@@ -387,7 +387,7 @@ namespace metaIPod
 			
 			System.Exception parserException;
 			
-			System.String artworkdbLocation = "";
+			string artworkdbLocation = "";
 			try
 			{
 				if (thisPod.isIPhone)
@@ -416,12 +416,12 @@ namespace metaIPod
 			
 			
 			//'Initialize variables
-			System.Int32 numOfChilds;
+			int numOfChilds;
 			
-			System.Int32 albumResult = default;
+			int albumResult = default;
 			
 			System.IO.FileStream ArtworkDBFStream = default;
-			System.Int32 loopTo = default;
+			int loopTo = default;
 			try
 			{
 				
@@ -434,7 +434,7 @@ namespace metaIPod
 				numOfChilds = this.parseMHFDAndGIAL();
 				//' Header is mhfd
 				
-				System.Int32 ii = 1;
+				int ii = 1;
 				loopTo = numOfChilds;
 				for (ii = 1; ii <= loopTo; ii = checked(ii + 1))
 				{
