@@ -84,17 +84,17 @@ namespace metaIPod
         public static string rootFromJailbreak = "/var/mobile/Media";
         
         
-        private static ITunesLibInterface xd;
+        private static ITunesLibInterface _itunesLibInterface;
         
         public static ITunesLibInterface itunesLibInterface {
             [System.Diagnostics.DebuggerNonUserCode()]
             get {
-                return xd;
+                return _itunesLibInterface;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             [System.Diagnostics.DebuggerNonUserCode()]
             set {
-                xd = value;
+                _itunesLibInterface = value;
             }
         }
 

@@ -53,7 +53,7 @@ namespace metaIPod
 
         public static bool isJailbreaked = false;
         private static PodPhone.iPhone _phone;
-        private object _iPhoneIsConnected;
+        private bool _iPhoneIsConnected;
 
         public bool iTunesDBisLoaded;
 
@@ -93,7 +93,7 @@ namespace metaIPod
 
                 // Raised only on a transition from disconnected to connected, after iPhoneFound
                 // has already been raised for the new PodObject.
-                if (!Convert.ToBoolean(_iPhoneIsConnected))
+                if (!_iPhoneIsConnected)
                 {
                     _iPhoneIsConnected = true;
                     if (iPhoneIsNowConnected != null)
@@ -220,8 +220,7 @@ namespace metaIPod
             if (isJailbreaked)
                 sourceOnPhone = GlobalVars.rootFromJailbreak + sourceOnPhone.Replace(":", "/");
 
-            // Equals thisLength; for example 16 gives a 16-byte array.
-            byte[] returnBytes = new byte[thisLength - 1 + 1];
+            byte[] returnBytes = new byte[thisLength];
             if (_phone.Exists(sourceOnPhone))
             {
                 PodPhone.iPhoneFile file;

@@ -80,11 +80,11 @@ namespace metaIPod
             else
             {
                 // artwork file on the iPod drive
-                string jHfile = thisPod.driveInfo.RootDirectory.ToString() + "iPod_Control\\Artwork" + thisArtworkInfo.dataString.Replace(":", "\\");
+                string artworkFile = thisPod.driveInfo.RootDirectory.ToString() + "iPod_Control\\Artwork" + thisArtworkInfo.dataString.Replace(":", "\\");
 
                 System.IO.BinaryReader br;
 
-                br = new System.IO.BinaryReader(new System.IO.FileStream(jHfile, System.IO.FileMode.Open, System.IO.FileAccess.Read));
+                br = new System.IO.BinaryReader(new System.IO.FileStream(artworkFile, System.IO.FileMode.Open, System.IO.FileAccess.Read));
                 br.BaseStream.Seek(thisArtworkInfo.iThumbOffset, System.IO.SeekOrigin.Begin);
 
                 bt = br.ReadBytes(thisArtworkInfo.imageSize);
@@ -337,7 +337,7 @@ namespace metaIPod
 
         public PodTrack[] getPodTracksForPlaylist(ref PodPlaylist thisPlaylist, ref PodObject thisPod)
         {
-            PodTrack[] returnTrackData = new PodTrack[thisPlaylist.trackIDs.Length - 2 + 1];
+            PodTrack[] returnTrackData = new PodTrack[thisPlaylist.trackIDs.Length - 1];
 
             int x = 0;
 
