@@ -179,7 +179,7 @@ namespace metaIPod
             SplashScreen1.updateStatusText("Opening iTunes Tracks...");
             iTunesLib.IITTrackCollection itTrackCollection = itApp.LibraryPlaylist.Tracks;
 
-            itTracks = new iTunesLib.IITTrack[itTrackCollection.Count - 1 + 1];
+            itTracks = new iTunesLib.IITTrack[itTrackCollection.Count];
 
 
             SplashScreen1.updateStatusText("Scanning iTunes Tracks...");
@@ -201,7 +201,7 @@ namespace metaIPod
             {
                 GlobalVars.globalITPlaylistCollection = itApp.LibrarySource.Playlists;
 
-                itLibPlaylist[] newplaylists = new itLibPlaylist[itApp.LibrarySource.Playlists.Count - 1 + 1];
+                itLibPlaylist[] newplaylists = new itLibPlaylist[itApp.LibrarySource.Playlists.Count];
 
                 for (int x = 1; x <= newplaylists.Length; x++)
                 {
@@ -240,7 +240,7 @@ namespace metaIPod
         {
             iTunesLib.IITTrackCollection itTrackCollection = itApp.LibraryPlaylist.Tracks; ;
 
-            itTracks = new iTunesLib.IITTrack[itTrackCollection.Count - 1 + 1];
+            itTracks = new iTunesLib.IITTrack[itTrackCollection.Count];
 
             for (int x = 1; x <= itTrackCollection.Count; x++)
             {
@@ -382,7 +382,7 @@ namespace metaIPod
                         NewLateBinding.LateCall(withBlock, null, "AddTrack", Args, null, null, argsRef, true);
                         if (argsRef[0])
                         {
-                            thesePodTracks[x].itTrackData = (iTunesLib.IITFileOrCDTrack)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(argsData[0]), typeof(iTunesLib.IITFileOrCDTrack));
+                            thesePodTracks[x].itTrackData = (iTunesLib.IITFileOrCDTrack)Conversions.ChangeType(argsData[0], typeof(iTunesLib.IITFileOrCDTrack));
                         }
                     }
                 }
