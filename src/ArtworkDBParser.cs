@@ -164,10 +164,10 @@ namespace metaIPod
 			int mhniHeaderLength = checked((int) this.artReader.ReadUInt32());
 			int mhniChunkLength;
 			int containedDataLength = checked((int) this.artReader.ReadUInt32());
-			ushort dataObjectType = System.Convert.ToUInt16((int) this.artReader.ReadUInt16());
-			int paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			ushort dataObjectType = this.artReader.ReadUInt16();
+			int paddingLength = this.artReader.ReadByte();
 			
-			mhniChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			mhniChunkLength = this.artReader.ReadByte();
 			this.artReader.ReadBytes(checked(mhniHeaderLength - 16));
 			
 			if (dataObjectType == 2 | dataObjectType == 5)
@@ -216,13 +216,13 @@ namespace metaIPod
 			int dataSize = checked((int) this.artReader.ReadUInt32());
 			this.currentSubImage.imageSize = dataSize;
 			
-			int paddingVert = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int paddingVert = this.artReader.ReadUInt16();
 			this.currentSubImage.verticalPadding = paddingVert;
-			int paddingHori = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int paddingHori = this.artReader.ReadUInt16();
 			this.currentSubImage.horizontalPadding = paddingHori;
-			int heightLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int heightLength = this.artReader.ReadUInt16();
 			this.currentSubImage.imageHeight = heightLength;
-			int widthLength = System.Convert.ToInt32(this.artReader.ReadUInt16());
+			int widthLength = this.artReader.ReadUInt16();
 			this.currentSubImage.imageWidth = widthLength;
 			
 			imageThird = checked((int) this.artReader.ReadUInt32());
@@ -246,7 +246,7 @@ namespace metaIPod
 			double loopTo = lengthStr / 2.0;
 			for (ii = 1.0; ii <= loopTo; ii++)
 			{
-				tempStuffStr += Microsoft.VisualBasic.CompilerServices.Conversions.ToString(Strings.ChrW(System.Convert.ToInt32(this.artReader.ReadUInt16())));
+				tempStuffStr += Microsoft.VisualBasic.CompilerServices.Conversions.ToString(Strings.ChrW(this.artReader.ReadUInt16()));
 			}
 			return tempStuffStr;
 			
@@ -301,8 +301,8 @@ namespace metaIPod
 			
 			int unknownUInt16 = this.artReader.ReadUInt16();
 			
-			int paddingLength = System.Convert.ToInt32(this.artReader.ReadByte());
-			mhliChunkLength = System.Convert.ToInt32(this.artReader.ReadByte());
+			int paddingLength = this.artReader.ReadByte();
+			mhliChunkLength = this.artReader.ReadByte();
 			
 			this.artReader.ReadBytes(checked(imhiHeaderLength - 32));
 			int ii = 1;
@@ -329,12 +329,9 @@ namespace metaIPod
 		private int parseMHITS()
 		{
 			int trackID;
-			string mhliString = "";
-			int mhliHeaderLength = default;
-			int mhliChunkLength = default;
-			mhliString = new string(this.artReader.ReadChars(4));
-			mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
-			mhliChunkLength = checked((int) this.artReader.ReadUInt32());
+			string mhliString = new string(this.artReader.ReadChars(4));
+			int mhliHeaderLength = checked((int) this.artReader.ReadUInt32());
+			int mhliChunkLength = checked((int) this.artReader.ReadUInt32());
 			uint timeOffset = this.artReader.ReadUInt32();
 			trackID = checked((int) this.artReader.ReadUInt32());
 			

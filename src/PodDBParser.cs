@@ -44,7 +44,7 @@ namespace metaIPod
 			double loopTo = (double) lengthStr / 2 - 1;
 			for (ii = 0.0; ii <= loopTo; ii++)
 			{
-				tempCharStr += Conversions.ToString(Strings.ChrW(Convert.ToInt32(dbReader.ReadUInt16())));
+				tempCharStr += Conversions.ToString(Strings.ChrW(dbReader.ReadUInt16()));
 			}
 			return tempCharStr;
 		}
@@ -175,8 +175,7 @@ namespace metaIPod
 					this.dbReader.ReadBytes(20);
 					//' 20 bytes set to null, do not know
 					
-					System.DateTime tempDateStruct = new System.DateTime(1904, 1, 1, 0, 0, 0, 0);
-					tracks[ii].dateAdded = tempDateStruct.AddSeconds(this.dbReader.ReadUInt32());
+					tracks[ii].dateAdded = new DateTime(1904, 1, 1, 0, 0, 0, 0).AddSeconds(this.dbReader.ReadUInt32());
 					
 					this.dbReader.ReadBytes(4);
 					
@@ -307,7 +306,7 @@ namespace metaIPod
 					
 					playlists[ii].trackIDs = new uint[checked((long) (mhypPlaylistItemCountTotalCount + 1))];
 					int kk = 0;
-					long loopTo1 = Convert.ToInt64(mhypPlaylistCount - 1);
+					long loopTo1 = mhypPlaylistCount - 1;
 					for (kk = 0; kk <= loopTo1; kk++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
@@ -380,12 +379,11 @@ namespace metaIPod
 				int mhsdCount = checked((int) this.dbReader.ReadUInt32());
 				thisPod.podDatabase.totalMHSDs = checked((uint) mhsdCount);
 				this.dbReader.ReadBytes(checked(mhbdHeaderLength - 24));
-				int kk = 0;
 				checked
 				{
 					int loopTo = mhsdCount - 1;
 					int i;
-					for (i = kk; i <= loopTo; i++)
+					for (i = 0; i <= loopTo; i++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
 						int mhbdHeaderLengthX = checked((int) this.dbReader.ReadUInt32());

@@ -238,7 +238,7 @@ namespace metaIPod
 
         public iTunesLib.IITTrack[] updateITTracks()
         {
-            iTunesLib.IITTrackCollection itTrackCollection = itApp.LibraryPlaylist.Tracks; ;
+            iTunesLib.IITTrackCollection itTrackCollection = itApp.LibraryPlaylist.Tracks;
 
             itTracks = new iTunesLib.IITTrack[itTrackCollection.Count];
 
