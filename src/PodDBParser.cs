@@ -296,7 +296,7 @@ namespace metaIPod
 					long mhypTotalLength = this.dbReader.ReadUInt32();
 					playlists[ii].mhypTotalLength = checked((uint) mhypTotalLength);
 					
-					long mhypPlaylistCount = this.dbReader.ReadUInt32();
+					long mhodCount = this.dbReader.ReadUInt32();
 					long mhypPlaylistItemCountTotalCount = this.checkCount(this.dbReader.ReadUInt32());
 					playlists[ii].mhypPlaylistItemCount = checked((uint) mhypPlaylistItemCountTotalCount);
 					
@@ -306,7 +306,7 @@ namespace metaIPod
 					
 					playlists[ii].trackIDs = new uint[checked((long) (mhypPlaylistItemCountTotalCount + 1))];
 					int kk = 0;
-					long loopTo1 = mhypPlaylistCount - 1;
+					long loopTo1 = mhodCount - 1;
 					for (kk = 0; kk <= loopTo1; kk++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
@@ -386,11 +386,11 @@ namespace metaIPod
 					for (i = 0; i <= loopTo; i++)
 					{
 						mhliString = new string(this.dbReader.ReadChars(4));
-						int mhbdHeaderLengthX = checked((int) this.dbReader.ReadUInt32());
+						int mhsdHeaderLength = checked((int) this.dbReader.ReadUInt32());
 					
 						int mhliTotalLength = checked((int) this.dbReader.ReadUInt32());
 						int mhliType = checked((int) this.dbReader.ReadUInt32());
-						this.dbReader.ReadBytes(checked(mhbdHeaderLengthX - 16));
+						this.dbReader.ReadBytes(checked(mhsdHeaderLength - 16));
 						//' padded rest of header bytes
 					
 						switch (mhliType)
@@ -415,7 +415,7 @@ namespace metaIPod
 								this.parseMHYP(ref thisPod);
 								continue;
 						}
-						this.dbReader.ReadBytes(checked(mhliTotalLength - mhbdHeaderLengthX));
+						this.dbReader.ReadBytes(checked(mhliTotalLength - mhsdHeaderLength));
 					}
 				}
 			}
