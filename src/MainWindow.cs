@@ -28,7 +28,7 @@ namespace metaIPod
             FormClosing +=new FormClosingEventHandler(MainWindow_FormClosing);
 
 
-            ce = new PodObject();
+            lastShownPodObject = new PodObject();
             InitializeComponent();
         }
 
@@ -295,7 +295,7 @@ namespace metaIPod
             this.btn_FixTracksWithoutArt.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixTracksWithoutArt, (string)("Got tracks without album art?  This feature lets you search " + "\r\nnumerous online data sources to find the best images, then " + "\r\napply them to your tracks."));
             this.btn_FixTracksWithoutArt.UseVisualStyleBackColor = true;
-            this.btn_FixTracksWithoutArt.Click += new System.EventHandler(this.tracksToolStripMenuItem1_Click);
+            this.btn_FixTracksWithoutArt.Click += new System.EventHandler(this.btn_FixTracksWithoutArt_Click);
             //
             //btn_FixOnlyOnIPodTracks
             //
@@ -334,7 +334,7 @@ namespace metaIPod
             this.btn_FixLostTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixLostTracks, (string)("These are tracks in the Folder Data Sources you selected that " + "\r\naren't in iTunes. You can easily add these back by clicking fix."));
             this.btn_FixLostTracks.UseVisualStyleBackColor = true;
-            this.btn_FixLostTracks.Click += new System.EventHandler(this.tracksToolStripMenuItem_Click);
+            this.btn_FixLostTracks.Click += new System.EventHandler(this.btn_FixLostTracks_Click);
             //
             //btn_FixDuplicateTracks
             //
@@ -353,7 +353,7 @@ namespace metaIPod
             this.btn_FixDuplicateTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixDuplicateTracks, (string)("meta-Pod will walk you through, step-by-step, so you " + "\r\ncan easily delete your duplicate tracks confidently."));
             this.btn_FixDuplicateTracks.UseVisualStyleBackColor = true;
-            this.btn_FixDuplicateTracks.Click += new System.EventHandler(this.DLG_DuplicateTracks_Click);
+            this.btn_FixDuplicateTracks.Click += new System.EventHandler(this.btn_FixDuplicateTracks_Click);
             //
             //btn_FixBetterMetaTags
             //
@@ -372,7 +372,7 @@ namespace metaIPod
             this.btn_FixBetterMetaTags.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixBetterMetaTags, (string)("Are the ratings and playcounts newer on your iPod?  " + "\r\nThis feature lets you rapidly update your iTunes tracks " + "\r\nwith that data from your iPod."));
             this.btn_FixBetterMetaTags.UseVisualStyleBackColor = true;
-            this.btn_FixBetterMetaTags.Click += new System.EventHandler(this.DLG_FixBetterMetaTags_Click);
+            this.btn_FixBetterMetaTags.Click += new System.EventHandler(this.btn_FixBetterMetaTags_Click);
             //
             //btn_FixMismatchMetadata
             //
@@ -411,7 +411,7 @@ namespace metaIPod
             this.btn_FixNoLocationTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixNoLocationTracks, (string)("These are tracks in iTunes which have \"!\" next to them.  " + "\r\nThis happens because the file has been moved or deleted."));
             this.btn_FixNoLocationTracks.UseVisualStyleBackColor = true;
-            this.btn_FixNoLocationTracks.Click += new System.EventHandler(this.tracksToolStripMenuItem2_Click);
+            this.btn_FixNoLocationTracks.Click += new System.EventHandler(this.btn_FixNoLocationTracks_Click);
             //
             //Label25
             //
@@ -902,7 +902,7 @@ namespace metaIPod
         private event folderScanCompleteEventHandler folderScanComplete;
         private delegate void folderScanCompleteEventHandler();
 
-        private PodObject ce;
+        private PodObject lastShownPodObject;
 
         private PodFinder podFinder
         {
@@ -935,7 +935,7 @@ namespace metaIPod
                 if (m_phoneFinder != null)
                 {
                     m_phoneFinder.iPhoneIsDisconnected -= new IPhoneInterface.iPhoneIsDisconnectedEventHandler(iPhoneDisconnectHandler);
-                    m_phoneFinder.iPhoneFound -= new IPhoneInterface.iPhoneFoundEventHandler(startPhoneSearch);
+                    m_phoneFinder.iPhoneFound -= new IPhoneInterface.iPhoneFoundEventHandler(iPhoneFoundHandler);
                 }
 
                 m_phoneFinder = value;
@@ -943,7 +943,7 @@ namespace metaIPod
                 if (m_phoneFinder != null)
                 {
                     m_phoneFinder.iPhoneIsDisconnected += new IPhoneInterface.iPhoneIsDisconnectedEventHandler(iPhoneDisconnectHandler);
-                    m_phoneFinder.iPhoneFound += new IPhoneInterface.iPhoneFoundEventHandler(startPhoneSearch);
+                    m_phoneFinder.iPhoneFound += new IPhoneInterface.iPhoneFoundEventHandler(iPhoneFoundHandler);
                 }
             }
         }
@@ -971,13 +971,13 @@ namespace metaIPod
             }
         }
 
-        private void startPhoneSearch()
+        private void iPhoneFoundHandler()
         {
             // The phone can be found while the window is still loading, when (under Mono) only
             // its controls already know they belong to the UI thread.
             if (lv_connectedIPods.InvokeRequired)
             {
-                lv_connectedIPods.Invoke(new MethodInvoker(startPhoneSearch));
+                lv_connectedIPods.Invoke(new MethodInvoker(iPhoneFoundHandler));
             }
             else
             {
@@ -985,14 +985,14 @@ namespace metaIPod
             }
         }
 
-        private void loadIPhone()
+        private void removeFirstIPhone()
         {
             int i = 0;
             // Only the first iPhone entry in the list is removed on a disconnect.
             for (i = 0; i <= GlobalVars.iPodList.Count - 1; i++)
             {
-                PodObject x = (PodObject)GlobalVars.iPodList[i];
-                if (x.isIPhone)
+                PodObject pod = (PodObject)GlobalVars.iPodList[i];
+                if (pod.isIPhone)
                 {
                     GlobalVars.iPodList.RemoveAt(i);
                     break;
@@ -1009,7 +1009,7 @@ namespace metaIPod
             }
             else
             {
-                loadIPhone();
+                removeFirstIPhone();
             }
         }
 
@@ -1175,7 +1175,7 @@ namespace metaIPod
         /// This sets the enabled state of all fix buttons at once. activateButtons enables the
         /// device-based ones only when a device is connected.
         /// </summary>
-        private void btn_StartAnalyzing_Enabled(bool status)
+        private void setFixButtonsEnabled(bool status)
         {
             btn_autoAssignRatings.Enabled = status;
             btn_FixBetterMetaTags.Enabled = status;
@@ -1192,7 +1192,7 @@ namespace metaIPod
         private void MainWindow_Load(object sender, System.EventArgs e)
         {
             SplashScreen1.updateStatusText("Initializing MainWindow...");
-            btn_StartAnalyzing_Enabled(false);
+            setFixButtonsEnabled(false);
             resetAnalysisLabels();
 
             SplashScreen1.updateStatusText("Initializing iPhone Interface...");
@@ -1765,12 +1765,12 @@ namespace metaIPod
                 m_treeNode.Tag = m_pObject;
 
                 // The return value reports whether the selected device differs from the one cached
-                // in ce; ce is set in the constructor, so the first comparison has an object to
-                // compare against.
-                if ((!m_treeNode.Tag.Equals(ce)))
+                // in lastShownPodObject; the constructor sets it, so the first comparison has an
+                // object to compare against.
+                if ((!m_treeNode.Tag.Equals(lastShownPodObject)))
                 {
                     //Caches pObject
-                    ce = (PodObject)m_treeNode.Tag;
+                    lastShownPodObject = (PodObject)m_treeNode.Tag;
                     return true;
                 }
             }
@@ -1785,10 +1785,10 @@ namespace metaIPod
                 m_pNode.Tag = m_pPlaylist;
                 m_treeNode.Parent.Tag = m_pObject;
 
-                if ((!m_treeNode.Parent.Tag.Equals(ce)))
+                if ((!m_treeNode.Parent.Tag.Equals(lastShownPodObject)))
                 {
                     //Caches pObject
-                    ce = (PodObject)m_treeNode.Parent.Tag;
+                    lastShownPodObject = (PodObject)m_treeNode.Parent.Tag;
                     return true;
                 }
             }
@@ -1806,11 +1806,11 @@ namespace metaIPod
             updateDisplayFromSelectedTreeNode(ref selectedNode);
         }
 
-        private void tracksToolStripMenuItem2_Click(object sender, System.EventArgs e)
+        private void btn_FixNoLocationTracks_Click(object sender, System.EventArgs e)
         {
-            DLG_FixNoLocationTracks localfrmoniPodTracks = new DLG_FixNoLocationTracks();
-            localfrmoniPodTracks.ShowDialog();
-            localfrmoniPodTracks.Dispose();
+            DLG_FixNoLocationTracks localfrmNoLocationTracks = new DLG_FixNoLocationTracks();
+            localfrmNoLocationTracks.ShowDialog();
+            localfrmNoLocationTracks.Dispose();
 
             updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
             if ((l1 != null))
@@ -1821,16 +1821,16 @@ namespace metaIPod
 
         private void btn_FixMisMatchMetatag_Click(object sender, System.EventArgs e)
         {
-            DLG_FixMismatchMetadata localfrmAudioFilesWithoutITunesTracks = new DLG_FixMismatchMetadata();
-            localfrmAudioFilesWithoutITunesTracks.ShowDialog();
-            localfrmAudioFilesWithoutITunesTracks.Dispose();
+            DLG_FixMismatchMetadata localfrmMismatchMetadata = new DLG_FixMismatchMetadata();
+            localfrmMismatchMetadata.ShowDialog();
+            localfrmMismatchMetadata.Dispose();
             // Each fix dialog's count is recomputed after the dialog closes, so the label reflects
             // any repairs just made.
             DLG_FixMismatchMetadata.updateMismatchMetadataCount();
             Label15.Text = DLG_FixMismatchMetadata.MismatchMetaDataCount.ToString();
         }
 
-        private void DLG_FixBetterMetaTags_Click(object sender, System.EventArgs e)
+        private void btn_FixBetterMetaTags_Click(object sender, System.EventArgs e)
         {
             DLG_BetterMetaTags localfrmBetterTagData = new DLG_BetterMetaTags();
             localfrmBetterTagData.ShowDialog();
@@ -1839,7 +1839,7 @@ namespace metaIPod
             Label23.Text = DLG_BetterMetaTags.BetterMetaTagsCount.ToString();
         }
 
-        private void DLG_DuplicateTracks_Click(object sender, System.EventArgs e)
+        private void btn_FixDuplicateTracks_Click(object sender, System.EventArgs e)
         {
             DLG_FixDuplicateTracks localfrmDuplicates = new DLG_FixDuplicateTracks();
             localfrmDuplicates.ShowDialog();
@@ -1850,7 +1850,7 @@ namespace metaIPod
 
 
 
-        private void tracksToolStripMenuItem_Click(object sender, System.EventArgs e)
+        private void btn_FixLostTracks_Click(object sender, System.EventArgs e)
         {
             //FOR SCAN/FIX LOST TRACKS
             DLG_FixLostTracks localfrmScanFix = new DLG_FixLostTracks();
@@ -1874,7 +1874,7 @@ namespace metaIPod
             localfrmPlaylistsOnlyOnIPod.Dispose();
         }
 
-        private void tracksToolStripMenuItem1_Click(object sender, System.EventArgs e)
+        private void btn_FixTracksWithoutArt_Click(object sender, System.EventArgs e)
         {
             DLG_FixNoArtTracks localfrmNoAlbumArt = new DLG_FixNoArtTracks();
             localfrmNoAlbumArt.ShowDialog();
