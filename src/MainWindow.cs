@@ -1090,17 +1090,15 @@ namespace metaIPod
             int i = 0;
             for (i = 0; i <= GlobalVars.folderList.Count - 1; i++)
             {
-                tmpTrackPaths = localITTrackLoader.loadFolderData(NewLateBinding.LateGet(GlobalVars.folderList[i], null, "path", new object[] {
-}, null, null, null).ToString());
+                tmpTrackPaths = localITTrackLoader.loadFolderData(((FolderData)GlobalVars.folderList[i]).path);
 
-                // The array holds exactly Count elements. For 0 paths, the size is 0 - 1 + 1 = 0.
-                string[] dataPointer = new string[tmpTrackPaths.Count - 1 + 1];
+                string[] folderTrackPaths = new string[tmpTrackPaths.Count];
                 int j = 0;
                 for (j = 0; j <= tmpTrackPaths.Count - 1; j++)
                 {
-                    dataPointer[j] = tmpTrackPaths[j].ToString();
+                    folderTrackPaths[j] = tmpTrackPaths[j].ToString();
                 }
-                NewLateBinding.LateSetComplex(GlobalVars.folderList[i], null, "trackPaths", new object[] { dataPointer }, null, null, false, true);
+                ((FolderData)GlobalVars.folderList[i]).trackPaths = folderTrackPaths;
 
                 // The first folder that yields tracks seeds the list directly. Later folders add
                 // only paths that removeDuplicateTracks returns against what has been collected so
@@ -1111,7 +1109,7 @@ namespace metaIPod
                 }
                 else if (tmpTrackPaths.Count > 0)
                 {
-                    filesInFolder = (ArrayList)tmpTrackPaths;
+                    filesInFolder = tmpTrackPaths;
                 }
                 // Cancel is checked only after a folder has been fully loaded, so the folder in
                 // progress always finishes. Whatever was collected is still compared with iTunes
@@ -1144,20 +1142,20 @@ namespace metaIPod
         }
 
 
-        private void fillGlobalTrackObject(string[] dataPointer)
+        private void fillGlobalTrackObject(string[] trackPaths)
         {
             int i = 0;
-            for (i = 0; i <= dataPointer.LongLength - 1; i++)
+            for (i = 0; i <= trackPaths.LongLength - 1; i++)
             {
                 try
                 {
                     folderTrack myTrack = new folderTrack();
-                    myTrack.location = dataPointer[i];
+                    myTrack.location = trackPaths[i];
 
                     // Files that taglib-sharp cannot open or parse throw here and are skipped.
                     // Only readable files reach globalFolderTracks, which is the count shown in
                     // Label18.
-                    var localSong = TagLib.File.Create(dataPointer[i]);
+                    var localSong = TagLib.File.Create(trackPaths[i]);
                     myTrack.name = localSong.Tag.Title;
                     myTrack.artist = localSong.Tag.FirstPerformer;
                     myTrack.album = localSong.Tag.Album;
@@ -1641,38 +1639,32 @@ namespace metaIPod
             {
                 TrackDataSource fTDS = new TrackDataSource();
                 fTDS.isFolder = true;
-                fTDS.name = NewLateBinding.LateGet(GlobalVars.folderList[i], null, "name", new object[] {
-}, null, null, null).ToString();
-                fTDS.DataObject = RuntimeHelpers.GetObjectValue(GlobalVars.folderList[i]);
+                fTDS.name = ((FolderData)GlobalVars.folderList[i]).name;
+                fTDS.DataObject = GlobalVars.folderList[i];
                 fTDS.imageIndex = 1;
                 GlobalVars.trackDataSources.Add(fTDS);
 
-                lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.folderList[i], null, "name", new object[] {
-}, null, null, null).ToString(), 1);
+                lv_connectedIPods.Items.Add(((FolderData)GlobalVars.folderList[i]).name, 1);
             }
             for (j = 0; j <= GlobalVars.iPodList.Count - 1; j++)
             {
                 TrackDataSource cTDS = new TrackDataSource();
                 cTDS.isIPod = true;
-                cTDS.name = (string)NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null);
-                cTDS.DataObject = RuntimeHelpers.GetObjectValue(GlobalVars.iPodList[j]);
+                cTDS.name = ((PodObject)GlobalVars.iPodList[j]).title;
+                cTDS.DataObject = GlobalVars.iPodList[j];
                 // The image index follows imgList_Sources: 2 for an iPhone icon, 3 for an iPod
                 // icon.
-                if ((bool)NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "isIPhone", new object[] {
-}, null, null, null))
+                if (((PodObject)GlobalVars.iPodList[j]).isIPhone)
                 {
                     cTDS.imageIndex = 2;
 
-                    lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null).ToString(), 2);
+                    lv_connectedIPods.Items.Add(((PodObject)GlobalVars.iPodList[j]).title.ToString(), 2);
                 }
                 else
                 {
                     cTDS.imageIndex = 3;
 
-                    lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null).ToString(), 3);
+                    lv_connectedIPods.Items.Add(((PodObject)GlobalVars.iPodList[j]).title.ToString(), 3);
                 }
                 GlobalVars.trackDataSources.Add(cTDS);
             }
