@@ -1056,25 +1056,13 @@ namespace metaIPod
             DLG_FixNoLocationTracks.noLocationTracksCount = GlobalVars.itTracksWithoutLocation.Count;
             // The labels are refreshed after each count so each number shows up as soon as it is
             // ready, rather than all at the end.
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_FixMismatchMetadata.MismatchMetaDataCount = localITTrackLoader.getMismatchedTrackCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_AutoAssignRatings.updateTracksWithoutRatingsCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
         }
 
 
@@ -1127,18 +1115,10 @@ namespace metaIPod
             fillGlobalTrackObject(GlobalVars.myMusicTrackList);
 
 
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
 
-            folderScanCompleteEventHandler l = folderScanComplete;
-            if ((l != null))
-            {
-                l();
-            }
+            folderScanComplete?.Invoke();
         }
 
 
@@ -1260,7 +1240,7 @@ namespace metaIPod
             for (i = 0; i <= GlobalVars.iPodList.Count - 1; i++)
             {
                 PodObject myCurrentPodObject = (PodObject)GlobalVars.iPodList[i];
-                ArrayList inItunesButNotOnIPodTrackList = new ArrayList();
+                ArrayList tracksNotInItunesList = new ArrayList();
 
 
                 int k = 0;
@@ -1297,16 +1277,15 @@ namespace metaIPod
                     }
                     if ((!trackFoundInITunes))
                     {
-                        // Despite its name, this list collects device tracks that had no match in
-                        // iTunes; tracksOnlyOnIPod later sums these lists.
-                        inItunesButNotOnIPodTrackList.Add(myCurrentPodObject.podDatabase.trackData[k]);
+                        // tracksOnlyOnIPod later sums these lists.
+                        tracksNotInItunesList.Add(myCurrentPodObject.podDatabase.trackData[k]);
                     }
                 }
 
                 //compare playlists
-                int k1 = 0;
+                int p = 0;
                 // Each playlist is matched to iTunes by title alone.
-                for (k1 = 0; k1 <= myCurrentPodObject.podDatabase.playlistData.Length - 1; k1++)
+                for (p = 0; p <= myCurrentPodObject.podDatabase.playlistData.Length - 1; p++)
                 {
                     bool playlistFoundInItunes = false;
                     int j = 0;
@@ -1314,7 +1293,7 @@ namespace metaIPod
                     // through Count inclusive.
                     for (j = 1; j <= GlobalVars.globalITPlaylistCollection.Count; j++)
                     {
-                        if (myCurrentPodObject.podDatabase.playlistData[k1].title == (string)GlobalVars.globalITPlaylistCollection[j].Name)
+                        if (myCurrentPodObject.podDatabase.playlistData[p].title == GlobalVars.globalITPlaylistCollection[j].Name)
                         {
                             playlistFoundInItunes = true;
                             break;
@@ -1327,14 +1306,13 @@ namespace metaIPod
                 }
 
                 //converts tracksNotInItunes to array so GUI can see it.
-                PodTrack[] trackList = new PodTrack[inItunesButNotOnIPodTrackList.Count - 1 + 1];
                 // tracksNotInItunes is replaced on every pass, so counts from an earlier analysis
                 // never accumulate.
-                myCurrentPodObject.tracksNotInItunes = trackList;
-                int j1 = 0;
-                for (j1 = 0; j1 <= inItunesButNotOnIPodTrackList.Count - 1; j1++)
+                myCurrentPodObject.tracksNotInItunes = new PodTrack[tracksNotInItunesList.Count];
+                int t = 0;
+                for (t = 0; t <= tracksNotInItunesList.Count - 1; t++)
                 {
-                    myCurrentPodObject.tracksNotInItunes[j1] = (PodTrack)inItunesButNotOnIPodTrackList[j1];
+                    myCurrentPodObject.tracksNotInItunes[t] = (PodTrack)tracksNotInItunesList[t];
                 }
             }
 
@@ -1398,26 +1376,14 @@ namespace metaIPod
             // below read from it.
             fillGlobalTracksArray();
             DLG_FixDuplicateTracks.DuplicateTrackCount = localITTrackLoader.countDuplicates();
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_FixNoArtTracks.TracksWithoutAlbumArtCount = localITTrackLoader.getNoAlbumArtCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             // analysisComplete runs basicAnalysis on the UI thread; that step needs
             // iTunesLibraryTracks to already be filled.
-            analysisCompleteEventHandler l = analysisComplete;
-            if ((l != null))
-            {
-                l();
-            }
+            analysisComplete?.Invoke();
         }
 
         private void delegate_updateStatusBar()
@@ -1594,9 +1560,9 @@ namespace metaIPod
 
         private TreeNode createPlaylistNode(ref PodObject m_pObject)
         {
-            // The array leaves out the first playlist entry. For 5 playlists it holds 5 - 2 + 1 = 4
-            // nodes, filled from indexes 1 to 4.
-            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 2 + 1];
+            // The array leaves out the first playlist entry. For 5 playlists it holds 4 nodes,
+            // filled from indexes 1 to 4.
+            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 1];
 
             int i = 0;
             for (i = 1; i <= m_pObject.podDatabase.playlistData.Length - 1; i++)
@@ -1750,10 +1716,9 @@ namespace metaIPod
 
             if (m_treeNode.Parent == null)
             {
-                MainWindow localMainWindow = this;
                 PodObject m_pObject = (PodObject)m_treeNode.Tag;
                 // A root device node shows its first playlist, index 0.
-                localMainWindow.fillInPodPlaylistColoumns(ref m_pObject, ref m_pObject.podDatabase.playlistData[0]);
+                fillInPodPlaylistColoumns(ref m_pObject, ref m_pObject.podDatabase.playlistData[0]);
                 m_treeNode.Tag = m_pObject;
 
                 // The return value reports whether the selected device differs from the one cached
@@ -1768,12 +1733,10 @@ namespace metaIPod
             }
             else
             {
-                MainWindow localMainWindow = this;
-
                 PodObject m_pObject = (PodObject)m_treeNode.Parent.Tag;
                 TreeNode m_pNode = m_treeNode;
                 PodPlaylist m_pPlaylist = (PodPlaylist)m_pNode.Tag;
-                localMainWindow.fillInPodPlaylistColoumns(ref m_pObject, ref m_pPlaylist);
+                fillInPodPlaylistColoumns(ref m_pObject, ref m_pPlaylist);
                 m_pNode.Tag = m_pPlaylist;
                 m_treeNode.Parent.Tag = m_pObject;
 
@@ -1804,11 +1767,7 @@ namespace metaIPod
             localfrmNoLocationTracks.ShowDialog();
             localfrmNoLocationTracks.Dispose();
 
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
         }
 
         private void btn_FixMisMatchMetatag_Click(object sender, System.EventArgs e)
