@@ -30,11 +30,8 @@ namespace metaIPod
                 // dot LastIndexOf is -1, Remove throws, and the path is skipped.
                 thisType = path.Remove(0, path.LastIndexOf(".")).ToLower();
             }
-            catch (Exception ProjectError)
+            catch (Exception)
             {
-                //set error flage
-                ProjectData.SetProjectError(ProjectError);
-                ProjectData.ClearProjectError();
                 return;
             }
             // PDF tracks are left out of the track list, so PDF files are not looked for either.
@@ -79,8 +76,6 @@ namespace metaIPod
             }
             catch(Exception ex)
             {
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
             }
             return thisTrack;
         }
@@ -139,8 +134,6 @@ namespace metaIPod
                     }
                     catch (Exception ex)
                     {
-                        ProjectData.SetProjectError(ex);
-                        ProjectData.ClearProjectError();
                     }
                     updateStatusBarEventHandler updateStatusBarEvent = this.updateStatusBar;
                     if (updateStatusBarEvent != null)
@@ -150,8 +143,7 @@ namespace metaIPod
                 }
 
                 GlobalVars.itTracksWithoutLocation = tracksWithoutLocation;
-                // Count - 1 + 1 equals Count, so an empty library gives an empty array, not null.
-                itLibTrack[] result = new itLibTrack[tempTracks.Count - 1 + 1];
+                itLibTrack[] result = new itLibTrack[tempTracks.Count];
                 int lastIndex = tempTracks.Count - 1;
                 for (int i = 0; i <= lastIndex; i++)
                 {
@@ -163,7 +155,7 @@ namespace metaIPod
 
         public int getNoAlbumArtCount()
         {
-            int num = 0;
+            int count = 0;
             checked
             {
                 int lastIndex = GlobalVars.iTunesLibraryTracks.Length - 1;
@@ -171,16 +163,16 @@ namespace metaIPod
                 {
                     if (!GlobalVars.iTunesLibraryTracks[i].b_hasAlbumArt)
                     {
-                        num++;
+                        count++;
                     }
                 }
             }
-            return num;
+            return count;
         }
 
         public int getMismatchedTrackCount()
         {
-            int num = 0;
+            int count = 0;
             checked
             {
                 int lastIndex = GlobalVars.iTunesLibraryTracks.Length - 1;
@@ -190,11 +182,11 @@ namespace metaIPod
                     // not mismatched.
                     if (GlobalVars.iTunesLibraryTracks[i].b_metaTagsMismatched & GlobalVars.iTunesLibraryTracks[i].b_hasLocation)
                     {
-                        num++;
+                        count++;
                     }
                 }
             }
-            return num;
+            return count;
         }
 
         private bool isSupportedFile(string path)
@@ -218,32 +210,29 @@ namespace metaIPod
                     }
                 }
             }
-            catch (Exception ProjectError)
+            catch (Exception)
             {
-                //set error flage
-                ProjectData.SetProjectError(ProjectError);
-                ProjectData.ClearProjectError();
             }
             return false;
         }
 
-        private void addFolder(ref string thisDir, ref ArrayList dirs, int iteration)
+        private void addFolder(ref string thisDir, ref ArrayList filePaths, int iteration)
         {
             string thisFullDir = thisDir;
             string[] thisDirs = Directory.GetDirectories(thisFullDir);
             checked
             {
                 int lastDirIndex = thisDirs.Length - 1;
-                for (int num = 0; num <= lastDirIndex; num++)
+                for (int d = 0; d <= lastDirIndex; d++)
                 {
                     // Recursion comes first, so files from subfolders are added before this
                     // folder's own files. Each level raises iteration by one, and only level 2
                     // reports progress, measured against that level's sibling count.
-                    this.addFolder(ref thisDirs[num], ref dirs, iteration + 1);
+                    this.addFolder(ref thisDirs[d], ref filePaths, iteration + 1);
                     if (iteration == 2)
                     {
                         MainWindow.progressBarMaxValue = thisDirs.Length;
-                        MainWindow.progressBarValue = num;
+                        MainWindow.progressBarValue = d;
                         updateStatusBarEventHandler updateStatusBarEvent = this.updateStatusBar;
                         if (updateStatusBarEvent != null)
                         {
@@ -261,7 +250,7 @@ namespace metaIPod
                     string thisFile = thisFiles[i];
                     if (this.isSupportedFile(thisFile))
                     {
-                        dirs.Add(thisFile);
+                        filePaths.Add(thisFile);
                     }
                 }
             }
@@ -274,17 +263,17 @@ namespace metaIPod
         /// </summary>
         public ArrayList loadFolderData(string thisDir)
         {
-            ArrayList dirs = new ArrayList();
+            ArrayList filePaths = new ArrayList();
             string thisFullDir = thisDir;
             string[] thisDirs = Directory.GetDirectories(thisFullDir);
             checked
             {
                 int lastIndex = thisDirs.Length - 1;
-                for (int num = 0; num <= lastIndex; num++)
+                for (int d = 0; d <= lastIndex; d++)
                 {
-                    this.addFolder(ref thisDirs[num], ref dirs, 1);
+                    this.addFolder(ref thisDirs[d], ref filePaths, 1);
                 }
-                return dirs;
+                return filePaths;
             }
         }
         public int countDuplicates()
@@ -357,12 +346,12 @@ namespace metaIPod
                     }
                     if (!trackExists)
                     {
-                        returnArray.Add(RuntimeHelpers.GetObjectValue(listWithExtras[i]));
+                        returnArray.Add(listWithExtras[i]);
                     }
                 }
 
                 //Convert arraylist to array
-                string[] result = new string[returnArray.Count - 1 + 1];
+                string[] result = new string[returnArray.Count];
                 int lastResultIndex = returnArray.Count - 1;
                 for (int i = 0; i <= lastResultIndex; i++)
                 {
