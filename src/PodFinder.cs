@@ -89,29 +89,29 @@ namespace metaIPod
         {
             checked
             {
-                int Loop1 = 0;
-                while (Loop1 <= (DriveInfo.GetDrives().Length - 1))
+                int driveIndex = 0;
+                while (driveIndex <= (DriveInfo.GetDrives().Length - 1))
                 {
-                    DriveInfo thisDriveInfo = DriveInfo.GetDrives()[Loop1];
+                    DriveInfo thisDriveInfo = DriveInfo.GetDrives()[driveIndex];
                     
                     // look for iPod
                     if (File.Exists(thisDriveInfo.RootDirectory.ToString() + "iPod_Control\\iTunes\\iTunesDB")){
                         bool isAlreadyAdded = false;
 
-                        int Loop2 = 0;
-                        while (Loop2 <= (GlobalVars.iPodList.Count - 1))
+                        int podIndex = 0;
+                        while (podIndex <= (GlobalVars.iPodList.Count - 1))
                         {
                             try
                             {
                                 // Phone entries have no driveInfo; the resulting exception is
                                 // swallowed so they never match a drive.
-                                if (thisDriveInfo.RootDirectory.ToString() == ((PodObject)GlobalVars.iPodList[Loop2]).driveInfo.RootDirectory.ToString())
+                                if (thisDriveInfo.RootDirectory.ToString() == ((PodObject)GlobalVars.iPodList[podIndex]).driveInfo.RootDirectory.ToString())
                                 {
                                     isAlreadyAdded = true;
                                 }
                             }
                             catch (Exception ex) { }
-                            Loop2 += 1;
+                            podIndex += 1;
                         }
                         // Only one entry per drive root, so repeated scans never list the same
                         // player twice.
@@ -149,8 +149,8 @@ namespace metaIPod
                                 //  Try artwork database, but fail silently if artwork database can't be read 
                                 try
                                 {
-                                    ArtworkDBParser temp = new ArtworkDBParser();
-                                    temp.getPodArtworkData(ref thisPod);
+                                    ArtworkDBParser artworkParser = new ArtworkDBParser();
+                                    artworkParser.getPodArtworkData(ref thisPod);
                                 }
                                 catch (Exception ex) { }
 
@@ -164,7 +164,7 @@ namespace metaIPod
                         }
                     }
                     
-                    Loop1 += 1;
+                    driveIndex += 1;
 
                 }
 
@@ -177,25 +177,25 @@ namespace metaIPod
         private void checkForRemovedDevices()
         {
 
-            int Loop1 = 0;
+            int podIndex = 0;
             checked
             {
-                while (Loop1 <= (GlobalVars.iPodList.Count - 1))
+                while (podIndex <= (GlobalVars.iPodList.Count - 1))
                 {
                     // Phones are skipped here; their removal comes through the phone disconnect
                     // event.
-                    if (Convert.ToBoolean(!(((PodObject)GlobalVars.iPodList[Loop1]).isIPhone)))
+                    if (!((PodObject)GlobalVars.iPodList[podIndex]).isIPhone)
                     {
-                        if (!(File.Exists(((PodObject)GlobalVars.iPodList[Loop1]).driveInfo.RootDirectory + "iPod_Control\\iTunes\\iTunesDB")))
+                        if (!(File.Exists(((PodObject)GlobalVars.iPodList[podIndex]).driveInfo.RootDirectory + "iPod_Control\\iTunes\\iTunesDB")))
                         {
-                            GlobalVars.iPodList.RemoveAt(Loop1);
+                            GlobalVars.iPodList.RemoveAt(podIndex);
                             // Steps back after RemoveAt so the element that slid into this index
                             // is checked next.
-                            Loop1 -= 1;
+                            podIndex -= 1;
                             OniPodRemoved();
                         }
                     }
-                    Loop1 += 1;
+                    podIndex += 1;
                 }
             }
 
@@ -215,8 +215,7 @@ namespace metaIPod
             // unnoticed until the count next changes.
             if ((_totalDrives != DriveInfo.GetDrives().Length))
             {
-                // Same as GetDrives().Length, for example an upper bound of 3 gives 4 drives.
-                _totalDrives = Information.UBound(DriveInfo.GetDrives()) + 1;
+                _totalDrives = DriveInfo.GetDrives().Length;
 
                 checkForDevices();
 
@@ -263,7 +262,7 @@ namespace metaIPod
                     //  if not enabled, set the offset
                     if ((byte)bytesFromFile[31] != 1)
                     {
-                        bytesFromFile[31] = (byte)byte.Parse("1");
+                        bytesFromFile[31] = (byte)1;
 
                         // The file is recreated with FileMode.Create, so it is truncated and all
                         // bytes, changed or not, are written back.
@@ -272,11 +271,11 @@ namespace metaIPod
 
                         try
                         {
-                            int Loop1 = 0;
-                            while (Loop1 <= (bytesFromFile.Count - 1))
+                            int byteIndex = 0;
+                            while (byteIndex <= (bytesFromFile.Count - 1))
                             {
-                                newStream.Write((byte)bytesFromFile[Loop1]);
-                                Loop1 += 1;
+                                newStream.Write((byte)bytesFromFile[byteIndex]);
+                                byteIndex += 1;
                             }
                         }
                         finally
