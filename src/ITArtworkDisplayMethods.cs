@@ -9,7 +9,7 @@ namespace metaIPod
     {
         private static int findLargestArtwork(ref iTunesLib.IITFileOrCDTrack thisITtrack)
         {
-            int[] imagePixelAreaArray = new int[thisITtrack.Artwork.Count - 1 + 1];
+            int[] imagePixelAreaArray = new int[thisITtrack.Artwork.Count];
 
             int x;
 

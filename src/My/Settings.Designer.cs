@@ -33,7 +33,7 @@ namespace metaIPod.My
 
 		private static bool addedHandler = false;
 
-		private static object addedHandlerLockObject = global::System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(new object());
+		private static object addedHandlerLockObject = new object();
 		
 		[global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
 		[global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
