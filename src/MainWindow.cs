@@ -28,7 +28,7 @@ namespace metaIPod
             FormClosing +=new FormClosingEventHandler(MainWindow_FormClosing);
 
 
-            ce = new PodObject();
+            lastShownPodObject = new PodObject();
             InitializeComponent();
         }
 
@@ -295,7 +295,7 @@ namespace metaIPod
             this.btn_FixTracksWithoutArt.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixTracksWithoutArt, (string)("Got tracks without album art?  This feature lets you search " + "\r\nnumerous online data sources to find the best images, then " + "\r\napply them to your tracks."));
             this.btn_FixTracksWithoutArt.UseVisualStyleBackColor = true;
-            this.btn_FixTracksWithoutArt.Click += new System.EventHandler(this.tracksToolStripMenuItem1_Click);
+            this.btn_FixTracksWithoutArt.Click += new System.EventHandler(this.btn_FixTracksWithoutArt_Click);
             //
             //btn_FixOnlyOnIPodTracks
             //
@@ -334,7 +334,7 @@ namespace metaIPod
             this.btn_FixLostTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixLostTracks, (string)("These are tracks in the Folder Data Sources you selected that " + "\r\naren't in iTunes. You can easily add these back by clicking fix."));
             this.btn_FixLostTracks.UseVisualStyleBackColor = true;
-            this.btn_FixLostTracks.Click += new System.EventHandler(this.tracksToolStripMenuItem_Click);
+            this.btn_FixLostTracks.Click += new System.EventHandler(this.btn_FixLostTracks_Click);
             //
             //btn_FixDuplicateTracks
             //
@@ -353,7 +353,7 @@ namespace metaIPod
             this.btn_FixDuplicateTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixDuplicateTracks, (string)("meta-Pod will walk you through, step-by-step, so you " + "\r\ncan easily delete your duplicate tracks confidently."));
             this.btn_FixDuplicateTracks.UseVisualStyleBackColor = true;
-            this.btn_FixDuplicateTracks.Click += new System.EventHandler(this.DLG_DuplicateTracks_Click);
+            this.btn_FixDuplicateTracks.Click += new System.EventHandler(this.btn_FixDuplicateTracks_Click);
             //
             //btn_FixBetterMetaTags
             //
@@ -372,7 +372,7 @@ namespace metaIPod
             this.btn_FixBetterMetaTags.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixBetterMetaTags, (string)("Are the ratings and playcounts newer on your iPod?  " + "\r\nThis feature lets you rapidly update your iTunes tracks " + "\r\nwith that data from your iPod."));
             this.btn_FixBetterMetaTags.UseVisualStyleBackColor = true;
-            this.btn_FixBetterMetaTags.Click += new System.EventHandler(this.DLG_FixBetterMetaTags_Click);
+            this.btn_FixBetterMetaTags.Click += new System.EventHandler(this.btn_FixBetterMetaTags_Click);
             //
             //btn_FixMismatchMetadata
             //
@@ -411,7 +411,7 @@ namespace metaIPod
             this.btn_FixNoLocationTracks.TextAlign = System.Drawing.ContentAlignment.BottomCenter;
             this.ToolTip1.SetToolTip(this.btn_FixNoLocationTracks, (string)("These are tracks in iTunes which have \"!\" next to them.  " + "\r\nThis happens because the file has been moved or deleted."));
             this.btn_FixNoLocationTracks.UseVisualStyleBackColor = true;
-            this.btn_FixNoLocationTracks.Click += new System.EventHandler(this.tracksToolStripMenuItem2_Click);
+            this.btn_FixNoLocationTracks.Click += new System.EventHandler(this.btn_FixNoLocationTracks_Click);
             //
             //Label25
             //
@@ -902,7 +902,7 @@ namespace metaIPod
         private event folderScanCompleteEventHandler folderScanComplete;
         private delegate void folderScanCompleteEventHandler();
 
-        private PodObject ce;
+        private PodObject lastShownPodObject;
 
         private PodFinder podFinder
         {
@@ -935,7 +935,7 @@ namespace metaIPod
                 if (m_phoneFinder != null)
                 {
                     m_phoneFinder.iPhoneIsDisconnected -= new IPhoneInterface.iPhoneIsDisconnectedEventHandler(iPhoneDisconnectHandler);
-                    m_phoneFinder.iPhoneFound -= new IPhoneInterface.iPhoneFoundEventHandler(startPhoneSearch);
+                    m_phoneFinder.iPhoneFound -= new IPhoneInterface.iPhoneFoundEventHandler(iPhoneFoundHandler);
                 }
 
                 m_phoneFinder = value;
@@ -943,7 +943,7 @@ namespace metaIPod
                 if (m_phoneFinder != null)
                 {
                     m_phoneFinder.iPhoneIsDisconnected += new IPhoneInterface.iPhoneIsDisconnectedEventHandler(iPhoneDisconnectHandler);
-                    m_phoneFinder.iPhoneFound += new IPhoneInterface.iPhoneFoundEventHandler(startPhoneSearch);
+                    m_phoneFinder.iPhoneFound += new IPhoneInterface.iPhoneFoundEventHandler(iPhoneFoundHandler);
                 }
             }
         }
@@ -971,13 +971,13 @@ namespace metaIPod
             }
         }
 
-        private void startPhoneSearch()
+        private void iPhoneFoundHandler()
         {
             // The phone can be found while the window is still loading, when (under Mono) only
             // its controls already know they belong to the UI thread.
             if (lv_connectedIPods.InvokeRequired)
             {
-                lv_connectedIPods.Invoke(new MethodInvoker(startPhoneSearch));
+                lv_connectedIPods.Invoke(new MethodInvoker(iPhoneFoundHandler));
             }
             else
             {
@@ -985,14 +985,14 @@ namespace metaIPod
             }
         }
 
-        private void loadIPhone()
+        private void removeFirstIPhone()
         {
             int i = 0;
             // Only the first iPhone entry in the list is removed on a disconnect.
             for (i = 0; i <= GlobalVars.iPodList.Count - 1; i++)
             {
-                PodObject x = (PodObject)GlobalVars.iPodList[i];
-                if (x.isIPhone)
+                PodObject pod = (PodObject)GlobalVars.iPodList[i];
+                if (pod.isIPhone)
                 {
                     GlobalVars.iPodList.RemoveAt(i);
                     break;
@@ -1009,7 +1009,7 @@ namespace metaIPod
             }
             else
             {
-                loadIPhone();
+                removeFirstIPhone();
             }
         }
 
@@ -1056,25 +1056,13 @@ namespace metaIPod
             DLG_FixNoLocationTracks.noLocationTracksCount = GlobalVars.itTracksWithoutLocation.Count;
             // The labels are refreshed after each count so each number shows up as soon as it is
             // ready, rather than all at the end.
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_FixMismatchMetadata.MismatchMetaDataCount = localITTrackLoader.getMismatchedTrackCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_AutoAssignRatings.updateTracksWithoutRatingsCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
         }
 
 
@@ -1090,17 +1078,15 @@ namespace metaIPod
             int i = 0;
             for (i = 0; i <= GlobalVars.folderList.Count - 1; i++)
             {
-                tmpTrackPaths = localITTrackLoader.loadFolderData(NewLateBinding.LateGet(GlobalVars.folderList[i], null, "path", new object[] {
-}, null, null, null).ToString());
+                tmpTrackPaths = localITTrackLoader.loadFolderData(((FolderData)GlobalVars.folderList[i]).path);
 
-                // The array holds exactly Count elements. For 0 paths, the size is 0 - 1 + 1 = 0.
-                string[] dataPointer = new string[tmpTrackPaths.Count - 1 + 1];
+                string[] folderTrackPaths = new string[tmpTrackPaths.Count];
                 int j = 0;
                 for (j = 0; j <= tmpTrackPaths.Count - 1; j++)
                 {
-                    dataPointer[j] = tmpTrackPaths[j].ToString();
+                    folderTrackPaths[j] = tmpTrackPaths[j].ToString();
                 }
-                NewLateBinding.LateSetComplex(GlobalVars.folderList[i], null, "trackPaths", new object[] { dataPointer }, null, null, false, true);
+                ((FolderData)GlobalVars.folderList[i]).trackPaths = folderTrackPaths;
 
                 // The first folder that yields tracks seeds the list directly. Later folders add
                 // only paths that removeDuplicateTracks returns against what has been collected so
@@ -1111,7 +1097,7 @@ namespace metaIPod
                 }
                 else if (tmpTrackPaths.Count > 0)
                 {
-                    filesInFolder = (ArrayList)tmpTrackPaths;
+                    filesInFolder = tmpTrackPaths;
                 }
                 // Cancel is checked only after a folder has been fully loaded, so the folder in
                 // progress always finishes. Whatever was collected is still compared with iTunes
@@ -1129,35 +1115,27 @@ namespace metaIPod
             fillGlobalTrackObject(GlobalVars.myMusicTrackList);
 
 
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
 
-            folderScanCompleteEventHandler l = folderScanComplete;
-            if ((l != null))
-            {
-                l();
-            }
+            folderScanComplete?.Invoke();
         }
 
 
-        private void fillGlobalTrackObject(string[] dataPointer)
+        private void fillGlobalTrackObject(string[] trackPaths)
         {
             int i = 0;
-            for (i = 0; i <= dataPointer.LongLength - 1; i++)
+            for (i = 0; i <= trackPaths.LongLength - 1; i++)
             {
                 try
                 {
                     folderTrack myTrack = new folderTrack();
-                    myTrack.location = dataPointer[i];
+                    myTrack.location = trackPaths[i];
 
                     // Files that taglib-sharp cannot open or parse throw here and are skipped.
                     // Only readable files reach globalFolderTracks, which is the count shown in
                     // Label18.
-                    var localSong = TagLib.File.Create(dataPointer[i]);
+                    var localSong = TagLib.File.Create(trackPaths[i]);
                     myTrack.name = localSong.Tag.Title;
                     myTrack.artist = localSong.Tag.FirstPerformer;
                     myTrack.album = localSong.Tag.Album;
@@ -1175,7 +1153,7 @@ namespace metaIPod
         /// This sets the enabled state of all fix buttons at once. activateButtons enables the
         /// device-based ones only when a device is connected.
         /// </summary>
-        private void btn_StartAnalyzing_Enabled(bool status)
+        private void setFixButtonsEnabled(bool status)
         {
             btn_autoAssignRatings.Enabled = status;
             btn_FixBetterMetaTags.Enabled = status;
@@ -1192,7 +1170,7 @@ namespace metaIPod
         private void MainWindow_Load(object sender, System.EventArgs e)
         {
             SplashScreen1.updateStatusText("Initializing MainWindow...");
-            btn_StartAnalyzing_Enabled(false);
+            setFixButtonsEnabled(false);
             resetAnalysisLabels();
 
             SplashScreen1.updateStatusText("Initializing iPhone Interface...");
@@ -1262,7 +1240,7 @@ namespace metaIPod
             for (i = 0; i <= GlobalVars.iPodList.Count - 1; i++)
             {
                 PodObject myCurrentPodObject = (PodObject)GlobalVars.iPodList[i];
-                ArrayList inItunesButNotOnIPodTrackList = new ArrayList();
+                ArrayList tracksNotInItunesList = new ArrayList();
 
 
                 int k = 0;
@@ -1299,16 +1277,15 @@ namespace metaIPod
                     }
                     if ((!trackFoundInITunes))
                     {
-                        // Despite its name, this list collects device tracks that had no match in
-                        // iTunes; tracksOnlyOnIPod later sums these lists.
-                        inItunesButNotOnIPodTrackList.Add(myCurrentPodObject.podDatabase.trackData[k]);
+                        // tracksOnlyOnIPod later sums these lists.
+                        tracksNotInItunesList.Add(myCurrentPodObject.podDatabase.trackData[k]);
                     }
                 }
 
                 //compare playlists
-                int k1 = 0;
+                int p = 0;
                 // Each playlist is matched to iTunes by title alone.
-                for (k1 = 0; k1 <= myCurrentPodObject.podDatabase.playlistData.Length - 1; k1++)
+                for (p = 0; p <= myCurrentPodObject.podDatabase.playlistData.Length - 1; p++)
                 {
                     bool playlistFoundInItunes = false;
                     int j = 0;
@@ -1316,7 +1293,7 @@ namespace metaIPod
                     // through Count inclusive.
                     for (j = 1; j <= GlobalVars.globalITPlaylistCollection.Count; j++)
                     {
-                        if (myCurrentPodObject.podDatabase.playlistData[k1].title == (string)GlobalVars.globalITPlaylistCollection[j].Name)
+                        if (myCurrentPodObject.podDatabase.playlistData[p].title == GlobalVars.globalITPlaylistCollection[j].Name)
                         {
                             playlistFoundInItunes = true;
                             break;
@@ -1329,14 +1306,13 @@ namespace metaIPod
                 }
 
                 //converts tracksNotInItunes to array so GUI can see it.
-                PodTrack[] trackList = new PodTrack[inItunesButNotOnIPodTrackList.Count - 1 + 1];
                 // tracksNotInItunes is replaced on every pass, so counts from an earlier analysis
                 // never accumulate.
-                myCurrentPodObject.tracksNotInItunes = trackList;
-                int j1 = 0;
-                for (j1 = 0; j1 <= inItunesButNotOnIPodTrackList.Count - 1; j1++)
+                myCurrentPodObject.tracksNotInItunes = new PodTrack[tracksNotInItunesList.Count];
+                int t = 0;
+                for (t = 0; t <= tracksNotInItunesList.Count - 1; t++)
                 {
-                    myCurrentPodObject.tracksNotInItunes[j1] = (PodTrack)inItunesButNotOnIPodTrackList[j1];
+                    myCurrentPodObject.tracksNotInItunes[t] = (PodTrack)tracksNotInItunesList[t];
                 }
             }
 
@@ -1400,26 +1376,14 @@ namespace metaIPod
             // below read from it.
             fillGlobalTracksArray();
             DLG_FixDuplicateTracks.DuplicateTrackCount = localITTrackLoader.countDuplicates();
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             DLG_FixNoArtTracks.TracksWithoutAlbumArtCount = localITTrackLoader.getNoAlbumArtCount();
-            l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
 
             // analysisComplete runs basicAnalysis on the UI thread; that step needs
             // iTunesLibraryTracks to already be filled.
-            analysisCompleteEventHandler l = analysisComplete;
-            if ((l != null))
-            {
-                l();
-            }
+            analysisComplete?.Invoke();
         }
 
         private void delegate_updateStatusBar()
@@ -1596,9 +1560,9 @@ namespace metaIPod
 
         private TreeNode createPlaylistNode(ref PodObject m_pObject)
         {
-            // The array leaves out the first playlist entry. For 5 playlists it holds 5 - 2 + 1 = 4
-            // nodes, filled from indexes 1 to 4.
-            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 2 + 1];
+            // The array leaves out the first playlist entry. For 5 playlists it holds 4 nodes,
+            // filled from indexes 1 to 4.
+            TreeNode[] nodeList = new TreeNode[m_pObject.podDatabase.playlistData.Length - 1];
 
             int i = 0;
             for (i = 1; i <= m_pObject.podDatabase.playlistData.Length - 1; i++)
@@ -1641,38 +1605,32 @@ namespace metaIPod
             {
                 TrackDataSource fTDS = new TrackDataSource();
                 fTDS.isFolder = true;
-                fTDS.name = NewLateBinding.LateGet(GlobalVars.folderList[i], null, "name", new object[] {
-}, null, null, null).ToString();
-                fTDS.DataObject = RuntimeHelpers.GetObjectValue(GlobalVars.folderList[i]);
+                fTDS.name = ((FolderData)GlobalVars.folderList[i]).name;
+                fTDS.DataObject = GlobalVars.folderList[i];
                 fTDS.imageIndex = 1;
                 GlobalVars.trackDataSources.Add(fTDS);
 
-                lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.folderList[i], null, "name", new object[] {
-}, null, null, null).ToString(), 1);
+                lv_connectedIPods.Items.Add(((FolderData)GlobalVars.folderList[i]).name, 1);
             }
             for (j = 0; j <= GlobalVars.iPodList.Count - 1; j++)
             {
                 TrackDataSource cTDS = new TrackDataSource();
                 cTDS.isIPod = true;
-                cTDS.name = (string)NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null);
-                cTDS.DataObject = RuntimeHelpers.GetObjectValue(GlobalVars.iPodList[j]);
+                cTDS.name = ((PodObject)GlobalVars.iPodList[j]).title;
+                cTDS.DataObject = GlobalVars.iPodList[j];
                 // The image index follows imgList_Sources: 2 for an iPhone icon, 3 for an iPod
                 // icon.
-                if ((bool)NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "isIPhone", new object[] {
-}, null, null, null))
+                if (((PodObject)GlobalVars.iPodList[j]).isIPhone)
                 {
                     cTDS.imageIndex = 2;
 
-                    lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null).ToString(), 2);
+                    lv_connectedIPods.Items.Add(((PodObject)GlobalVars.iPodList[j]).title.ToString(), 2);
                 }
                 else
                 {
                     cTDS.imageIndex = 3;
 
-                    lv_connectedIPods.Items.Add(NewLateBinding.LateGet(GlobalVars.iPodList[j], null, "title", new object[] {
-}, null, null, null).ToString(), 3);
+                    lv_connectedIPods.Items.Add(((PodObject)GlobalVars.iPodList[j]).title.ToString(), 3);
                 }
                 GlobalVars.trackDataSources.Add(cTDS);
             }
@@ -1758,37 +1716,34 @@ namespace metaIPod
 
             if (m_treeNode.Parent == null)
             {
-                MainWindow localMainWindow = this;
                 PodObject m_pObject = (PodObject)m_treeNode.Tag;
                 // A root device node shows its first playlist, index 0.
-                localMainWindow.fillInPodPlaylistColoumns(ref m_pObject, ref m_pObject.podDatabase.playlistData[0]);
+                fillInPodPlaylistColoumns(ref m_pObject, ref m_pObject.podDatabase.playlistData[0]);
                 m_treeNode.Tag = m_pObject;
 
                 // The return value reports whether the selected device differs from the one cached
-                // in ce; ce is set in the constructor, so the first comparison has an object to
-                // compare against.
-                if ((!m_treeNode.Tag.Equals(ce)))
+                // in lastShownPodObject; the constructor sets it, so the first comparison has an
+                // object to compare against.
+                if ((!m_treeNode.Tag.Equals(lastShownPodObject)))
                 {
                     //Caches pObject
-                    ce = (PodObject)m_treeNode.Tag;
+                    lastShownPodObject = (PodObject)m_treeNode.Tag;
                     return true;
                 }
             }
             else
             {
-                MainWindow localMainWindow = this;
-
                 PodObject m_pObject = (PodObject)m_treeNode.Parent.Tag;
                 TreeNode m_pNode = m_treeNode;
                 PodPlaylist m_pPlaylist = (PodPlaylist)m_pNode.Tag;
-                localMainWindow.fillInPodPlaylistColoumns(ref m_pObject, ref m_pPlaylist);
+                fillInPodPlaylistColoumns(ref m_pObject, ref m_pPlaylist);
                 m_pNode.Tag = m_pPlaylist;
                 m_treeNode.Parent.Tag = m_pObject;
 
-                if ((!m_treeNode.Parent.Tag.Equals(ce)))
+                if ((!m_treeNode.Parent.Tag.Equals(lastShownPodObject)))
                 {
                     //Caches pObject
-                    ce = (PodObject)m_treeNode.Parent.Tag;
+                    lastShownPodObject = (PodObject)m_treeNode.Parent.Tag;
                     return true;
                 }
             }
@@ -1806,31 +1761,27 @@ namespace metaIPod
             updateDisplayFromSelectedTreeNode(ref selectedNode);
         }
 
-        private void tracksToolStripMenuItem2_Click(object sender, System.EventArgs e)
+        private void btn_FixNoLocationTracks_Click(object sender, System.EventArgs e)
         {
-            DLG_FixNoLocationTracks localfrmoniPodTracks = new DLG_FixNoLocationTracks();
-            localfrmoniPodTracks.ShowDialog();
-            localfrmoniPodTracks.Dispose();
+            DLG_FixNoLocationTracks localfrmNoLocationTracks = new DLG_FixNoLocationTracks();
+            localfrmNoLocationTracks.ShowDialog();
+            localfrmNoLocationTracks.Dispose();
 
-            updateLablesFromEventEventHandler l1 = updateLablesFromEvent;
-            if ((l1 != null))
-            {
-                l1();
-            }
+            updateLablesFromEvent?.Invoke();
         }
 
         private void btn_FixMisMatchMetatag_Click(object sender, System.EventArgs e)
         {
-            DLG_FixMismatchMetadata localfrmAudioFilesWithoutITunesTracks = new DLG_FixMismatchMetadata();
-            localfrmAudioFilesWithoutITunesTracks.ShowDialog();
-            localfrmAudioFilesWithoutITunesTracks.Dispose();
+            DLG_FixMismatchMetadata localfrmMismatchMetadata = new DLG_FixMismatchMetadata();
+            localfrmMismatchMetadata.ShowDialog();
+            localfrmMismatchMetadata.Dispose();
             // Each fix dialog's count is recomputed after the dialog closes, so the label reflects
             // any repairs just made.
             DLG_FixMismatchMetadata.updateMismatchMetadataCount();
             Label15.Text = DLG_FixMismatchMetadata.MismatchMetaDataCount.ToString();
         }
 
-        private void DLG_FixBetterMetaTags_Click(object sender, System.EventArgs e)
+        private void btn_FixBetterMetaTags_Click(object sender, System.EventArgs e)
         {
             DLG_BetterMetaTags localfrmBetterTagData = new DLG_BetterMetaTags();
             localfrmBetterTagData.ShowDialog();
@@ -1839,7 +1790,7 @@ namespace metaIPod
             Label23.Text = DLG_BetterMetaTags.BetterMetaTagsCount.ToString();
         }
 
-        private void DLG_DuplicateTracks_Click(object sender, System.EventArgs e)
+        private void btn_FixDuplicateTracks_Click(object sender, System.EventArgs e)
         {
             DLG_FixDuplicateTracks localfrmDuplicates = new DLG_FixDuplicateTracks();
             localfrmDuplicates.ShowDialog();
@@ -1850,7 +1801,7 @@ namespace metaIPod
 
 
 
-        private void tracksToolStripMenuItem_Click(object sender, System.EventArgs e)
+        private void btn_FixLostTracks_Click(object sender, System.EventArgs e)
         {
             //FOR SCAN/FIX LOST TRACKS
             DLG_FixLostTracks localfrmScanFix = new DLG_FixLostTracks();
@@ -1874,7 +1825,7 @@ namespace metaIPod
             localfrmPlaylistsOnlyOnIPod.Dispose();
         }
 
-        private void tracksToolStripMenuItem1_Click(object sender, System.EventArgs e)
+        private void btn_FixTracksWithoutArt_Click(object sender, System.EventArgs e)
         {
             DLG_FixNoArtTracks localfrmNoAlbumArt = new DLG_FixNoArtTracks();
             localfrmNoAlbumArt.ShowDialog();
