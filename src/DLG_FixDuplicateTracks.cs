@@ -37,7 +37,7 @@ namespace metaIPod
         internal Button btn_guessTracksToDelete;
         internal Button Button2;
         internal CheckBox CheckBox1;
-        private ColumnHeader ListViewColumnSorter;
+        private ColumnHeader lastSortedColumn;
         private SortOrder ListViewSortOrder;
 
         public DLG_FixDuplicateTracks()
@@ -229,15 +229,12 @@ namespace metaIPod
         /// </summary>
         public static void updateDuplicateTrackCount()
         {
-            ArrayList prepDuplicateArrayList = default(ArrayList);
+            ArrayList prepDuplicateArrayList = prepareDuplicateArrayList();
             int newDuplicateTrackCount = 0;
-            prepDuplicateArrayList = prepareDuplicateArrayList();
-            int i = 0;
-            for (int k = Information.UBound(prepDuplicateArrayList.ToArray(), 1); i <= k; i++)
+            for (int i = 0; i < prepDuplicateArrayList.Count; i++)
             {
                 ArrayList arr = (ArrayList)prepDuplicateArrayList[i];
-                int j = 0;
-                for (int l = Information.UBound(arr.ToArray(), 1); j <= l; j++)
+                for (int j = 0; j < arr.Count; j++)
                 {
                     itLibTrack itLT = (itLibTrack)arr[j];
                     itLT.b_hasDuplicate = true;
@@ -246,7 +243,7 @@ namespace metaIPod
             }
             DuplicateTrackCount = newDuplicateTrackCount;
         }
-        ArrayList trackCheckRunTestTracks = new ArrayList();
+        ArrayList tracksToDelete = new ArrayList();
         
         
         /// <summary>
@@ -255,23 +252,18 @@ namespace metaIPod
         /// </summary>
         private void refreshLibraryArr()
         {
-            int newSize = 0;
-            itLibTrack[] itLT = new itLibTrack[1];
             ArrayList foundTracks = new ArrayList();
-            int i = 0;
-            for (int l = Information.UBound(GlobalVars.iTunesLibraryTracks, 1); i <= l; i++)
+            for (int i = 0; i < GlobalVars.iTunesLibraryTracks.Length; i++)
             {
-                itLibTrack localITLT = (itLibTrack)GlobalVars.iTunesLibraryTracks[i];
+                itLibTrack localITLT = GlobalVars.iTunesLibraryTracks[i];
                 if (localITLT != null)
                 {
                     localITLT.b_hasDuplicate = false;
                     foundTracks.Add(localITLT);
                 }
             }
-            newSize = foundTracks.Count - 1;
-            itLT = new itLibTrack[newSize + 1];
-            int j = 0;
-            for (int l = foundTracks.Count - 1; j <= l; j++)
+            itLibTrack[] itLT = new itLibTrack[foundTracks.Count];
+            for (int j = 0; j < foundTracks.Count; j++)
             {
                 itLT[j] = (itLibTrack)foundTracks[j];
             }
@@ -285,12 +277,10 @@ namespace metaIPod
         /// </summary>
         private void deleteCheckedITLTrack()
         {
-            int j = 0;
-            for (int k = Information.UBound(this.trackCheckRunTestTracks.ToArray(), 1); j <= k; j++)
+            for (int j = 0; j < this.tracksToDelete.Count; j++)
             {
-                var itLT = (itLibTrack)this.trackCheckRunTestTracks[j];
-                int i = 0;
-                for (int l = Information.UBound(GlobalVars.iTunesLibraryTracks, 1); i <= l; i++)
+                var itLT = (itLibTrack)this.tracksToDelete[j];
+                for (int i = 0; i < GlobalVars.iTunesLibraryTracks.Length; i++)
                 {
                     if (itLT.Equals(GlobalVars.iTunesLibraryTracks[i]))
                     {
@@ -342,11 +332,11 @@ namespace metaIPod
             ColumnHeader thisCol = (ColumnHeader)this.ListView1.Columns[columnNum];
             // The first click on any column sorts ascending, and clicking the same column again
             // reverses the order.
-            if (this.ListViewColumnSorter == null)
+            if (this.lastSortedColumn == null)
             {
                 this.ListViewSortOrder = SortOrder.Ascending;
             }
-            else if (thisCol.Equals(this.ListViewColumnSorter))
+            else if (thisCol.Equals(this.lastSortedColumn))
             {
                 if (this.ListViewSortOrder == SortOrder.Ascending)
                 {
@@ -361,7 +351,7 @@ namespace metaIPod
             {
                 this.ListViewSortOrder = SortOrder.Ascending;
             }
-            this.ListViewColumnSorter = thisCol;
+            this.lastSortedColumn = thisCol;
             // The sorter is cleared after sorting, so items added later are not re-sorted
             // automatically.
             ListView1.ListViewItemSorter = new ListViewComparer(columnNum, this.ListViewSortOrder);
@@ -415,19 +405,18 @@ namespace metaIPod
         /// <summary>
         /// True only when both titles are non-empty and title, artist, album and the file extension
         /// are equal; a track with no location has no extension. The comparisons are
-        /// case-sensitive. The result is a boxed bool, which the caller converts back with
-        /// Conversions.ToBoolean.
+        /// case-sensitive.
         /// </summary>
-        private static object metaTagsMatch(ref itLibTrack i1t1, ref itLibTrack i1t2)
+        private static bool metaTagsMatch(ref itLibTrack first, ref itLibTrack second)
         {
             // A single & evaluates every operand, so every comparison up to the && runs even when
             // an earlier one is already false.
-            if (i1t1.b_hasLocation == true & !(Operators.CompareString(i1t1.metaTitle, "", false) == 0) &
-                i1t1.metaTitle != null & !(Operators.CompareString(i1t2.metaTitle, "", false) == 0) &
-                Operators.CompareString(i1t1.metaTitle, i1t2.metaTitle, false) == 0 &
-                Operators.CompareString(i1t1.metaArtist, i1t2.metaArtist, false) == 0 &
-                Operators.CompareString(i1t1.metaAlbum, i1t2.metaAlbum, false) == 0 &&
-                Operators.CompareString(Path.GetExtension(i1t1.itTrackLocation), Path.GetExtension(i1t2.itTrackLocation), false)==0)
+            if (first.b_hasLocation == true & !(Operators.CompareString(first.metaTitle, "", false) == 0) &
+                first.metaTitle != null & !(Operators.CompareString(second.metaTitle, "", false) == 0) &
+                Operators.CompareString(first.metaTitle, second.metaTitle, false) == 0 &
+                Operators.CompareString(first.metaArtist, second.metaArtist, false) == 0 &
+                Operators.CompareString(first.metaAlbum, second.metaAlbum, false) == 0 &&
+                Operators.CompareString(Path.GetExtension(first.itTrackLocation), Path.GetExtension(second.itTrackLocation), false)==0)
             {
                 return true;
             }
@@ -438,17 +427,17 @@ namespace metaIPod
         /// Failing that (both or neither have a file), its rating is lower. Failing that (equal
         /// ratings), its play count is lower.
         /// </summary>
-        private bool ifLesserTrack(ref itLibTrack i1t1, ref itLibTrack i1t2)
+        private bool ifLesserTrack(ref itLibTrack first, ref itLibTrack second)
         {
-            if ((i1t1.itTrackData.Location == null) != (i1t2.itTrackData.Location == null))
+            if ((first.itTrackData.Location == null) != (second.itTrackData.Location == null))
             {
-                return i1t1.itTrackData.Location == null;
+                return first.itTrackData.Location == null;
             }
-            if (i1t1.itTrackData.Rating != i1t2.itTrackData.Rating)
+            if (first.itTrackData.Rating != second.itTrackData.Rating)
             {
-                return i1t1.itTrackData.Rating < i1t2.itTrackData.Rating;
+                return first.itTrackData.Rating < second.itTrackData.Rating;
             }
-            else if (i1t1.itTrackData.PlayedCount < i1t2.itTrackData.PlayedCount)
+            else if (first.itTrackData.PlayedCount < second.itTrackData.PlayedCount)
             {
                 return true;
             }
@@ -458,13 +447,12 @@ namespace metaIPod
         /// Tells whether the track is already queued for deletion, using Equals on each queued
         /// entry in turn.
         /// </summary>
-        private bool ifDuplicateIsOfDeletedTrack(ref itLibTrack i1t1)
+        private bool ifDuplicateIsOfDeletedTrack(ref itLibTrack track)
         {
-            int i = 0;
-            for (int l = Information.UBound(this.trackCheckRunTestTracks.ToArray(), 1); i <= l; i++)
+            for (int i = 0; i < this.tracksToDelete.Count; i++)
             {
-                itLibTrack itLibT2 = (itLibTrack)this.trackCheckRunTestTracks[i];
-                if (i1t1.Equals(itLibT2))
+                itLibTrack queuedTrack = (itLibTrack)this.tracksToDelete[i];
+                if (track.Equals(queuedTrack))
                 {
                     return true;
                 }
@@ -474,12 +462,10 @@ namespace metaIPod
         private void loadTracksFromArraysAutoDelete(ref ArrayList arrIn)
         {
             this.ListView1.Items.Clear();
-            int i = 0;
-            for (int l = Information.UBound(arrIn.ToArray(), 1); i <= l; i++)
+            for (int i = 0; i < arrIn.Count; i++)
             {
                 var arr = (ArrayList)arrIn[i];
-                int j = 0;
-                for (int k = Information.UBound(arr.ToArray(), 1); j <= k; j++)
+                for (int j = 0; j < arr.Count; j++)
                 {
                     itLibTrack itLTT = (itLibTrack)arr[j];
 
@@ -495,29 +481,26 @@ namespace metaIPod
         private void loadTracksFromArraysAutoCheck(ref ArrayList arrIn)
         {
             ListView1.Items.Clear();
-            int i = 0;
-            for (int l = Information.UBound(arrIn.ToArray(), 1); i <= l; i++)
+            for (int i = 0; i < arrIn.Count; i++)
             {
                 ArrayList arr = (ArrayList)arrIn[i];
                 // Index of the copy to keep. It moves to any later copy that ranks above the
                 // current keeper. Example: ratings 40, 80, 60 keep index 1, and indexes 0 and 2
                 // are checked for deletion.
-                int MoreRecent = 0;
-                int j = 1;
-                for (int k = Information.UBound(arr.ToArray(), 1); j <= k; j++)
+                int keeperIndex = 0;
+                for (int j = 1; j < arr.Count; j++)
                 {
-                    var currentBest = (itLibTrack)arr[MoreRecent];
+                    var currentBest = (itLibTrack)arr[keeperIndex];
                     var candidate = (itLibTrack)arr[j];
-                    bool _isNewerThanLastMaxAddedDate = ifLesserTrack(ref currentBest, ref candidate);
-                    if (_isNewerThanLastMaxAddedDate)
+                    bool candidateRanksHigher = ifLesserTrack(ref currentBest, ref candidate);
+                    if (candidateRanksHigher)
                     {
-                        MoreRecent = j;
+                        keeperIndex = j;
                     }
                 }
-                int t = 0;
-                for (int m = Information.UBound(arr.ToArray(), 1); t <= m; t++)
+                for (int j = 0; j < arr.Count; j++)
                 {
-                    var itLTT = (itLibTrack)arr[t];
+                    var itLTT = (itLibTrack)arr[j];
                     // Tracks already queued for deletion stay hidden, as in the plain list.
                     if (ifDuplicateIsOfDeletedTrack(ref itLTT))
                     {
@@ -525,7 +508,7 @@ namespace metaIPod
                     }
                     ListViewItem _itemToAdd = iTunesLibraryTrackToAdd(ref itLTT);
                     // Every copy except the keeper starts checked.
-                    if (MoreRecent != t)
+                    if (keeperIndex != j)
                     {
                         _itemToAdd.Checked = true;
                     }
@@ -542,21 +525,12 @@ namespace metaIPod
         /// </summary>
         public static ArrayList prepareDuplicateArrayList()
         {
-            ArrayList possibleDuplicateTracks;
-            
             // One flag per slot of the library array, so its length must follow
             // GlobalVars.iTunesLibraryTracks. A true flag means the track is already in an earlier
             // set.
-            bool[] arrTrackArrDuplicateTracksAreIn = new bool[Information.UBound(GlobalVars.iTunesLibraryTracks, 1) + 1];
-            
-            int resetBoolArr = 0;
-            for (int w = (Information.UBound(arrTrackArrDuplicateTracksAreIn, 1)); resetBoolArr <= w; resetBoolArr++)
-            {
-                arrTrackArrDuplicateTracksAreIn[resetBoolArr] = false;
-            }
-            possibleDuplicateTracks = new ArrayList();
-            int i = 0;
-            for (int k = Information.UBound(GlobalVars.iTunesLibraryTracks, 1); i <= k; i++)
+            bool[] arrTrackArrDuplicateTracksAreIn = new bool[GlobalVars.iTunesLibraryTracks.Length];
+            ArrayList possibleDuplicateTracks = new ArrayList();
+            for (int i = 0; i < GlobalVars.iTunesLibraryTracks.Length; i++)
             {
                 if (!arrTrackArrDuplicateTracksAreIn[i])
                 {
@@ -565,10 +539,9 @@ namespace metaIPod
                     bool addToArr = false;
                     // Only later tracks are compared, so each pair is tested once and the seed
                     // track needs no flag.
-                    int j = i + 1;
-                    for (int l = Information.UBound(GlobalVars.iTunesLibraryTracks, 1); j <= l; j++)
+                    for (int j = i + 1; j < GlobalVars.iTunesLibraryTracks.Length; j++)
                     {
-                        if (Conversions.ToBoolean(metaTagsMatch(ref GlobalVars.iTunesLibraryTracks[i], ref GlobalVars.iTunesLibraryTracks[j])))
+                        if (metaTagsMatch(ref GlobalVars.iTunesLibraryTracks[i], ref GlobalVars.iTunesLibraryTracks[j]))
                         {
                             addToArr = true;
                             arrDuplicate.Add(GlobalVars.iTunesLibraryTracks[j]);
@@ -595,12 +568,11 @@ namespace metaIPod
         /// </summary>
         private void Button2_Click(object sender, EventArgs e)
         {
-            int i1 = 0;
-            for (int k = this.ListView1.CheckedItems.Count - 1; i1 <= k; i1++)
+            for (int i = 0; i < this.ListView1.CheckedItems.Count; i++)
             {
                 // Tags are added without checking for repeats, so a track checked in two rounds is
                 // queued twice.
-                this.trackCheckRunTestTracks.Add(RuntimeHelpers.GetObjectValue(this.ListView1.CheckedItems[i1].Tag));
+                this.tracksToDelete.Add(this.ListView1.CheckedItems[i].Tag);
             }
 
             loadDuplicatesForTrackAutoFix();
