@@ -580,13 +580,10 @@ namespace metaIPod
                 {
                     System.IO.File.Delete(folderTrack.location);
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
-                    // SetProjectError followed by ClearProjectError keeps the VB Err state
-                    // consistent while ignoring the failure. One locked or missing file does not
-                    // stop the remaining deletions.
-                    ProjectData.SetProjectError(ex);
-                    ProjectData.ClearProjectError();
+                    // The failure is ignored: one locked or missing file does not stop the
+                    // remaining deletions.
                 }
 
                 // Removal from the shared list happens whether or not the delete succeeded.
@@ -677,7 +674,7 @@ namespace metaIPod
             {
                 // Matching uses folderTrack.Equals against the stored Tag objects. Rows are
                 // compared by that equality, not by their position in the list.
-                if (track.Equals(RuntimeHelpers.GetObjectValue(tracksToDelete[i])))
+                if (track.Equals(tracksToDelete[i]))
                 {
                     return true;
                 }
@@ -720,14 +717,14 @@ namespace metaIPod
             var last = this.ListView1.CheckedItems.Count - 1;
             for (int i = 0; i <= last; i++)
             {
-                var o = this.ListView1.CheckedItems[i];
+                var item = this.ListView1.CheckedItems[i];
                 // The same track can be queued more than once if it is checked again after a
                 // duplicate pass. deleteActualTracks then tries to delete it twice, and the second
                 // attempt's failure is swallowed. Imported rows (icon 2) stay checked but are not
                 // queued, as their files now belong to iTunes.
-                if (o.ImageIndex != 2)
+                if (item.ImageIndex != 2)
                 {
-                    tracksToDelete.Add(RuntimeHelpers.GetObjectValue(o.Tag));
+                    tracksToDelete.Add(item.Tag);
                 }
             }
             // The rebuild drops the queued rows and clears all check marks, because new items are
@@ -744,8 +741,7 @@ namespace metaIPod
                 // row already re-iconed to 2 by an import is no longer treated as a duplicate.
                 if (this.ListView1.Items[i].ImageIndex == 1)
                 {
-                    var o = this.ListView1.Items[i];
-                    tracksToDelete.Add(RuntimeHelpers.GetObjectValue(o.Tag));
+                    tracksToDelete.Add(this.ListView1.Items[i].Tag);
                 }
             }
             this.update_ListView1();
