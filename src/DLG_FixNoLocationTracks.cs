@@ -76,18 +76,17 @@ namespace metaIPod
         /////rename all the no-location tracks off the dialog
         private void renameAllTracksFromDLGValue()
         {
-            int y = 0;
-            for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++)
+            for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++)
             {
                 if (GlobalVars.iTunesLibraryTracks[x].noLocationDLGlocation != null)
                 {
-                    itLibTrack temp = GlobalVars.iTunesLibraryTracks[x];
+                    itLibTrack track = GlobalVars.iTunesLibraryTracks[x];
                     iTunesLib.IITTrack oldTrack = GlobalVars.iTunesLibraryTracks[x].itTrackData;
                     iTunesLib.IITTrack renamedTrack = renameTrackToExistingLocation(ref oldTrack, GlobalVars.iTunesLibraryTracks[x].noLocationDLGlocation);
                     // A null renamedTrack means the titles did not match: the track keeps its
                     // old entry and stays without a location.
                     GlobalVars.iTunesLibraryTracks[x].itTrackData = (iTunesLib.IITFileOrCDTrack)oldTrack;
-                    temp.itTrackData = (iTunesLib.IITFileOrCDTrack)(renamedTrack ?? oldTrack);
+                    track.itTrackData = (iTunesLib.IITFileOrCDTrack)(renamedTrack ?? oldTrack);
                     GlobalVars.iTunesLibraryTracks[x].b_hasLocation = renamedTrack != null;
                 }
             }
@@ -97,8 +96,7 @@ namespace metaIPod
         private void removeEmptyIndexesOfITLibTracks()
         {
             System.Collections.ArrayList arTracks = new System.Collections.ArrayList();
-            int y = 0;
-            for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
+            for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
                 if (GlobalVars.iTunesLibraryTracks[x] != null) {
                     arTracks.Add(GlobalVars.iTunesLibraryTracks[x]);
                 }
@@ -106,10 +104,9 @@ namespace metaIPod
 		
 		    // Sized to the non-null count, so tracks deleted in deleteNoLocationTracks leave no
 		    // null slots for later loops over iTunesLibraryTracks.
-		    itLibTrack[] array = new itLibTrack[arTracks.Count - 1 + 1];
-		    int y2 = 0;
-		    for (int x2 = y2; x2 <= arTracks.Count - 1; x2++) {
-			    array[x2] = (itLibTrack) arTracks[x2];
+		    itLibTrack[] array = new itLibTrack[arTracks.Count];
+		    for (int x = 0; x <= arTracks.Count - 1; x++) {
+			    array[x] = (itLibTrack) arTracks[x];
 		    }
 		
 		    GlobalVars.iTunesLibraryTracks = array;
@@ -118,22 +115,20 @@ namespace metaIPod
         /////actually delete the selected tracks from the iTunes library
         private void deleteNoLocationTracks()
         {
-            int y = 0;
-            for (int x = y; x <= autoFoundTracks.Count - 1; x++) {
-			    itLibTrack t = (itLibTrack) autoFoundTracks[x];
-			    iTunesLib.IITTrack tt = t.itTrackData;
-			    tt.Delete();
+            for (int x = 0; x <= autoFoundTracks.Count - 1; x++) {
+			    itLibTrack track = (itLibTrack) autoFoundTracks[x];
+			    iTunesLib.IITTrack trackData = track.itTrackData;
+			    trackData.Delete();
                 // Decremented once per queued entry; each track is queued only once.
                 noLocationTracksCount -= 1;
 			
-			    int z = 0;
-                for (int y2 = z; y2 <= (GlobalVars.iTunesLibraryTracks.Length - 1); y2++) {
+                for (int i = 0; i <= (GlobalVars.iTunesLibraryTracks.Length - 1); i++) {
 				    //if the track in the index is not null
 				    //and if the track at the index in question is the one we're 
 				    //deleting then set it to null in the main globalvars
 				    //then later clean it up
-				    if (GlobalVars.iTunesLibraryTracks[y2] != null && GlobalVars.iTunesLibraryTracks[y2].Equals(autoFoundTracks[x])) {
-					    GlobalVars.iTunesLibraryTracks[y2] = null;
+				    if (GlobalVars.iTunesLibraryTracks[i] != null && GlobalVars.iTunesLibraryTracks[i].Equals(autoFoundTracks[x])) {
+					    GlobalVars.iTunesLibraryTracks[i] = null;
 				    }
 			    }				
             }
@@ -171,8 +166,7 @@ namespace metaIPod
         /////flag every track with no location that has a duplicate
         private void buildNoLocationTracksList()
         {		
-		    int y=0;
-		    for (int x=y;x<=GlobalVars.iTunesLibraryTracks.Length-1;x++) {
+		    for (int x=0;x<=GlobalVars.iTunesLibraryTracks.Length-1;x++) {
 			    if (GlobalVars.iTunesLibraryTracks[x].b_hasLocation ==false) {
 				    //check for a duplicate track
 				    GlobalVars.iTunesLibraryTracks[x].b_hasDuplicate = trackHasDuplicate(ref GlobalVars.iTunesLibraryTracks[x]);
@@ -181,11 +175,9 @@ namespace metaIPod
         }
 
         /////return the duplicate of a track, or null when it has none
-        private itLibTrack trackHasDuplicate2(ref itLibTrack track)
+        private itLibTrack findDuplicate(ref itLibTrack track)
         {
-            int y = 0;
-
-            for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++)
+            for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++)
             {
                 //if this track does not match AND ... can't use same
                 //compare properties but make sure not same objects, go!
@@ -210,8 +202,7 @@ namespace metaIPod
 	    /////based purely upon song title artist and album right now			
         private bool trackHasDuplicate(ref itLibTrack track)
         {
-            int y=0;
-            for(int x=y;x<=GlobalVars.iTunesLibraryTracks.Length - 1;x++) {
+            for(int x=0;x<=GlobalVars.iTunesLibraryTracks.Length - 1;x++) {
                 //if this track does not match AND ... can't use same
                 //compare properties but make sure not same objects, go!
 			    if(track.Equals(GlobalVars.iTunesLibraryTracks[x])==false &&				
@@ -230,7 +221,7 @@ namespace metaIPod
         }
 
         /////make a text for track location listview item when no location
-        private object responseForUnfound2(ref itLibTrack track)
+        private string responseForUnfound(ref itLibTrack track)
         {
             // A track whose itTrackLocation is null always shows "?", even if a location was
             // picked for it in this dialog.
@@ -272,7 +263,7 @@ namespace metaIPod
 		    lv_item.SubItems.Add(track.itPlayCount.ToString());      
 			
 		    //add the correct image icon depending if not found	
-		    string text = responseForUnfound2(ref track).ToString();
+		    string text = responseForUnfound(ref track);
 		    lv_item.SubItems.Add(text);
             // These strings decide the icon: index 2 for a duplicate, 1 for a found location, 0
             // for unresolved, matching the key order set in ImageList1.
@@ -297,8 +288,7 @@ namespace metaIPod
         private void buildList()
         {
 		    ListView1.Items.Clear();
-		    int y=0;
-		    for(int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
+		    for(int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
                 if (GlobalVars.iTunesLibraryTracks[x].b_hasLocation == false && autoFoundTracks.Contains(GlobalVars.iTunesLibraryTracks[x]) ==false) 
                 {
 				    System.Windows.Forms.ListViewItem lv_item =  createListviewItem(ref GlobalVars.iTunesLibraryTracks[x], x);		
@@ -322,28 +312,27 @@ namespace metaIPod
         {
 		    ProgressBar1.Visible = true; // show progress bar now
 		    ProgressBar1.Maximum = GlobalVars.iTunesLibraryTracks.Length;
-		    int y = 0;
-		    for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) 
+		    for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) 
             {
 			    // Value runs from 0 to Length-1, so the bar never quite reaches Maximum.
 			    ProgressBar1.Value = x;
 			    ProgressBar1.Refresh();
                 
-                itLibTrack temp = GlobalVars.iTunesLibraryTracks[x];
-                if (temp.b_hasLocation)
+                itLibTrack track = GlobalVars.iTunesLibraryTracks[x];
+                if (track.b_hasLocation)
                 {
                     continue;
                 }
 
                 // Runs over every no-location track and overwrites any location chosen manually
                 // for them.
-                temp.noLocationDLGlocation = checkForMatch(ref temp);
+                track.noLocationDLGlocation = checkForMatch(ref track);
                 
                 // A track flagged here as a duplicate keeps that flag; nothing below clears
                 // b_hasDuplicate.
-                if(temp.noLocationDLGlocation == null && originalLocationFoundAgain(ref temp) == true)
+                if(track.noLocationDLGlocation == null && originalLocationFoundAgain(ref track) == true)
                 {
-                    temp.b_hasDuplicate = true;
+                    track.b_hasDuplicate = true;
                 }
             }
 		    ProgressBar1.Visible = false;
@@ -352,18 +341,17 @@ namespace metaIPod
         /////return the location of a folder track with the same title and artist
         private string checkForMatch(ref itLibTrack track)
         {
-            int y = 0;
-            for (int x = y; x <= GlobalVars.globalFolderTracks.Count - 1; x++) 
+            for (int x = 0; x <= GlobalVars.globalFolderTracks.Count - 1; x++) 
             {
-			    folderTrack t = (folderTrack) GlobalVars.globalFolderTracks[x];
+			    folderTrack candidate = (folderTrack) GlobalVars.globalFolderTracks[x];
                 try
                 {
                     // Matches on title and artist only, unlike the duplicate checks which also
                     // compare album; the first folder track matching wins. The non-short-circuit &
                     // evaluates both comparisons.
-                    if (t.name == track.itTitle & t.artist == track.itArtist)
+                    if (candidate.name == track.itTitle & candidate.artist == track.itArtist)
                     {
-                        return t.location;
+                        return candidate.location;
                     }
 				}
                 catch
@@ -376,8 +364,7 @@ namespace metaIPod
         /////sees if track with this location, title and artist exists already in all tracks list
         private bool originalLocationFoundAgain(ref itLibTrack track)
         {
-            int y = 0;
-            for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) 
+            for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) 
             {
 			    if(track.Equals(GlobalVars.iTunesLibraryTracks[x])==false &&
                    GlobalVars.iTunesLibraryTracks[x].b_hasLocation == true &&
@@ -399,17 +386,16 @@ namespace metaIPod
 		    // SelectedItems[0] needs at least one selected row; a double-click on empty space with
 		    // nothing selected throws here.
 		    itLibTrack track = (itLibTrack) ListView1.SelectedItems[0].Tag;
-            iTunesLib.IITFileOrCDTrack track2 = track.itTrackData;
-		    dlgDetails.openWithITTrack(ref track2);
+            iTunesLib.IITFileOrCDTrack trackData = track.itTrackData;
+		    dlgDetails.openWithITTrack(ref trackData);
 		    // Written back because openWithITTrack takes the track by ref and may replace it.
-		    track.itTrackData = track2;
+		    track.itTrackData = trackData;
         }
 
         /////mark every no-location track without a found location for deletion
         private void btn_DeleteNoLocationTracks_Click(System.Object sender, System.EventArgs e)
         {
-            int y = 0;
-            for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
+            for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
 			    // Only tracks without a location and with no found or picked location are queued;
 			    // the Contains check stops a track being queued twice.
 			    if (GlobalVars.iTunesLibraryTracks[x].b_hasLocation == false & GlobalVars.iTunesLibraryTracks[x].noLocationDLGlocation == null && !autoFoundTracks.Contains(GlobalVars.iTunesLibraryTracks[x])) {
@@ -428,8 +414,7 @@ namespace metaIPod
                 return;
             }
              
-            int y = 0;
-            for(int x =y ; x<= ListView1.SelectedItems.Count-1; x++) {
+            for(int x =0 ; x<= ListView1.SelectedItems.Count-1; x++) {
 			    itLibTrack track = (itLibTrack) ListView1.SelectedItems[x].Tag;
 			    track.noLocationDLGlocation = null;
             }
@@ -465,8 +450,7 @@ namespace metaIPod
                 return;
              }
              
-		    int y=0;
-            for (int x = y; x <= ListView1.SelectedItems.Count - 1; x++)
+            for (int x = 0; x <= ListView1.SelectedItems.Count - 1; x++)
             {
 			    itLibTrack track = (itLibTrack) ListView1.SelectedItems[x].Tag;
    
@@ -482,8 +466,7 @@ namespace metaIPod
         /////clear out all stuff
         private void ResetAllTrackLocationsToolStripMenuItem_Click(object sender, System.EventArgs e)
         {
-		    int y = 0;
-		    for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++){
+		    for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++){
 			    GlobalVars.iTunesLibraryTracks[x].noLocationDLGlocation = null;
 		    }
             // Replacing the list un-queues every pending deletion as well as clearing the chosen
@@ -494,8 +477,7 @@ namespace metaIPod
 
         private void btn_deleteTrackWithDuplicates_Click(System.Object sender, System.EventArgs e)
         {
-		    int y=0;
-		    for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
+		    for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
 			    if (GlobalVars.iTunesLibraryTracks[x].b_hasDuplicate && GlobalVars.iTunesLibraryTracks[x].b_hasLocation == false && !autoFoundTracks.Contains(GlobalVars.iTunesLibraryTracks[x])) {
 				    autoFoundTracks.Add(GlobalVars.iTunesLibraryTracks[x]);
 			    }
@@ -507,8 +489,7 @@ namespace metaIPod
         {
 		    ProgressBar1.Visible = true; // show progress bar now
 		    ProgressBar1.Maximum = GlobalVars.iTunesLibraryTracks.Length;
-		    int y=0;
-		    for (int x = y; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
+		    for (int x = 0; x <= GlobalVars.iTunesLibraryTracks.Length - 1; x++) {
 			    ProgressBar1.Value = x;
 			    ProgressBar1.Refresh();
 			
@@ -516,21 +497,21 @@ namespace metaIPod
 			
 			    if (track.b_hasDuplicate & track.b_hasLocation == false) {
 				    //find the duplicate and merge play count and rating into it
-				    itLibTrack track2 = trackHasDuplicate2(ref track);
-                    if (track2 == null)
+				    itLibTrack duplicate = findDuplicate(ref track);
+                    if (duplicate == null)
                     {
                         continue;
                     }
                     // Merge keeps the higher play count and fills the rating only when the
                     // duplicate has none; a rating of 0 means unrated. These writes go straight to
                     // iTunes and are not undone by Cancel.
-                    if (track2.itTrackData.PlayedCount < track.itTrackData.PlayedCount)
+                    if (duplicate.itTrackData.PlayedCount < track.itTrackData.PlayedCount)
                     {
-                        track2.itTrackData.PlayedCount = track.itTrackData.PlayedCount;
+                        duplicate.itTrackData.PlayedCount = track.itTrackData.PlayedCount;
                     }
-                    if (track2.itTrackData.Rating == 0)
+                    if (duplicate.itTrackData.Rating == 0)
                     {
-                        track2.itTrackData.Rating = track.itTrackData.Rating;
+                        duplicate.itTrackData.Rating = track.itTrackData.Rating;
                     }
 			    }
 		    }
