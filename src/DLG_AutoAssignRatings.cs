@@ -1,5 +1,4 @@
 using System;
-// Class Converted from VB to C#
 
 namespace metaIPod {
     using Microsoft.VisualBasic;
@@ -81,11 +80,11 @@ namespace metaIPod {
         /// </summary>
         private string translateRating(int intVal)
         {
-            string r = "";
+            string stars = "";
             if (intVal > 0) {
-                r = (intVal / 20.0).ToString();
+                stars = (intVal / 20.0).ToString();
             }
-            return r;
+            return stars;
         }
         private ListViewItem createAssignmentLine(ref itLibTrack itTrackData)
         {
@@ -107,14 +106,14 @@ namespace metaIPod {
             ListView1.Items.Clear();
             int i = 0;
             for (i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++) {
-                itLibTrack l = GlobalVars.iTunesLibraryTracks[i];
+                itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 // With hiding on, only tracks whose rating is 0 are listed.
                 if (hideTracksWithRatings == true) {
-                    if (l.itRating == 0) {
-                        ListView1.Items.Add(createAssignmentLine(ref l));
+                    if (track.itRating == 0) {
+                        ListView1.Items.Add(createAssignmentLine(ref track));
                     }
                 } else {
-                    ListView1.Items.Add(createAssignmentLine(ref l));
+                    ListView1.Items.Add(createAssignmentLine(ref track));
                 }
             }
         }
@@ -125,24 +124,24 @@ namespace metaIPod {
         }
         private double getAvgSkipCount()
         {
-            double cnt = 0;
+            double totalSkips = 0;
             int i = 0;
             for (i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++) {
                 itLibTrack t = GlobalVars.iTunesLibraryTracks[i];
-                cnt += t.itSkipCount;
+                totalSkips += t.itSkipCount;
             }
             // An empty library divides 0 by 0 and returns NaN rather than throwing.
-            return cnt / GlobalVars.iTunesLibraryTracks.Length;
+            return totalSkips / GlobalVars.iTunesLibraryTracks.Length;
         }
         private double getAvgPlayCount()
         {
-            double cnt = 0;
+            double totalPlays = 0;
             int i = 0;
             for (i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++) {
                 itLibTrack t = GlobalVars.iTunesLibraryTracks[i];
-                cnt += t.itPlayCount;
+                totalPlays += t.itPlayCount;
             }
-            return cnt / GlobalVars.iTunesLibraryTracks.Length;
+            return totalPlays / GlobalVars.iTunesLibraryTracks.Length;
         }
         /// <summary>
         /// Branch order matters: the first matching rule wins, so a heavily played track gets 100
@@ -155,8 +154,7 @@ namespace metaIPod {
             double avgPlays = getAvgPlayCount();
             double playskipratio;
 
-            double overallPlaySkipration = getAvgSkipCount();
-            overallPlaySkipration = avgPlays / overallPlaySkipration;
+            double overallPlaySkipration = avgPlays / getAvgSkipCount();
 
             int i = 0;
             for (i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++) {
