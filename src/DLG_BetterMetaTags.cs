@@ -16,8 +16,8 @@ namespace metaIPod
         {
             int count = 0;
             // With an empty track array the loop does not run and the count becomes 0.
-            int num3 = GlobalVars.iTunesLibraryTracks.Length - 1;
-            for (int i = 0; i <= num3; i++)
+            int last = GlobalVars.iTunesLibraryTracks.Length - 1;
+            for (int i = 0; i <= last; i++)
             {
                 itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 if (!track.b_metaTagsOptimal)
@@ -85,8 +85,8 @@ namespace metaIPod
         private void loadListView()
         {
             this.ListView1.Items.Clear();
-            int num3 = GlobalVars.iTunesLibraryTracks.Length - 1;
-            for (int i = 0; i <= num3; i++)
+            int last = GlobalVars.iTunesLibraryTracks.Length - 1;
+            for (int i = 0; i <= last; i++)
             {
                 itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 if (!track.b_metaTagsOptimal)
@@ -115,7 +115,7 @@ namespace metaIPod
             if (track.podTrack.Stars != 0L)
             {
                 // Ratings are on a 0–100 scale, shown as stars. For example, 80 / 20 = 4.
-                this.Label7.Text = Conversions.ToString((double) (((double) track.podTrack.Stars) / 20.0));
+                this.Label7.Text = Conversions.ToString(track.podTrack.Stars / 20.0);
             }
             else
             {
@@ -123,7 +123,7 @@ namespace metaIPod
             }
             if (track.itTrackData.Rating != 0)
             {
-                this.Label9.Text = Conversions.ToString((double) (((double) track.itTrackData.Rating) / 20.0));
+                this.Label9.Text = Conversions.ToString(track.itTrackData.Rating / 20.0);
             }
             else
             {
@@ -186,11 +186,8 @@ namespace metaIPod
                     this.ListView1.Items[checked (index + 1)].Selected = true;
                 }
             }
-            catch (Exception exception1)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(exception1);
-                Exception ex = exception1;
-                ProjectData.ClearProjectError();
             }
             this.ListView1.Focus();
         }
@@ -203,21 +200,18 @@ namespace metaIPod
         private void ListView1_DoubleClick(object sender, EventArgs e)
         {
             DLG_ViewTrackDetails details = My.MyProject.Forms.DLG_ViewTrackDetails;
-            // This assumes a row is selected. Tag holds the itLibTrack set in makeNewListItem,
-            // read here through late binding.
-            object instance = this.ListView1.SelectedItems[0].Tag;
-            IITFileOrCDTrack track = (IITFileOrCDTrack) NewLateBinding.LateGet(instance, null, "itTrackData", new object[0], null, null, null);
+            // This assumes a row is selected. Tag holds the itLibTrack set in makeNewListItem.
+            itLibTrack selectedTrack = (itLibTrack) this.ListView1.SelectedItems[0].Tag;
+            IITFileOrCDTrack track = selectedTrack.itTrackData;
             details.loadTrackInfo(ref track);
             // The possibly replaced track object is written back into the Tag's itTrackData.
-            NewLateBinding.LateSetComplex(instance, null, "itTrackData", new object[] { track }, null, null, true, true);
+            selectedTrack.itTrackData = track;
             if (My.MyProject.Forms.DLG_ViewTrackDetails.ShowDialog() == DialogResult.OK)
             {
                 ListView.ListViewItemCollection items = this.ListView1.Items;
                 int index = this.ListView1.SelectedItems[0].Index;
-                DLG_BetterMetaTags tags = this;
-                instance = this.ListView1.SelectedItems[0].Tag;
-                itLibTrack track2 = (itLibTrack) instance;
-                ListViewItem item = tags.makeNewListItem(ref track2);
+                itLibTrack editedTrack = (itLibTrack) this.ListView1.SelectedItems[0].Tag;
+                ListViewItem item = this.makeNewListItem(ref editedTrack);
                 // The row is rebuilt so the "Tags to Improve" column reflects any edits made in
                 // the details dialog.
                 items[index] = item;
@@ -231,8 +225,8 @@ namespace metaIPod
             this.ProgressBar1.Maximum = this.ListView1.Items.Count;
             this.ProgressBar1.Value = 0;
             this.ProgressBar1.Visible = true;
-            int num3 = this.ListView1.Items.Count - 1;
-            for (int i = 0; i <= num3; i++)
+            int last = this.ListView1.Items.Count - 1;
+            for (int i = 0; i <= last; i++)
             {
                 try
                 {
@@ -245,13 +239,10 @@ namespace metaIPod
                     {
                         // Pauses 150 ms per track so each row's details show briefly before the
                         // next. Across many tracks this adds up.
-                        Thread.Sleep(0x96);
+                        Thread.Sleep(150);
                     }
-                    catch (Exception exception1)
+                    catch (Exception)
                     {
-                        ProjectData.SetProjectError(exception1);
-                        Exception ex = exception1;
-                        ProjectData.ClearProjectError();
                     }
                     this.Refresh();
                     if (this.RadioButton1.Checked)
@@ -270,11 +261,8 @@ namespace metaIPod
                     this.ProgressBar1.Value = i + 1;
                     this.ProgressBar1.Refresh();
                 }
-                catch (Exception exception2)
+                catch (Exception)
                 {
-                    ProjectData.SetProjectError(exception2);
-                    Exception exception = exception2;
-                    ProjectData.ClearProjectError();
                 }
             }
             this.ProgressBar1.Visible = false;
