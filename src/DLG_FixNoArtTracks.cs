@@ -42,7 +42,7 @@ namespace metaIPod
         private bool isThreadAlive;
         private int iPodImageCountStatus;
         private UpdatedStatusHandler UpdatedStatusEvent;
-        private bool iTunesStatusOut;
+        private bool scanCancelRequested;
         private string iTunesStatusMessage = "";
         /// <summary>
         /// Shared count of tracks missing art. It is recomputed by refreshTracksWithOutAlbumCount
@@ -62,7 +62,7 @@ namespace metaIPod
             this.statusUpdate += new UpdatedStatusHandler(this.UpdateStatus);
             base.Shown += new EventHandler(this.DLG_FixNoArtTracks_Shown);
             this.isThreadAlive = false;
-            this.iTunesStatusOut = false;
+            this.scanCancelRequested = false;
             this.iPodImageCountStatus = 0;
             this.iTunesStatusMessage = "";
             this.InitializeComponent();
@@ -86,21 +86,19 @@ namespace metaIPod
 
         /// <summary>
         /// Counts only tracks that lack art and also have a file location. Tracks without a
-        /// location cannot take artwork from a file, so they are not counted. UBound gives the last
-        /// index, so the loop bound is inclusive.
+        /// location cannot take artwork from a file, so they are not counted.
         /// </summary>
         public static void refreshTracksWithOutAlbumCount()
         {
-            int num = 0;
-            int num4 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-            for (int i = 0; i <= num4; i = i + 1)
+            int count = 0;
+            for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
             {
                 if (!GlobalVars.iTunesLibraryTracks[i].b_hasAlbumArt & GlobalVars.iTunesLibraryTracks[i].b_hasLocation)
                 {
-                    num++;
+                    count++;
                 }
             }
-            TracksWithoutAlbumArtCount = num;
+            TracksWithoutAlbumArtCount = count;
         }
 
         /// <summary>
@@ -115,9 +113,7 @@ namespace metaIPod
             this.lbl_statusTxt.Visible = true;
             this.lbl_statusTxt.Text = "Importing to iTunes...";
             this.lbl_statusTxt.Refresh();
-            int num = 0;
-            int num3 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-            for (int i = num; i <= num3; i++)
+            for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
             {
                 itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 if (track.tempArtworkLocation != null)
@@ -131,7 +127,7 @@ namespace metaIPod
                         {
                             try
                             {
-                                string target = Conversions.ToString(this.GetArtworkTargetDirectory(ref track.itTrackData));
+                                string target = this.GetArtworkTargetPath(ref track.itTrackData);
                                 try
                                 {
                                     // Move is tried first. Copy is the fallback, for example when
@@ -139,18 +135,14 @@ namespace metaIPod
                                     // swallows the error and the temp path is still used below.
                                     File.Move(track.tempArtworkLocation, target);
                                 }
-                                catch (Exception exception1)
+                                catch (Exception)
                                 {
-                                    ProjectData.SetProjectError(exception1);
                                     File.Copy(track.tempArtworkLocation, target);
-                                    ProjectData.ClearProjectError();
                                 }
                                 track.tempArtworkLocation = target;
                             }
-                            catch (Exception exception2)
+                            catch (Exception)
                             {
-                                ProjectData.SetProjectError(exception2);
-                                ProjectData.ClearProjectError();
                             }
                         }
                         // The track is marked as having art and its pending path is cleared only
@@ -160,10 +152,8 @@ namespace metaIPod
                         track.b_hasAlbumArt = true;
                         track.tempArtworkLocation = null;
                     }
-                    catch (Exception exception3)
+                    catch (Exception)
                     {
-                        ProjectData.SetProjectError(exception3);
-                        ProjectData.ClearProjectError();
                     }
                 }
                 // The bar is set to the array index, which stays below Maximum, the array length.
@@ -190,9 +180,7 @@ namespace metaIPod
         /// </summary>
         private void Cancel_Button_Click(object sender, EventArgs e)
         {
-            int num = 0;
-            int num3 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-            for (int i = num; i <= num3; i++)
+            for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
             {
                 GlobalVars.iTunesLibraryTracks[i].tempArtworkLocation = null;
             }
@@ -362,7 +350,7 @@ namespace metaIPod
         private ListViewItem LoadNewTreeViewData(ref itLibTrack track)
         {
             ListViewItem item = new ListViewItem(track.itTrackData.Name) {
-                SubItems = { track.itTrackData.Artist, track.itTrackData.Album, Conversions.ToString((double) (((double) track.itTrackData.Rating) / 20.0)) }
+                SubItems = { track.itTrackData.Artist, track.itTrackData.Album, Conversions.ToString(track.itTrackData.Rating / 20.0) }
             };
             if (track.tempArtworkLocation == null)
             {
@@ -383,9 +371,7 @@ namespace metaIPod
         private void LoadTracks()
         {
             this.ListView1.Items.Clear();
-            int num = 0;
-            int num4 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-            for (int i = num; i <= num4; i++)
+            for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
             {
                 itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 if (this.chkbx_hideTracksWithArt.Checked)
@@ -410,27 +396,26 @@ namespace metaIPod
         }
 
         /// <summary>
-        /// Returns a full file path, not a directory, typed as object. Callers convert it with
-        /// Conversions.ToString.
+        /// Returns a full file path in the artwork directory.
         /// </summary>
-        private object GetArtworkTargetDirectory(ref IITFileOrCDTrack track)
+        private string GetArtworkTargetPath(ref IITFileOrCDTrack track)
         {
             string targetArtworkDirectory = GlobalVars.targetArtworkDirectory;
             // Builds the file name from album and artist, for example "Abbey Road by Beatles",
             // with path-breaking characters stripped. The backslash is removed here rather than in
             // ReplaceInvalidPathCharacters.
-            string str2 = this.ReplaceInvalidPathCharacters(((track.Album + " by ") + track.Artist)).Replace(@"\", "");
+            string baseName = this.ReplaceInvalidPathCharacters(((track.Album + " by ") + track.Artist)).Replace(@"\", "");
             int i = 0;
-            string str3 = targetArtworkDirectory + str2 + ".jpg";
+            string path = targetArtworkDirectory + baseName + ".jpg";
             // Never overwrites an existing file. It tries "X.jpg" first, then "X1.jpg", "X2.jpg"
             // and so on until it finds a name that is not on disk. Because of this, calling it
             // twice can give two different names if a file was created in between.
-            while (System.IO.File.Exists(str3))
+            while (System.IO.File.Exists(path))
             {
                 i = checked(i + 1);
-                str3 = targetArtworkDirectory + str2 + Conversions.ToString(i) + ".jpg";
+                path = targetArtworkDirectory + baseName + Conversions.ToString(i) + ".jpg";
             }
-            return str3;
+            return path;
         }
 
         private string ReplaceInvalidPathCharacters(string stringForReplacement)
@@ -457,32 +442,28 @@ namespace metaIPod
             form1.setArtistTextBox(itTrackData.Artist);
             form1.setTransferLocation(GlobalVars.tempFileFolderLocation);
             form1.ShowDialog();
-            string str = Conversions.ToString(this.GetArtworkTargetDirectory(ref itTrackData));
+            string artPath = this.GetArtworkTargetPath(ref itTrackData);
             if (System.IO.File.Exists(GlobalVars.tempFileFolderLocation + "folder.jpg"))
             {
                 System.IO.Directory.CreateDirectory(GlobalVars.targetArtworkDirectory);
-                System.IO.File.Copy(GlobalVars.tempFileFolderLocation + "folder.jpg", str);
-                item.tempArtworkLocation = str;
+                System.IO.File.Copy(GlobalVars.tempFileFolderLocation + "folder.jpg", artPath);
+                item.tempArtworkLocation = artPath;
                 // Spreading is skipped for an empty album name; otherwise every untitled-album
                 // track would match. It only fills tracks that have no art and no pending choice,
                 // so earlier picks are never replaced.
                 if (this.CheckBox1.Checked & (Operators.CompareString(itTrackData.Album, "", false) != 0))
                 {
-                    int num = 0;
-                    int num3 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-                    for (int i = num; i <= num3; i++)
+                    for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
                     {
                         try
                         {
                             if (((Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].itTrackData.Album, itTrackData.Album, false) == 0) & !GlobalVars.iTunesLibraryTracks[i].b_hasAlbumArt) & (GlobalVars.iTunesLibraryTracks[i].tempArtworkLocation == null))
                             {
-                                GlobalVars.iTunesLibraryTracks[i].tempArtworkLocation = str;
+                                GlobalVars.iTunesLibraryTracks[i].tempArtworkLocation = artPath;
                             }
                         }
-                        catch (Exception exception1)
+                        catch (Exception)
                         {
-                            ProjectData.SetProjectError(exception1);
-                            ProjectData.ClearProjectError();
                         }
                     }
                 }
@@ -503,14 +484,11 @@ namespace metaIPod
         /// </summary>
         private Image getAlbumArtForTrack(ref itLibTrack track)
         {
-            int num = 0;
-            int num4 = GlobalVars.iPodList.Count - 1;
-            for (int i = num; i <= num4; i++)
+            int lastPod = GlobalVars.iPodList.Count - 1;
+            for (int i = 0; i <= lastPod; i++)
             {
                 PodTrack[] trackData = ((PodObject) GlobalVars.iPodList[i]).podDatabase.trackData;
-                int num2 = 0;
-                int num5 = Information.UBound(trackData, 1);
-                for (int j = num2; j <= num5; j++)
+                for (int j = 0; j <= trackData.Length - 1; j++)
                 {
                     if (((Operators.CompareString(trackData[j].Name, track.metaTitle, false) == 0) & (Operators.CompareString(trackData[j].Artist, track.metaArtist, false) == 0)) & (Operators.CompareString(track.metaTitle, "", false) != 0))
                     {
@@ -530,17 +508,16 @@ namespace metaIPod
         }
 
         /// <summary>
-        /// Runs on a worker thread. iTunesStatusOut is the cancel flag and is checked once per
+        /// Runs on a worker thread. scanCancelRequested is the cancel flag and is checked once per
         /// track. Setting isThreadAlive to false before the final event makes UpdateStatus take its
         /// reset branch.
         /// </summary>
         private void scanForArt()
         {
-            int num = 0;
-            int num3 = checked(GlobalVars.iTunesLibraryTracks.Length - 1);
-            for (int i = num; i <= num3; i++)
+            int lastIndex = GlobalVars.iTunesLibraryTracks.Length - 1;
+            for (int i = 0; i <= lastIndex; i++)
             {
-                if (this.iTunesStatusOut)
+                if (this.scanCancelRequested)
                 {
                     break;
                 }
@@ -563,10 +540,8 @@ namespace metaIPod
                             albumArtForTrack.Save(path, ImageFormat.Jpeg);
                             GlobalVars.iTunesLibraryTracks[i].tempArtworkLocation = path;
                         }
-                        catch (Exception exception1)
+                        catch (Exception)
                         {
-                            ProjectData.SetProjectError(exception1);
-                            ProjectData.ClearProjectError();
                         }
                         albumArtForTrack.Dispose();
                     }
@@ -593,10 +568,10 @@ namespace metaIPod
         {
             if (this.isThreadAlive)
             {
-                this.iTunesStatusOut = true;
+                this.scanCancelRequested = true;
                 return;
             }
-            this.iTunesStatusOut = false;
+            this.scanCancelRequested = false;
             this.btn_ScanIPodForArt.Text = "Cancel";
             this.iPodImageCountStatus = 0;
             this.ProgressBar1.Maximum = GlobalVars.iTunesLibraryTracks.Length;
@@ -679,10 +654,8 @@ namespace metaIPod
                     this.PictureBox1.Refresh();
                 }
             }
-            catch (Exception exception1)
+            catch (Exception)
             {
-                ProjectData.SetProjectError(exception1);
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -709,9 +682,8 @@ namespace metaIPod
             }
             string metaArtist = track.metaArtist;
             string metaAlbum = track.metaAlbum;
-            int num = 0;
-            int num3 = Information.UBound(GlobalVars.iTunesLibraryTracks, 1);
-            for (int i = num; i <= num3; i++)
+            int lastIndex = GlobalVars.iTunesLibraryTracks.Length - 1;
+            for (int i = 0; i <= lastIndex; i++)
             {
                 itLibTrack other = GlobalVars.iTunesLibraryTracks[i];
                 try
@@ -725,16 +697,14 @@ namespace metaIPod
                         {
                             try
                             {
-                                string path = Conversions.ToString(this.GetArtworkTargetDirectory(ref other.itTrackData));
+                                string path = this.GetArtworkTargetPath(ref other.itTrackData);
                                 System.IO.Directory.CreateDirectory(GlobalVars.targetArtworkDirectory);
                                 Image art = ITArtworkDisplayMethods.displayITalbumArt(ref other.itTrackData);
                                 using (FileStream file = System.IO.File.Create(path)) art.Save(file, art.RawFormat);
                                 track.tempArtworkLocation = path;
                             }
-                            catch (Exception exception1)
+                            catch (Exception)
                             {
-                                ProjectData.SetProjectError(exception1);
-                                ProjectData.ClearProjectError();
                             }
                         }
                         else if (other.tempArtworkLocation != null)
@@ -743,10 +713,8 @@ namespace metaIPod
                         }
                     }
                 }
-                catch (Exception exception2)
+                catch (Exception)
                 {
-                    ProjectData.SetProjectError(exception2);
-                    ProjectData.ClearProjectError();
                 }
             }
             return null;
@@ -758,9 +726,8 @@ namespace metaIPod
         /// </summary>
         private void spreadArtAcrossAlbums()
         {
-            int num = 0;
-            int num3 = checked(GlobalVars.iTunesLibraryTracks.Length - 1);
-            for (int i = num; i <= num3; i++)
+            int lastIndex = GlobalVars.iTunesLibraryTracks.Length - 1;
+            for (int i = 0; i <= lastIndex; i++)
             {
                 itLibTrack track = GlobalVars.iTunesLibraryTracks[i];
                 if (!track.b_hasAlbumArt & (track.tempArtworkLocation == null))
