@@ -72,7 +72,7 @@ namespace metaIPod
 			this.col_Metadata = new System.Windows.Forms.ColumnHeader();
 			this.ImageList1 = new System.Windows.Forms.ImageList(this.components);
 			this.RadioButton2 = new System.Windows.Forms.RadioButton();
-			this.radio_iPodRating = new System.Windows.Forms.RadioButton();
+			this.radio_iTunesTitle = new System.Windows.Forms.RadioButton();
 			this.Label8 = new System.Windows.Forms.Label();
 			this.Label6 = new System.Windows.Forms.Label();
 			this.Label3 = new System.Windows.Forms.Label();
@@ -171,16 +171,16 @@ namespace metaIPod
 			this.RadioButton2.TabIndex = 25;
 			this.RadioButton2.UseVisualStyleBackColor = true;
 			// 
-			// radio_iPodRating
+			// radio_iTunesTitle
 			// 
-			this.radio_iPodRating.AutoSize = true;
-			this.radio_iPodRating.Checked = true;
-			this.radio_iPodRating.Location = new System.Drawing.Point(4, 14);
-			this.radio_iPodRating.Name = "radio_iPodRating";
-			this.radio_iPodRating.Size = new System.Drawing.Size(14, 13);
-			this.radio_iPodRating.TabIndex = 23;
-			this.radio_iPodRating.TabStop = true;
-			this.radio_iPodRating.UseVisualStyleBackColor = true;
+			this.radio_iTunesTitle.AutoSize = true;
+			this.radio_iTunesTitle.Checked = true;
+			this.radio_iTunesTitle.Location = new System.Drawing.Point(4, 14);
+			this.radio_iTunesTitle.Name = "radio_iTunesTitle";
+			this.radio_iTunesTitle.Size = new System.Drawing.Size(14, 13);
+			this.radio_iTunesTitle.TabIndex = 23;
+			this.radio_iTunesTitle.TabStop = true;
+			this.radio_iTunesTitle.UseVisualStyleBackColor = true;
 			// 
 			// Label8
 			// 
@@ -232,7 +232,7 @@ namespace metaIPod
 			// GroupBox1
 			// 
 			this.GroupBox1.Controls.Add(this.Label6);
-			this.GroupBox1.Controls.Add(this.radio_iPodRating);
+			this.GroupBox1.Controls.Add(this.radio_iTunesTitle);
 			this.GroupBox1.Controls.Add(this.Label8);
 			this.GroupBox1.Controls.Add(this.RadioButton2);
 			this.GroupBox1.Location = new System.Drawing.Point(78, 231);
@@ -523,20 +523,20 @@ namespace metaIPod
 			}
 		}
 		private RadioButton _RadioButton2;
-		internal virtual RadioButton radio_iPodRating
+		internal virtual RadioButton radio_iTunesTitle
 		{
 			[global::System.Diagnostics.DebuggerNonUserCode()]
 			get
 			{
-				return _radio_iPodRating;
+				return _radio_iTunesTitle;
 			}
 			[global::System.Diagnostics.DebuggerNonUserCode(), global::System.Runtime.CompilerServices.MethodImpl(global::System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
 			set
 			{
-				_radio_iPodRating = value;
+				_radio_iTunesTitle = value;
 			}
 		}
-		private RadioButton _radio_iPodRating;
+		private RadioButton _radio_iTunesTitle;
 		internal virtual Label Label8
 		{
 			[global::System.Diagnostics.DebuggerNonUserCode()]
@@ -841,13 +841,13 @@ namespace metaIPod
 		}
 		private void loadListView()
 		{
-			for (int num = 0; num <= GlobalVars.iTunesLibraryTracks.Length - 1; num++)
+			for (int i = 0; i <= GlobalVars.iTunesLibraryTracks.Length - 1; i++)
 			{
 				// Only flagged tracks with a non-null, non-empty location are listed, because
 				// applying choices needs a file path for TagLib.
-				if ((GlobalVars.iTunesLibraryTracks[num].b_metaTagsMismatched) && (GlobalVars.iTunesLibraryTracks[num].itTrackLocation != null) && (Operators.CompareString(GlobalVars.iTunesLibraryTracks[num].itTrackLocation, "", false) != 0))
+				if ((GlobalVars.iTunesLibraryTracks[i].b_metaTagsMismatched) && (GlobalVars.iTunesLibraryTracks[i].itTrackLocation != null) && (Operators.CompareString(GlobalVars.iTunesLibraryTracks[i].itTrackLocation, "", false) != 0))
 				{
-					this.ListView1.Items.Add(this.generateListViewItem(ref GlobalVars.iTunesLibraryTracks[num]));
+					this.ListView1.Items.Add(this.generateListViewItem(ref GlobalVars.iTunesLibraryTracks[i]));
 				}
 			}
 		}
@@ -889,7 +889,7 @@ namespace metaIPod
 					// Auto-guess: if one side of a field is empty, the radio for the other side is
 					// checked, so an empty value is not picked by default. Example: an empty
 					// library title checks RadioButton2 (file value). An empty file title checks
-					// radio_iPodRating (library value). If both are empty, the later test wins, so
+					// radio_iTunesTitle (library value). If both are empty, the later test wins, so
 					// the library side ends up checked.
 					if (Operators.CompareString(this.Label6.Text, "", false) == 0)
 					{
@@ -897,7 +897,7 @@ namespace metaIPod
 					}
 					if (Operators.CompareString(this.Label8.Text, "", false) == 0)
 					{
-						this.radio_iPodRating.Checked = true;
+						this.radio_iTunesTitle.Checked = true;
 					}
 					// RadioButton4/Label1 are the library row of the Artist group, and
 					// RadioButton5/Label4 are the file row. An empty library artist therefore
@@ -931,13 +931,10 @@ namespace metaIPod
 		private void listView_DoubleClick(object sender, EventArgs e)
 		{
 			DLG_ViewTrackDetails trackDetailsDialog = metaIPod.My.MyProject.Forms.DLG_ViewTrackDetails;
-			object selectedTag = this.ListView1.SelectedItems[0].Tag;
-			// The selected Tag is read through late binding by member name "itTrackData". The
-			// value is passed by ref to loadTrackInfo and then written back, so any replacement
-			// made by that call is stored on the tag.
-			iTunesLib.IITFileOrCDTrack itTrackData = (iTunesLib.IITFileOrCDTrack)NewLateBinding.LateGet(selectedTag, null, "itTrackData", new object[0], null, null, null);
-			trackDetailsDialog.loadTrackInfo(ref itTrackData);
-			NewLateBinding.LateSetComplex(selectedTag, null, "itTrackData", new object[] { itTrackData }, null, null, true, true);
+			// Every row's Tag is the itLibTrack set by generateListViewItem. Its itTrackData is
+			// passed by ref, so any replacement made by loadTrackInfo is stored on the track.
+			itLibTrack selectedTrack = (itLibTrack)this.ListView1.SelectedItems[0].Tag;
+			trackDetailsDialog.loadTrackInfo(ref selectedTrack.itTrackData);
 			metaIPod.My.MyProject.Forms.DLG_ViewTrackDetails.ShowDialog();
 		}
 
@@ -976,11 +973,11 @@ namespace metaIPod
 				bool applied = true;
 				try
 				{
-					// radio_iPodRating is the upper, library-side radio of the Title group. When
+					// radio_iTunesTitle is the upper, library-side radio of the Title group. When
 					// it is checked, the library name is written into the file tag and mirrored
 					// into metaTitle. Otherwise the file's tag value is pushed into the library
 					// track.
-					if (this.radio_iPodRating.Checked)
+					if (this.radio_iTunesTitle.Checked)
 					{
 						tagFile.Tag.Title = theTrack.itTrackData.Name;
 						theTrack.metaTitle = theTrack.itTrackData.Name;
