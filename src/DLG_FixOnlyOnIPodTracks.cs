@@ -671,7 +671,7 @@ namespace metaIPod {
 			transferPodObject = (PodObject)GlobalVars.iPodList[ComboBox1.SelectedIndex];
 			// Sized to the checked count, so every checked row gets exactly one slot.
 			// arrTracks.Count doubles as the next free slot while filling.
-			arrTrackIndexes = new int[ListView1.CheckedItems.Count - 1 + 1];
+			arrTrackIndexes = new int[ListView1.CheckedItems.Count];
 			arrTracks = new ArrayList();
 
 			int i = 0;
@@ -704,8 +704,7 @@ namespace metaIPod {
 		private int transferTrackIndex;
 
 		private void doTransfer() {
-			int _i = 0;
-			for (int i = _i; i <= arrTracks.Count - 1; i++) {
+			for (int i = 0; i <= arrTracks.Count - 1; i++) {
 				// Cancellation is checked only between tracks. A track that is already
 				// transferring finishes first, and the Finished event still fires after the break.
 				if (transferIsCancelled) {
@@ -860,17 +859,13 @@ namespace metaIPod {
 			// ItemActivate runs with at least one row selected. Only the first selected row is
 			// opened.
 			var item = ListView1.SelectedItems[0];
-			PodTrack trackDetails;
-			trackDetails = (PodTrack)item.Tag;
-			var argselectediPod = GlobalVars.iPodList;
-			int argiPodNum = ComboBox1.SelectedIndex;
-			{
-				var iPodInArray = (PodObject)argselectediPod[argiPodNum];
-				// Both arguments are passed by ref, so the track and device may be replaced. Each
-				// is written back, into the device list and into the row's Tag.
-				details.loadPodTrackData(ref trackDetails, ref iPodInArray);
-				argselectediPod[argiPodNum] = iPodInArray;
-			}
+			PodTrack trackDetails = (PodTrack)item.Tag;
+			int iPodIndex = ComboBox1.SelectedIndex;
+			var iPodInArray = (PodObject)GlobalVars.iPodList[iPodIndex];
+			// Both arguments are passed by ref, so the track and device may be replaced. Each
+			// is written back, into the device list and into the row's Tag.
+			details.loadPodTrackData(ref trackDetails, ref iPodInArray);
+			GlobalVars.iPodList[iPodIndex] = iPodInArray;
 
 			item.Tag = trackDetails;
 

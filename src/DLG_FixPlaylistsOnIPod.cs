@@ -275,8 +275,7 @@ namespace metaIPod
 
 			// get the pod which is selected from combobox1 and set it as the
 			// "current pod" for the rest of this iteration of code
-			PodObject pod = (PodObject)GlobalVars.iPodList[ComboBox1.SelectedIndex];
-			currentPod = pod;
+			currentPod = (PodObject)GlobalVars.iPodList[ComboBox1.SelectedIndex];
 
 			// A new Thread is a foreground thread by default. The process stays alive until the
 			// copy finishes, even if the dialog closes.
