@@ -108,7 +108,7 @@ namespace metaIPod
 			{
 				fileRef = TagLib.File.Create(thisTrackToDisplay.Location);
 			}
-			catch (System.Exception ex5)
+			catch (System.Exception)
 			{
 				return;
 			}
@@ -119,8 +119,7 @@ namespace metaIPod
 			int j;
 			// Joins multiple performers with ", " for display; an empty array leaves the box
 			// empty.
-			int loopTo = fileRef.Tag.Performers.Length - 1;
-			for (j = 0; j <= loopTo; j++)
+			for (j = 0; j <= fileRef.Tag.Performers.Length - 1; j++)
 			{
 				if (j > 0)
 					artistString += ", ";
@@ -130,8 +129,7 @@ namespace metaIPod
 
 			genreString = "";
 			int i;
-			int loopTo1 = fileRef.Tag.Genres.Length - 1;
-			for (i = 0; i <= loopTo1; i++)
+			for (i = 0; i <= fileRef.Tag.Genres.Length - 1; i++)
 			{
 				if (i > 0)
 					genreString += ", ";
