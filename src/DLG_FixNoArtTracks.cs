@@ -58,7 +58,7 @@ namespace metaIPod
         /// </summary>
         public DLG_FixNoArtTracks()
         {
-            base.Load += new EventHandler(this.Form_VisibleChange);
+            base.Load += new EventHandler(this.DLG_FixNoArtTracks_Load);
             this.statusUpdate += new UpdatedStatusHandler(this.UpdateStatus);
             base.Shown += new EventHandler(this.DLG_FixNoArtTracks_Shown);
             this.isThreadAlive = false;
@@ -347,7 +347,7 @@ namespace metaIPod
         /// divided by 20, so 60 shows as 3. Icon 0 is the star; icon 1 is the paintbrush, which
         /// marks tracks with pending art. The track is kept in Tag for later lookups.
         /// </summary>
-        private ListViewItem LoadNewTreeViewData(ref itLibTrack track)
+        private ListViewItem CreateListViewItem(ref itLibTrack track)
         {
             ListViewItem item = new ListViewItem(track.itTrackData.Name) {
                 SubItems = { track.itTrackData.Artist, track.itTrackData.Album, Conversions.ToString(track.itTrackData.Rating / 20.0) }
@@ -378,19 +378,19 @@ namespace metaIPod
                 {
                     if (!track.b_hasAlbumArt)
                     {
-                        ListViewItem item = this.LoadNewTreeViewData(ref track);
+                        ListViewItem item = this.CreateListViewItem(ref track);
                         this.ListView1.Items.Add(item);
                     }
                 }
                 else
                 {
-                    ListViewItem item2 = this.LoadNewTreeViewData(ref track);
+                    ListViewItem item2 = this.CreateListViewItem(ref track);
                     this.ListView1.Items.Add(item2);
                 }
             }
         }
 
-        private void Form_VisibleChange(object sender, EventArgs e)
+        private void DLG_FixNoArtTracks_Load(object sender, EventArgs e)
         {
             this.LoadTracks();
         }
