@@ -33,9 +33,9 @@ Public Class DLG_FixOnlyOnIPodTracks
         Catch ex As Exception
             Return
         End Try
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To selectedIPod.podDatabase.trackData.Length - 1
-            Dim myTrack As PodTrack = selectedIPod.podDatabase.trackData(tmpANDroid)
+        Dim trackIndex As Integer
+        For trackIndex = 0 To selectedIPod.podDatabase.trackData.Length - 1
+            Dim myTrack As PodTrack = selectedIPod.podDatabase.trackData(trackIndex)
             Dim myLVI As ListViewItem = New ListViewItem(myTrack.Name)
             myLVI.SubItems.Add(myTrack.Artist)
             myLVI.SubItems.Add(myTrack.Album)
@@ -73,30 +73,30 @@ Public Class DLG_FixOnlyOnIPodTracks
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To ListView1.Items.Count - 1
-            ListView1.Items(tmpANDroid).Checked = True
+        Dim itemIndex As Integer
+        For itemIndex = 0 To ListView1.Items.Count - 1
+            ListView1.Items(itemIndex).Checked = True
         Next
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To ListView1.Items.Count - 1
-            ListView1.Items(tmpANDroid).Checked = False
+        Dim itemIndex As Integer
+        For itemIndex = 0 To ListView1.Items.Count - 1
+            ListView1.Items(itemIndex).Checked = False
         Next
     End Sub
 
     Private Sub CheckAllSelectedTracksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckAllSelectedTracksToolStripMenuItem.Click
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To ListView1.SelectedItems.Count - 1
-            ListView1.SelectedItems(tmpANDroid).Checked = True
+        Dim itemIndex As Integer
+        For itemIndex = 0 To ListView1.SelectedItems.Count - 1
+            ListView1.SelectedItems(itemIndex).Checked = True
         Next
     End Sub
 
     Private Sub UncheckAllSelectedTracksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UncheckAllSelectedTracksToolStripMenuItem.Click
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To ListView1.SelectedItems.Count - 1
-            ListView1.SelectedItems(tmpANDroid).Checked = False
+        Dim itemIndex As Integer
+        For itemIndex = 0 To ListView1.SelectedItems.Count - 1
+            ListView1.SelectedItems(itemIndex).Checked = False
         Next
     End Sub
 
@@ -123,12 +123,12 @@ Public Class DLG_FixOnlyOnIPodTracks
         ReDim checkedTrackIndexArray(ListView1.CheckedItems.Count - 1) 'prepare LV shadow ArrayList
         podTrakcsToTransfer = New ArrayList 'ready list
         'now put checked tracks into copying ArrayList:
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To ListView1.Items.Count - 1
-            If ListView1.Items(tmpANDroid).Checked Then
+        Dim itemIndex As Integer
+        For itemIndex = 0 To ListView1.Items.Count - 1
+            If ListView1.Items(itemIndex).Checked Then
                 'if checked, add selected track objects into PodTracksToTransfer arraylist
-                checkedTrackIndexArray(podTrakcsToTransfer.Count) = tmpANDroid
-                podTrakcsToTransfer.Add(ListView1.Items(tmpANDroid).Tag)
+                checkedTrackIndexArray(podTrakcsToTransfer.Count) = itemIndex
+                podTrakcsToTransfer.Add(ListView1.Items(itemIndex).Tag)
             End If
         Next
         'now init transfer status diag
@@ -144,16 +144,16 @@ Public Class DLG_FixOnlyOnIPodTracks
     End Sub
 
     Private Sub copyThreadStart()
-        Dim tmpANDroid As Integer
-        For tmpANDroid = 0 To podTrakcsToTransfer.Count - 1
+        Dim transferIndex As Integer
+        For transferIndex = 0 To podTrakcsToTransfer.Count - 1
             ' Cancel is checked once per track, so the track in progress still finishes.
             If transferIsCancelled Then
                 Exit For
             End If
-            Dim myTrackFix As PodTrack = CType(podTrakcsToTransfer(tmpANDroid), PodTrack)
+            Dim myTrackFix As PodTrack = CType(podTrakcsToTransfer(transferIndex), PodTrack)
             ' Set on the worker thread before raising. The handlers use Invoke, which blocks until
             ' the UI update ends, so this index cannot move on before it is read.
-            currentLVIndex = tmpANDroid
+            currentLVIndex = transferIndex
             RaiseEvent updateTransferStatusNewTrackStart()
 
             If TrackTransfer.transferTrack(myTrackFix, selectedIPod) Then
