@@ -78,7 +78,7 @@ Public Class IPhoneInterface
         Dim fout As FileStream
         Dim read As Integer
         Dim Buffer(8191) As Byte
-        Dim b As Boolean = False
+        Dim copied As Boolean = False
         If File.Exists(destinationOnComputer) Then
             Try
                 Kill(destinationOnComputer)
@@ -99,16 +99,15 @@ Public Class IPhoneInterface
                 fin.Close()
                 fout.Close()
             End Try
-            b = True
+            copied = True
         End If
-        copyFromPhone = b
+        copyFromPhone = copied
 
     End Function
     Public Shared Function copyFromPhoneWithOffset(ByVal sourceOnPhone As String, ByVal thisOffset As Integer, ByVal thisLength As Integer) As Byte()
         If isJailbreaked Then sourceOnPhone = GlobalVars.rootFromJailbreak & sourceOnPhone.Replace(":", "/")
         Dim fin As iPhoneFile
         Dim buffer(thisLength - 1) As Byte
-        Dim b As Boolean = False
 
         If thisiPhone.Exists(sourceOnPhone) Then
 

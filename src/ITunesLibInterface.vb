@@ -13,11 +13,11 @@ Public Class ITunesLibInterface
     ''' again, so this call does not return while creation keeps failing.
     ''' </summary>
     Public Function loadITLibTracks() As IITTrack()
-        Dim itTrackDlgErr As Boolean = False
-        While itTrackDlgErr = False
+        Dim itAppCreated As Boolean = False
+        While itAppCreated = False
             Try
                 If itApp Is Nothing Then itApp = New iTunesApp
-                itTrackDlgErr = True
+                itAppCreated = True
             Catch ex As Exception
                 DLG_ErrCloseDLGsInItunes.ShowDialog()
             End Try
