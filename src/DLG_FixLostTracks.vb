@@ -17,13 +17,13 @@ Public Class DLG_FixLostTracks
     ''' </summary>
     Private Sub deleteTracksMarkedForDeletion()
         For x As Integer = 0 To folderTracksToDelete.Count - 1
-            Dim i As folderTrack = folderTracksToDelete(x)
+            Dim thisFolderTrack As folderTrack = folderTracksToDelete(x)
             Try
-                System.IO.File.Delete(i.location)
+                System.IO.File.Delete(thisFolderTrack.location)
             Catch ex As Exception
 
             End Try
-            globalFolderTracks.Remove(i)
+            globalFolderTracks.Remove(thisFolderTrack)
         Next
     End Sub
 

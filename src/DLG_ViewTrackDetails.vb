@@ -96,19 +96,19 @@ Public Class DLG_ViewTrackDetails
         tbx_Album.Text = myFile.Tag.Album
 
 
-        Dim locString As String
-        locString = ""
+        Dim artistString As String
+        artistString = ""
 
         ' Joins all performers with ", ", e.g. {"A", "B"} gives "A, B"; an empty array leaves the
         ' box blank.
         For i As Integer = 0 To (myFile.Tag.Performers.Length - 1)
             If i > 0 Then
-                locString += ", "
+                artistString += ", "
             End If
-            locString += myFile.Tag.Performers(i)
+            artistString += myFile.Tag.Performers(i)
         Next
 
-        tbx_Artist.Text = locString
+        tbx_Artist.Text = artistString
 
 
         Dim genreString As String

@@ -193,9 +193,9 @@ Public Class ITunesTrackLoader
     Public Function loadFolderData(ByVal thisDir As String) As ArrayList
         Dim trackList As New ArrayList
 
-        Dim SortedDirs As String() = System.IO.Directory.GetDirectories(thisDir)
-        For thisDir1 As Integer = 0 To SortedDirs.Length - 1
-            getTracksInFolder(SortedDirs(thisDir1), trackList, 1)
+        Dim subDirs As String() = System.IO.Directory.GetDirectories(thisDir)
+        For thisSubDir As Integer = 0 To subDirs.Length - 1
+            getTracksInFolder(subDirs(thisSubDir), trackList, 1)
         Next
 
         Return trackList

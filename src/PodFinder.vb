@@ -101,12 +101,12 @@ Public Class PodFinder
             Dim r As New IO.BinaryReader(f, System.Text.Encoding.UTF8)
             Dim byteArray As New ArrayList
 
-            Dim hasEOF As Boolean = True
-            While (hasEOF)
+            Dim moreToRead As Boolean = True
+            While (moreToRead)
                 Try
                     byteArray.Add(r.ReadByte)
                 Catch ex As EndOfStreamException
-                    hasEOF = False
+                    moreToRead = False
                 End Try
             End While
 
