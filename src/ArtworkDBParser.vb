@@ -111,8 +111,7 @@ Public Class ArtworkDBParser
             photoDB_ByteStream.ReadBytes(zeroPad)
         ElseIf dataType = &H1 Then
             'This is a track link-up.  Ignore for now.
-            Dim temp As String
-            temp = photoDB_ByteStream.ReadBytes(totalLength - lengthOfHeader).ToString()
+            photoDB_ByteStream.ReadBytes(totalLength - lengthOfHeader)
         Else
             Dim stringLength As Integer
             Dim unknownB As Integer

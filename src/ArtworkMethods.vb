@@ -65,8 +65,7 @@ Public Class ArtworkMethods
             Next
             If hasArtwork Then
                 Dim bestData As PodSubImageData = getLargestSubImage(bestArt)
-                Dim tempBmp As Bitmap = getArtworkAsBitmap(bestData, thisPod)
-                Return tempBmp
+                Return getArtworkAsBitmap(bestData, thisPod)
             End If
         Catch ex As Exception
 

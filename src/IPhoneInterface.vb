@@ -114,7 +114,7 @@ Public Class IPhoneInterface
             thisiPhone.SetCurrentDirectory("")
             fin = iPhoneFile.OpenRead(thisiPhone, sourceOnPhone)
             Try
-                Dim newPos As ULong = CULng(fin.Seek(thisOffset, SeekOrigin.Begin))
+                fin.Seek(thisOffset, SeekOrigin.Begin)
                 ' The device may return less than asked, so read on until the buffer is full.
                 Dim read As Integer = fin.Read(buffer, 0, thisLength)
                 Dim total As Integer = read

@@ -14,7 +14,6 @@ Public Class TrackTransfer
     End Function
 
     Public Shared Function getTrackDestinationPath(ByVal thisPodTrack As PodTrack) As String
-        Dim tempDestPath As String
         Dim tempFileName As String = GlobalVars.transferFileNameStyle.Replace("%t", replaceBadNameChars(thisPodTrack.Name)).Replace("%a", replaceBadNameChars(thisPodTrack.Artist)).Replace("%b", replaceBadNameChars(thisPodTrack.Album)).Replace("%g", replaceBadNameChars(thisPodTrack.Genre))
 
         'Handle special case with the % replacement -> add a leading 0 in it's place
@@ -31,8 +30,7 @@ Public Class TrackTransfer
 
         'Remove the dots in the file name (the extension is added after) to avoid a confusion with file extensions elsewhere
         tempFileName = tempFileName.Replace(".", "")
-        tempDestPath = musicFolderRootDir & replaceBadFileNameCharacters(tempFileName & getFileExtension(thisPodTrack.FileSource))
-        Return tempDestPath
+        Return musicFolderRootDir & replaceBadFileNameCharacters(tempFileName & getFileExtension(thisPodTrack.FileSource))
     End Function
 
     Private Shared Function getFileExtension(ByVal targetPath As String) As String
