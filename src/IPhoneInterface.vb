@@ -78,7 +78,7 @@ Public Class IPhoneInterface
         Dim fout As FileStream
         Dim read As Integer
         Dim Buffer(8191) As Byte
-        Dim b As Boolean = False
+        Dim copied As Boolean = False
         If File.Exists(destinationOnComputer) Then
             Try
                 Kill(destinationOnComputer)
@@ -99,23 +99,22 @@ Public Class IPhoneInterface
                 fin.Close()
                 fout.Close()
             End Try
-            b = True
+            copied = True
         End If
-        copyFromPhone = b
+        copyFromPhone = copied
 
     End Function
     Public Shared Function copyFromPhoneWithOffset(ByVal sourceOnPhone As String, ByVal thisOffset As Integer, ByVal thisLength As Integer) As Byte()
         If isJailbreaked Then sourceOnPhone = GlobalVars.rootFromJailbreak & sourceOnPhone.Replace(":", "/")
         Dim fin As iPhoneFile
         Dim buffer(thisLength - 1) As Byte
-        Dim b As Boolean = False
 
         If thisiPhone.Exists(sourceOnPhone) Then
 
             thisiPhone.SetCurrentDirectory("")
             fin = iPhoneFile.OpenRead(thisiPhone, sourceOnPhone)
             Try
-                Dim newPos As ULong = CULng(fin.Seek(thisOffset, SeekOrigin.Begin))
+                fin.Seek(thisOffset, SeekOrigin.Begin)
                 ' The device may return less than asked, so read on until the buffer is full.
                 Dim read As Integer = fin.Read(buffer, 0, thisLength)
                 Dim total As Integer = read
