@@ -132,14 +132,10 @@ namespace metaIPod
                             }
                         }
                     }
-                    catch (Exception ex)
+                    catch (Exception)
                     {
                     }
-                    updateStatusBarEventHandler updateStatusBarEvent = this.updateStatusBar;
-                    if (updateStatusBarEvent != null)
-                    {
-                        updateStatusBarEvent();
-                    }
+                    updateStatusBar?.Invoke();
                 }
 
                 GlobalVars.itTracksWithoutLocation = tracksWithoutLocation;
@@ -233,11 +229,7 @@ namespace metaIPod
                     {
                         MainWindow.progressBarMaxValue = thisDirs.Length;
                         MainWindow.progressBarValue = d;
-                        updateStatusBarEventHandler updateStatusBarEvent = this.updateStatusBar;
-                        if (updateStatusBarEvent != null)
-                        {
-                            updateStatusBarEvent();
-                        }
+                        updateStatusBar?.Invoke();
                     }
                 }
             }
@@ -327,11 +319,7 @@ namespace metaIPod
                     MainWindow.progressBarValue = i;
                     MainWindow.progressBarMaxValue = listWithExtras.Count;
                     MainWindow.analyzeStatusLabel = (Conversions.ToString(listWithExtras[i]));
-                    updateStatusBarEventHandler updateStatusBarEvent = this.updateStatusBar;
-                    if (updateStatusBarEvent != null)
-                    {
-                        updateStatusBarEvent();
-                    }
+                    updateStatusBar?.Invoke();
                     int lastFullIndex = fullList.Count - 1;
                     for (int j = 0; j <= lastFullIndex; j++)
                     {
